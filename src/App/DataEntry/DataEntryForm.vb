@@ -1,0 +1,231 @@
+Namespace App.DataEntry
+    Partial Class DataEntryForm
+        Inherits System.Windows.Forms.Form
+
+        Friend WithEvents backgroundWorker As System.ComponentModel.BackgroundWorker
+        Friend WithEvents label9 As Label
+        Friend WithEvents checkBox2 As System.Windows.Forms.CheckBox
+        Friend WithEvents customTextBox1 As TextBoxControls.CustomTextBox
+        Friend WithEvents refreshTimer As System.Windows.Forms.Timer
+
+        Private _currentPage As Long
+        Private _importData As Messages.AppConstants.FormState
+        Private _importData2 As Object
+        Private _barcodeGenerator As Object
+
+        Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+            ' MainForm.IsBusy is released whenever this form closes.
+            My.Forms.MainForm.IsBusy = False
+        End Sub
+
+        Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As EventArgs)
+            ConfigurePrinter()
+            _barcodeGenerator = New BarcodeLib.Barcode()
+            Dim currentTime As DateTime = Now
+            Dim today As DateTime = currentTime.Date
+            Dim todayText As String = Format(today, Localization.AppResources.GetString(3216))
+            ' Today's date is formatted, a resource suffix is appended, and the result is parsed
+            ' back into the picker.
+            GetDatePicker(Me).Value = CDate(todayText & Localization.AppResources.GetString(3240))
+            If RunDataQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23492), "") = Localization.AppResources.GetString(3548) Then
+                GetThirdCheckBox(Me).Checked = True
+            Else
+                GetThirdCheckBox(Me).Checked = False
+            End If
+            LoadImportData()
+            backgroundWorker.WorkerReportsProgress = True
+            backgroundWorker.WorkerSupportsCancellation = True
+            ' RunWorkerAsync throws if the worker is already busy, hence the IsBusy guard. The two
+            ' properties are set before the worker starts.
+            If Not backgroundWorker.IsBusy Then
+                backgroundWorker.RunWorkerAsync()
+            End If
+        End Sub
+
+        Private Sub LoadImportData()
+            ' Records starts with one slot so it is never Nothing, even when no import file is
+            ' found.
+            ReDim _importData.Records(0)
+            If IsRecordValid(Application.StartupPath & Localization.AppResources.GetString(23510)) Then
+                LoadImportData(_importData2)
+                ImportDataText(_importData2, Application.StartupPath & Localization.AppResources.GetString(23510))
+                _importData.PageSize = GetImportPageSize(_importData2)
+                Dim totalCount As Long = GetImportTotalCount(_importData2)
+                ' Index 0 is left unused and data fills 1..totalCount. For example, totalCount = 3
+                ' gives Records(0..3) with entries at 1, 2 and 3.
+                ReDim _importData.Records(totalCount)
+                For i As Long = 1 To totalCount
+                    CType(_importData2, SideSingleTemplate.MDImportData).GetOneData(_importData.Records(i).收件人姓名, _importData.Records(i).收件人所在地, _importData.Records(i).收件人单位, _importData.Records(i).收件人所在地址, _importData.Records(i).运单号, _importData.Records(i).揽件日期, _importData.Records(i).寄件人所在地址, _importData.Records(i).寄件人单位, _importData.Records(i).寄件人联系人, _importData.Records(i).寄件人电话, i)
+                Next
+            End If
+        End Sub
+
+        Private Sub HandleWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles backgroundWorker.RunWorkerCompleted
+            ClearInput()
+        End Sub
+
+        Private Sub HandleMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+            ClearInput()
+        End Sub
+
+        Private Sub ConfigurePrinter()
+            ' The columns and DataSource are cleared first so that repeat calls do not duplicate
+            ' the seven columns. Columns are named "0" to "6", and only the first two get fixed
+            ' widths.
+            GetDataGrid(Me).Columns.Clear()
+            GetDataGrid(Me).DataSource = Nothing
+            GetDataGrid(Me).Columns.Add(CStr(0), Localization.AppResources.GetString(20176))
+            GetDataGrid(Me).Columns.Add(CStr(1), Localization.AppResources.GetString(18234))
+            GetDataGrid(Me).Columns.Add(CStr(2), Localization.AppResources.GetString(18242))
+            GetDataGrid(Me).Columns.Add(CStr(3), Localization.AppResources.GetString(18250))
+            GetDataGrid(Me).Columns.Add(CStr(4), Localization.AppResources.GetString(18258))
+            GetDataGrid(Me).Columns.Add(CStr(5), Localization.AppResources.GetString(18272))
+            GetDataGrid(Me).Columns.Add(CStr(6), Localization.AppResources.GetString(18286))
+            GetDataGrid(Me).Columns(0).Width = 150
+            GetDataGrid(Me).Columns(1).Width = 120
+        End Sub
+
+        Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+            If e.KeyChar = Chr(13) Then
+                ' Handled stops the Enter key from reaching the text box's default handling.
+                e.Handled = True
+                ' Enter with more than 8 trimmed characters is treated as a waybill number and
+                ' saved. Shorter scans go to the Else branch, where they are matched by exact
+                ' length as a command, operator code or item code.
+                If Len(Trim(GetThirdTextBox(Me).Text)) > 8 Then
+                    If Trim(GetThirdTextBox(Me).Text) <> "" And Trim(GetFirstComboBox(Me).Text) <> "" Then
+                        Dim connection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+                        ApplyRecordEntry(connection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                        If CanSaveRecord(connection) Then
+                            Dim entryDate As DateTime = Nothing
+                            Dim code As String = GetThirdTextBox(Me).Text
+                            ' The box is cleared before the save so the next scan starts empty.
+                            ' The scanned value is kept in code.
+                            GetThirdTextBox(Me).Text = ""
+                            ' With the first check box unchecked, every entry gets DefaultDate.
+                            ' The picker value is used only when it is checked. Either way the
+                            ' date is formatted and parsed back with CDate.
+                            If Not GetFirstCheckBox(Me).Checked Then
+                                entryDate = CDate(Format(Messages.AppConstants.DefaultDate, Localization.AppResources.GetString(3630)))
+                            Else
+                                entryDate = CDate(Format(GetDatePicker(Me).Value, Localization.AppResources.GetString(3630)))
+                            End If
+                            Dim record As New bf.DataRecord()
+                            SetEntryDate(record, entryDate)
+                            SetDocumentNumber(record, Trim(code))
+                            SetWeight(record, CDec(ParseNumber(GetNameTextBox(Me).Text)))
+                            SetLocation(record, GetSecondTextBox(Me).Text)
+                            SetOperatorName(record, Trim(GetFirstComboBox(Me).Text))
+                            SetOperatorId(record, Trim(GetFirstTextBox(Me).Text))
+                            SetIssueDescription(record, GetSelectorComboBox(Me).Text)
+                            If CheckEntryPair(GetDocumentNumber(record), GetPendingRecord(connection)) Then
+                                ' The confirmation is shown only when CheckEntryPair is true and
+                                ' EntryMode matches. Otherwise the record goes straight to the
+                                ' CheckEntryExists path.
+                                If Messages.AppConstants.EntryMode = Localization.AppResources.GetString(3548) Then
+                                    HasAccessRight()
+                                    Dim confirm As New App.Prompts.ConfirmDialog(Localization.AppResources.GetString(23564), Localization.AppResources.GetString(9018))
+                                    If confirm.ShowDialog() = DialogResult.OK Then
+                                        If CheckEntryTriple(record, GetDocumentNumber(record), GetPendingRecord(connection)) Then
+                                            HasEditRight()
+                                            SaveEntry(record)
+                                            IsCodeAvailable(record, GetPendingRecord(connection))
+                                            ' Whether LoadRecord runs is decided by the third
+                                            ' check box, which HandleFormLoad sets from the
+                                            ' RunDataQuery result.
+                                            If GetThirdCheckBox(Me).Checked Then
+                                                LoadRecord(record)
+                                            End If
+                                        Else
+                                            HasAccessRight()
+                                            Dim notSavedDialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(23596), Localization.AppResources.GetString(3734))
+                                            notSavedDialog.ShowDialog()
+                                        End If
+                                        ' This Return ends the confirmed path so the save below
+                                        ' does not run a second time for the same record. It also
+                                        ' leaves before HasPendingChanges(connection) at the end
+                                        ' of this branch.
+                                        Return
+                                    End If
+                                    ' If the dialog is declined, control does not return. The box
+                                    ' is cleared and execution continues to the CheckEntryExists
+                                    ' save below.
+                                    GetThirdTextBox(Me).Text = ""
+                                End If
+                            End If
+                            If CheckEntryExists(record, GetPendingRecord(connection)) Then
+                                HasEditRight()
+                                SaveEntry(record)
+                                IsCodeAvailable(record, GetPendingRecord(connection))
+                                If GetThirdCheckBox(Me).Checked Then
+                                    LoadRecord(record)
+                                End If
+                            Else
+                                HasAccessRight()
+                                Dim failedDialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(23610), Localization.AppResources.GetString(3734))
+                                failedDialog.ShowDialog()
+                            End If
+                        End If
+                        HasPendingChanges(connection)
+                    Else
+                        HasAccessRight()
+                        Dim missingDialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(23624), Localization.AppResources.GetString(3734))
+                        missingDialog.ShowDialog()
+                    End If
+                Else
+                    ' A 2-character code matching this resource string refreshes MainForm and
+                    ' returns, so the operator and item lookups are skipped.
+                    If GetThirdTextBox(Me).TextLength = 2 Then
+                        If GetThirdTextBox(Me).Text = Localization.AppResources.GetString(23644) Then
+                            RefreshState(My.Forms.MainForm)
+                            GetThirdTextBox(Me).Text = ""
+                            Return
+                        End If
+                    End If
+                    ' The operator and item checks are separate Ifs. If both code lengths were
+                    ' equal, one scan would run both lookups.
+                    If GetThirdTextBox(Me).TextLength = Messages.AppConstants.OperatorCodeLength Then
+                        Dim operatorConnection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+                        ApplyRecordEntry(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                        If CanSaveRecord(operatorConnection) Then
+                            Dim operatorRecord As New ec.OperatorRecord()
+                            operatorRecord = CType(LookupDisplayValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(operatorConnection)), ec.OperatorRecord)
+                            ' The operator fields are overwritten only when a name is found. An
+                            ' unknown code leaves the previous operator in place.
+                            If GetOperatorNameFromRecord(operatorRecord) <> "" Then
+                                GetFirstComboBox(Me).Text = GetOperatorNameFromRecord(operatorRecord)
+                                GetFirstTextBox(Me).Text = GetOperatorIdFromRecord(operatorRecord)
+                            End If
+                        End If
+                        HasPendingChanges(operatorConnection)
+                    End If
+                    If GetThirdTextBox(Me).TextLength = Messages.AppConstants.ItemCodeLength Then
+                        Dim itemConnection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+                        ApplyRecordEntry(itemConnection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                        If CanSaveRecord(itemConnection) Then
+                            Dim itemRecord As New dy.ItemRecord()
+                            itemRecord = CType(ResolveLookupValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(itemConnection)), dy.ItemRecord)
+                            If GetLocationFromRecord(itemRecord) <> "" Then
+                                GetSecondTextBox(Me).Text = GetLocationFromRecord(itemRecord)
+                            End If
+                        End If
+                        HasPendingChanges(itemConnection)
+                    End If
+                    ' The box is cleared after any short scan, whether or not it matched.
+                    GetThirdTextBox(Me).Text = ""
+                End If
+            End If
+        End Sub
+
+        Private Sub HandleLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+            ' Resets the page counter and shows 0 in the label.
+            _currentPage = 0
+            GetLabelTwo(Me).Text = CStr(_currentPage)
+        End Sub
+
+        Private Sub HandleCloseRequest(ByVal sender As Object, ByVal e As EventArgs)
+            GetComponentContainer(Me).Enabled = False
+            ClearInput()
+        End Sub
+    End Class
+End Namespace

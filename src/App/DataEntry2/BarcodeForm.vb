@@ -1,0 +1,273 @@
+Imports SideSingleTemplate
+
+Namespace App.DataEntry2
+Partial Friend Class BarcodeForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Timer3 As System.Windows.Forms.Timer
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+
+#Region "定义全局变量"
+#End Region
+
+    Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        ' Closing the window clears the main form's saved flag.
+        DirectCast(GetBsForm(GetGlobalState()), App.Main.MainForm).IsSaved = False
+    End Sub
+
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim m_vTemp As String
+        Dim m_vYM As DateTime
+        ApplyPanelLayout()
+        _barcodeControl = New BarcodeLib.Barcode()
+        '初始化日期
+        m_vYM = GetNow()
+        ' Time of day is dropped before formatting, so the picker starts at today's date plus the
+        ' fixed suffix.
+        m_vTemp = CStr(FormatValue(m_vYM.Date, Localization.AppResources.GetString(3216)))
+        SetPickerValue(GetDateTimePicker(Me), ToDateValue(ConcatStrings(m_vTemp, Localization.AppResources.GetString(3240))))
+        ' Checkbox three starts checked only when the value read from the settings file matches
+        ' the expected text.
+        If CompareStrings(ForwardToGwDke(ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(3770)), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23944), ""), Localization.AppResources.GetString(3548), False) = 0 Then
+            SetCheckBoxChecked(GetCheckBoxThree(Me), True)
+        Else
+            SetCheckBoxChecked(GetCheckBoxThree(Me), False)
+        End If
+        LoadBarcodeData()
+        ' Progress reporting and cancellation are set before the worker starts. A worker that is
+        ' already busy is not started again.
+        SetWorkerReportsProgress(CallFormMethod(Me), True)
+        SetWorkerSupportsCancellation(CallFormMethod(Me), True)
+        If Not GetWorkerIsBusy(CallFormMethod(Me)) Then
+            RunWorker(CallFormMethod(Me))
+        End If
+    End Sub
+
+    Private Sub LoadBarcodeData()
+        Dim total As Long
+        ' The array is reset to a single slot so it exists even when the import file is missing.
+        ReDim _barcodeData.Items(0)
+        If TestGyValue(ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(23962))) Then
+            LoadImportData(_importData)
+            PutImportData(_importData, ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(23962)))
+            ' Count comes from the import size while the array is sized from the total. The two
+            ' are read separately.
+            _barcodeData.Count = GetImportSize(_importData)
+            total = GetImportTotal(_importData)
+            ' Items are filled from index 1 to total, so slot 0 is never used. CInt raises
+            ' OverflowException if total exceeds Int32.MaxValue.
+            ReDim _barcodeData.Items(CInt(total))
+            For i As Long = 1 To total
+                DirectCast(_importData, MDImportData).GetOneData(_barcodeData.Items(CInt(i)).Field1, _barcodeData.Items(CInt(i)).Field2, _barcodeData.Items(CInt(i)).Field3, _barcodeData.Items(CInt(i)).Field4, _barcodeData.Items(CInt(i)).Field5, _barcodeData.Items(CInt(i)).Field6, _barcodeData.Items(CInt(i)).Field7, _barcodeData.Items(CInt(i)).Field8, _barcodeData.Items(CInt(i)).Field9, _barcodeData.Items(CInt(i)).Field10, i)
+            Next
+        End If
+    End Sub
+
+    Private Sub HandleWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        CloseImportWindow()
+    End Sub
+
+    Private Sub HandleMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        CloseImportWindow()
+    End Sub
+
+    Private Sub ApplyPanelLayout()
+        ' Columns and data source are cleared first, so reloading the layout does not duplicate
+        ' columns. The columns are keyed "0" to "6", and only the first two get fixed widths.
+        ClearGridColumns(GetGridColumns(GetDataGridView1(Me)))
+        SetGridDataSource(GetDataGridView1(Me), Nothing)
+        AddGridColumn(GetGridColumns(GetDataGridView1(Me)), IntToText(0), Localization.AppResources.GetString(18222))
+        AddGridColumn(GetGridColumns(GetDataGridView1(Me)), IntToText(1), Localization.AppResources.GetString(18234))
+        AddGridColumn(GetGridColumns(GetDataGridView1(Me)), IntToText(2), Localization.AppResources.GetString(18242))
+        AddGridColumn(GetGridColumns(GetDataGridView1(Me)), IntToText(3), Localization.AppResources.GetString(18250))
+        AddGridColumn(GetGridColumns(GetDataGridView1(Me)), IntToText(4), Localization.AppResources.GetString(18258))
+        AddGridColumn(GetGridColumns(GetDataGridView1(Me)), IntToText(5), Localization.AppResources.GetString(18272))
+        AddGridColumn(GetGridColumns(GetDataGridView1(Me)), IntToText(6), Localization.AppResources.GetString(18286))
+        SetColumnWidth(GetGridColumnAt(GetGridColumns(GetDataGridView1(Me)), 0), 150)
+        SetColumnWidth(GetGridColumnAt(GetGridColumns(GetDataGridView1(Me)), 1), 120)
+    End Sub
+
+    Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        Dim m_vStr As String
+        Dim vdate As DateTime
+        Dim connection As DataAccess.ConnectionManager
+        Dim dataItem As bf.DataRecord
+        Dim outbound As OutboundData.OutboundRecord
+        Dim message As Dialogs.AboutDialog
+        Dim confirm As App.Prompts.ConfirmDialog
+        Dim operatorConnection As DataAccess.ConnectionManager
+        Dim operatorItem As ec.OperatorRecord
+        Dim locationConnection As DataAccess.ConnectionManager
+        Dim locationItem As dy.ItemRecord
+
+        ' Only Enter triggers processing. The key is marked handled so the text box does not act
+        ' on it itself.
+        If GetKeyChar(e) = ChrW(13) Then
+            SetKeyHandled(e, True)
+            ' Input longer than 8 characters is taken as a parcel number. Shorter input is checked
+            ' as a command, operator code or shelf code.
+            If GetTextLength(TrimText(GetTextBoxText(GetTextBoxThree(Me)))) > 8 Then
+                ' A parcel can only be saved once an operator name is filled in. Otherwise the
+                ' operator is told and nothing is written.
+                If CompareStrings(TrimText(GetTextBoxText(GetTextBoxThree(Me))), "", False) <> 0 And CompareStrings(TrimText(GetComboText(GetComboBox(Me))), "", False) <> 0 Then
+                    connection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+                    ApplyRecord(connection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                    If IsLzReady(connection) Then
+                        vdate = Nothing
+                        m_vStr = CStr(GetTextBoxText(GetTextBoxThree(Me)))
+                        ' The scan box is cleared before any lookup, so the next scan starts empty
+                        ' even when a check below exits early.
+                        SetTextBoxText(GetTextBoxThree(Me), "")
+                        If Not IsChecked(GetCheckBoxOne(Me)) Then
+                            ' With checkbox one unchecked, the global work date is used and the
+                            ' picker is ignored. The Activated handler keeps the picker disabled
+                            ' in that state.
+                            vdate = ToDateValue(FormatValue(Messages.AppConstants.WorkDate, Localization.AppResources.GetString(3630)))
+                        Else
+                            vdate = ToDateValue(FormatValue(GetPickerValue(GetDateTimePicker(Me)), Localization.AppResources.GetString(3630)))
+                        End If
+                        dataItem = New bf.DataRecord()
+                        ' The lookup result supplies the fallback shelf and, when verification is
+                        ' on, proves the parcel exists.
+                        dataItem = DirectCast(LookupByGlw(TrimText(m_vStr), GetLzValue(connection)), bf.DataRecord)
+                        outbound = New OutboundData.OutboundRecord()
+                        SetShipDate(outbound, vdate)
+                        SetOrderNo(outbound, TrimText(m_vStr))
+                        SetWeight(outbound, CDec(ParseNumber(GetTextBoxText(GetMyTextBox(Me)))))
+                        ' A shelf typed or scanned into the shelf field wins. When that field is
+                        ' blank, the shelf stored on the looked-up record is used.
+                        SetBinLocation(outbound, ToText(ChooseValue(CompareStrings(TrimString(GetComboText(GetTextBoxTwo(Me))), "", False) = 0, GetBinLocation(dataItem), TrimString(GetComboText(GetTextBoxTwo(Me))))))
+                        SetSalesmanName(outbound, TrimText(GetComboText(GetComboBox(Me))))
+                        SetSalesmanId(outbound, TrimText(GetTextBoxText(GetTextBoxOne(Me))))
+                        SetIssueDescription(outbound, GetComboText(GetMyComboBox(Me)))
+                        ' When the verify flag is set, a parcel whose record has an empty order
+                        ' number is rejected. Nothing is saved in that case.
+                        If CompareStrings(Messages.AppConstants.VerifyItemFlag, Localization.AppResources.GetString(3548), False) = 0 Then
+                            If CompareStrings(TrimString(GetItemOrderNo(dataItem)), "", False) = 0 Then
+                                IsEepEnabled()
+                                message = New Dialogs.AboutDialog(Localization.AppResources.GetString(24016), Localization.AppResources.GetString(3734))
+                                ShowFormDialog(message)
+                                Exit Sub
+                            End If
+                        End If
+                        ' A parcel that already has an entry needs the operator's confirmation.
+                        ' Once confirmed, the record is written through CheckGhs, and the handler
+                        ' exits without reaching the regular CheckGhr save below.
+                        If CheckGhp(GetOrderNo(outbound), GetLzValue(connection)) Then
+                            IsEepEnabled()
+                            confirm = New App.Prompts.ConfirmDialog(Localization.AppResources.GetString(24050), Localization.AppResources.GetString(9018))
+                            If ShowFormDialog(confirm) = DialogResult.OK Then
+                                If CheckGhs(outbound, GetOrderNo(outbound), GetLzValue(connection)) Then
+                                    IsEeoEnabled()
+                                    PrepareRecord(outbound)
+                                    CheckGqe(outbound, GetLzValue(connection))
+                                    ' Checkbox three decides whether a saved record is also passed
+                                    ' to ProcessRecord. Its starting state is read from a settings
+                                    ' file at load.
+                                    If IsChecked(GetCheckBoxThree(Me)) Then
+                                        ProcessRecord(outbound)
+                                    End If
+                                Else
+                                    IsEepEnabled()
+                                    message = New Dialogs.AboutDialog(Localization.AppResources.GetString(23596), Localization.AppResources.GetString(3734))
+                                    ShowFormDialog(message)
+                                End If
+                                Exit Sub
+                            End If
+                            SetTextBoxText(GetTextBoxThree(Me), "")
+                        End If
+                        If CheckGhr(outbound, GetLzValue(connection)) Then
+                            IsEeoEnabled()
+                            PrepareRecord(outbound)
+                            CheckGqe(outbound, GetLzValue(connection))
+                            If IsChecked(GetCheckBoxThree(Me)) Then
+                                ProcessRecord(outbound)
+                            End If
+                        Else
+                            IsEepEnabled()
+                            message = New Dialogs.AboutDialog(Localization.AppResources.GetString(23610), Localization.AppResources.GetString(3734))
+                            ShowFormDialog(message)
+                        End If
+                    End If
+                    CheckLzOgm(connection)
+                Else
+                    IsEepEnabled()
+                    message = New Dialogs.AboutDialog(Localization.AppResources.GetString(23624), Localization.AppResources.GetString(3734))
+                    ShowFormDialog(message)
+                End If
+            Else
+                ' A two-character code matching the command text runs the main form action instead
+                ' of a lookup.
+                If GetTextBoxLength(GetTextBoxThree(Me)) = 2 Then
+                    If CompareStrings(GetTextBoxText(GetTextBoxThree(Me)), Localization.AppResources.GetString(24082), False) = 0 Then
+                        RunGeCev(GetBsForm(GetGlobalState()))
+                        SetTextBoxText(GetTextBoxThree(Me), "")
+                        Exit Sub
+                    End If
+                End If
+                ' Operator and shelf codes are told apart only by length. If both lengths were
+                ' equal, both lookups would run on the same input.
+                If GetTextBoxLength(GetTextBoxThree(Me)) = Messages.AppConstants.OperatorCodeLength Then
+                    operatorConnection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+                    ApplyRecord(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                    If IsLzReady(operatorConnection) Then
+                        operatorItem = New ec.OperatorRecord()
+                        operatorItem = DirectCast(QueryMlOvr(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(operatorConnection)), ec.OperatorRecord)
+                        ' The operator fields change only when a name is found, so an unknown code
+                        ' keeps the previous operator.
+                        If CompareStrings(GetSalesmanName(operatorItem), "", False) <> 0 Then
+                            SetComboText(GetComboBox(Me), GetSalesmanName(operatorItem))
+                            SetTextBoxText(GetTextBoxOne(Me), GetSalesmanId(operatorItem))
+                        End If
+                    End If
+                    CheckLzOgm(operatorConnection)
+                End If
+                If GetTextBoxLength(GetTextBoxThree(Me)) = Messages.AppConstants.LocationCodeLength Then
+                    locationConnection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+                    ApplyRecord(locationConnection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                    If IsLzReady(locationConnection) Then
+                        locationItem = New dy.ItemRecord()
+                        locationItem = DirectCast(QueryMhOqa(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(locationConnection)), dy.ItemRecord)
+                        ' An unknown shelf code leaves the current shelf text unchanged.
+                        If CompareStrings(GetLocation(locationItem), "", False) <> 0 Then
+                            SetComboText(GetTextBoxTwo(Me), GetLocation(locationItem))
+                        End If
+                    End If
+                    CheckLzOgm(locationConnection)
+                End If
+                ' Every short code is consumed here, whether it matched or not.
+                SetTextBoxText(GetTextBoxThree(Me), "")
+            End If
+        End If
+    End Sub
+
+    Private Sub HandleLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        ' Clicking the link resets the shown counter to 0.
+        _currentOffset = 0
+        SetLabelText(GetLabelTwo(Me), LongToText(_currentOffset))
+    End Sub
+
+    Private Sub HandleTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+        ' The timer is switched off before the import window is closed.
+        SetTimerEnabled(GetSecondHostedComponent(Me), False)
+        CloseImportWindow()
+    End Sub
+
+    ''' <summary>
+    ''' The picker is re-synced on every activation, because its date is only used when checkbox one
+    ''' is checked.
+    ''' </summary>
+    Private Sub HandleActivated(ByVal sender As Object, ByVal e As System.EventArgs)
+        If IsChecked(GetCheckBoxOne(Me)) Then
+            SetControlEnabled(GetDateTimePicker(Me), True)
+        Else
+            SetControlEnabled(GetDateTimePicker(Me), False)
+        End If
+    End Sub
+End Class
+End Namespace

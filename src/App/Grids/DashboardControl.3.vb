@@ -1,0 +1,255 @@
+Imports System.ComponentModel
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Text
+Imports MySql.Data.MySqlClient
+Imports Localization
+
+Namespace App.Grids
+    Partial Friend Class DashboardControl
+        Inherits System.Windows.Forms.UserControl
+
+        Private _connection As MySqlConnection
+        Public Event DataLoaded As HandlerChain
+
+        Private Sub PaintGradientBackground(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+            Dim temp As Graphics = e.Graphics
+            Dim forwardPen As New Pen(_borderColor, 1.0F)
+            Dim backgroupRect As New Rectangle(0, -1, Me.Width - 1, Me.Height)
+            Dim backgroupBrush As New LinearGradientBrush(backgroupRect, BottomLeftColor, BottomRightColor, LinearGradientMode.Horizontal)
+
+            With temp
+                .Clear(Color.FromArgb(250, 250, 250))
+                .CompositingMode = CompositingMode.SourceOver
+                .CompositingQuality = CompositingQuality.HighQuality
+                .InterpolationMode = InterpolationMode.HighQualityBicubic
+                .PixelOffsetMode = PixelOffsetMode.HighSpeed
+                .SmoothingMode = SmoothingMode.HighQuality
+                .TextRenderingHint = TextRenderingHint.ClearTypeGridFit
+                .FillRectangle(backgroupBrush, backgroupRect)
+                .DrawRectangle(forwardPen, backgroupRect)
+            End With
+
+            backgroupBrush.Dispose()
+            forwardPen.Dispose()
+        End Sub
+
+        <Category("BSProperty")>
+        <DefaultValue(False)>
+        <Description("表格数据是否自动编号.")>
+        Public Property AutoNumber() As Boolean
+            Get
+                Return _autoNumbering
+            End Get
+            Set(ByVal value As Boolean)
+                If _autoNumbering <> value Then
+                    _autoNumbering = value
+                End If
+            End Set
+        End Property
+
+        <Category("BSProperty")>
+        <DefaultValue(0)>
+        <Description("排序类型.")>
+        Public Property SortType() As BarStyle
+            Get
+                Return _barStyle
+            End Get
+            Set(ByVal value As BarStyle)
+                If _barStyle <> value Then
+                    _barStyle = value
+                End If
+            End Set
+        End Property
+
+        <Category("BSProperty")>
+        <Description("指定主键.")>
+        Public Property PrimaryKey() As String
+            Get
+                Return _captionText
+            End Get
+            Set(ByVal value As String)
+                If _captionText <> value Then
+                    _captionText = value
+                End If
+            End Set
+        End Property
+
+        <Description("查询条件.")>
+        <Category("BSProperty")>
+        Public Property QueryCondition() As String
+            Get
+                Return _conditionText
+            End Get
+            Set(ByVal value As String)
+                If _conditionText <> value Then
+                    _conditionText = value
+                End If
+            End Set
+        End Property
+
+        <Description("显示列.")>
+        <Category("BSProperty")>
+        Public Property DisplayColumns() As String
+            Get
+                Return _columnsText
+            End Get
+            Set(ByVal value As String)
+                If _columnsText <> value Then
+                    _columnsText = value
+                End If
+            End Set
+        End Property
+
+        <Description("select语句.")>
+        <Category("BSProperty")>
+        Public Property SelectClause() As String
+            Get
+                Return _selectText
+            End Get
+            Set(ByVal value As String)
+                If _selectText <> value Then
+                    _selectText = value
+                End If
+            End Set
+        End Property
+
+        Private Sub DoLoadWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+            _maxValue = CInt(PageSize)
+            Me.Invoke(New EventHandler(AddressOf OnDataTableChanged), New Object() {FetchPage(_selectText, _columnsText, _captionText, _barStyle, _columnCount, _maxValue, _recordCount, _currentPage, _conditionText)})
+        End Sub
+
+        Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
+            Dim pageText As String = _columnCount.ToString()
+            Dim totalText As String = _recordCount.ToString()
+            PageInfoLabel.Text = AppResources.GetString(38958) & pageText & AppResources.GetString(38976) & totalText
+            RecordCountLabel.Text = AppResources.GetString(38988) & _currentPage.ToString()
+
+            If _currentPage = 0 OrElse _recordCount = 1 Then
+                LastPageButton.Enabled = False
+                NextPageButton.Enabled = False
+                NextPageIcon.Enabled = False
+                PreviousPageIcon.Enabled = False
+                PreviousPageButton.Enabled = False
+                FirstPageButton.Enabled = False
+            ElseIf _columnCount = 1 Then
+                LastPageButton.Enabled = True
+                NextPageButton.Enabled = True
+                NextPageIcon.Enabled = True
+                PreviousPageIcon.Enabled = False
+                PreviousPageButton.Enabled = False
+                FirstPageButton.Enabled = False
+            ElseIf _columnCount = _recordCount Then
+                LastPageButton.Enabled = False
+                NextPageButton.Enabled = False
+                NextPageIcon.Enabled = False
+                PreviousPageIcon.Enabled = True
+                PreviousPageButton.Enabled = True
+                FirstPageButton.Enabled = True
+            Else
+                LastPageButton.Enabled = True
+                NextPageButton.Enabled = True
+                NextPageIcon.Enabled = True
+                PreviousPageIcon.Enabled = True
+                PreviousPageButton.Enabled = True
+                FirstPageButton.Enabled = True
+            End If
+
+            RaiseEvent DataLoaded()
+            RefreshTimer.Enabled = True
+            Try
+                _connection.Close()
+            Catch ex As Exception
+            End Try
+        End Sub
+
+        Private Sub OnDataTableChanged(ByVal table As DataTable, ByVal e As EventArgs)
+            MainGrid.DataSource = table
+        End Sub
+
+        Private Sub OnRowsAdded(ByVal sender As Object, ByVal e As DataGridViewRowsAddedEventArgs)
+            If _autoNumbering Then
+                For i As Integer = 0 To MainGrid.Rows.Count - 1
+                    Dim rowNumber As Integer = i + 1
+                    MainGrid.Rows(i).HeaderCell.Value = rowNumber.ToString()
+                Next
+            End If
+        End Sub
+
+        Private Sub OnRowsRemoved(ByVal sender As Object, ByVal e As DataGridViewRowsRemovedEventArgs)
+            If _autoNumbering Then
+                For i As Integer = 0 To MainGrid.Rows.Count - 1
+                    Dim rowNumber As Integer = i + 1
+                    MainGrid.Rows(i).HeaderCell.Value = rowNumber.ToString()
+                Next
+            End If
+        End Sub
+
+        Public Function FetchPage(ByVal selectText As String, ByVal columns As String, ByVal primaryKey As String, ByVal sortType As BarStyle, ByVal pageIndex As Integer, ByVal pageSize As Integer, ByRef pageCount As Integer, ByRef recordCount As Integer, ByVal condition As String) As DataTable
+            Return TryFetchPage(selectText, columns, primaryKey, sortType, pageIndex, pageSize, pageCount, recordCount, condition)
+        End Function
+
+        Public Function TryFetchPage(ByVal selectText As String, ByVal columns As String, ByVal primaryKey As String, ByVal sortType As BarStyle, ByVal pageIndex As Integer, ByVal pageSize As Integer, ByRef pageCount As Integer, ByRef recordCount As Integer, ByVal condition As String) As DataTable
+            Dim table As DataTable
+            Dim columnText As String
+            Try
+                Dim tableSource As String = AppResources.GetString(6860) & selectText & AppResources.GetString(39004)
+                columnText = columns
+                If sortType = BarStyle.Ascending Then
+                    table = ExecutePagedQuery(pageIndex, pageSize, primaryKey, columnText, tableSource, condition, AppResources.GetString(6860) & primaryKey & AppResources.GetString(39012), pageCount, recordCount)
+                Else
+                    table = ExecutePagedQuery(pageIndex, pageSize, primaryKey, columnText, tableSource, condition, AppResources.GetString(6860) & primaryKey & AppResources.GetString(39026), pageCount, recordCount)
+                End If
+            Catch ex As Exception
+                table = New DataTable()
+            End Try
+            Return table
+        End Function
+
+        Public Function ExecutePagedQuery(ByVal pageIndex As Integer, ByVal pageSize As Integer, ByVal primaryKey As String, ByVal columns As String, ByVal tableSource As String, ByVal condition As String, ByVal orderBy As String, ByRef pageCount As Integer, ByRef recordCount As Integer) As DataTable
+            If pageIndex < 1 Then
+                pageIndex = 1
+            End If
+            If pageSize < 1 Then
+                pageSize = 10
+            End If
+            If String.IsNullOrEmpty(columns) Then
+                columns = AppResources.GetString(39042)
+            End If
+            If String.IsNullOrEmpty(orderBy) Then
+                orderBy = primaryKey & AppResources.GetString(39012)
+            End If
+
+            Dim conn As MySqlConnection = _connection
+            Dim fromText As String = String.Format(AppResources.GetString(39048), tableSource)
+            Dim countCmd As New MySqlCommand(String.Format(AppResources.GetString(39084), fromText, condition), conn)
+            recordCount = CInt(countCmd.ExecuteScalar())
+
+            If recordCount Mod pageSize > 0 Then
+                pageCount = recordCount \ pageSize + 1
+            Else
+                pageCount = recordCount \ pageSize
+            End If
+
+            Dim queryCmd As MySqlCommand
+            If pageIndex = 1 Then
+                Dim firstPageSql As String = String.Format(AppResources.GetString(39176), columns, fromText, condition, orderBy, pageSize)
+                queryCmd = New MySqlCommand(firstPageSql, conn)
+            ElseIf pageIndex > pageCount Then
+                Dim lastPageSql As String = String.Format(AppResources.GetString(39274), columns, fromText, AppResources.GetString(39370), orderBy, pageSize)
+                queryCmd = New MySqlCommand(lastPageSql, conn)
+            Else
+                Dim endRow As Integer = pageSize * pageIndex
+                Dim startRow As Integer = endRow - pageSize
+                Dim innerSql As String = ApplyOffset(String.Format(AppResources.GetString(39176), primaryKey, fromText, condition, orderBy, endRow), startRow)
+                Dim pageSql As String = String.Format(AppResources.GetString(39392), columns, fromText, primaryKey, innerSql, orderBy)
+                queryCmd = New MySqlCommand(pageSql, conn)
+            End If
+
+            Dim adapter As New MySqlDataAdapter(queryCmd)
+            Dim resultTable As New DataTable()
+            adapter.Fill(resultTable)
+            Return resultTable
+        End Function
+
+    End Class
+End Namespace

@@ -1,0 +1,301 @@
+Namespace App.Main
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Public ItemView As Object
+    Private _isBusy As Boolean
+    Private _isEnabled As Boolean
+    Private _settingsStore As Object
+    Private _isConnected As Boolean
+
+    Private Sub OnFormClosed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            GetDesignerTag(Me).WorkerReportsProgress = True
+            GetDesignerTag(Me).WorkerSupportsCancellation = True
+            If Not GetDesignerTag(Me).IsBusy Then
+                GetDesignerTag(Me).RunWorkerAsync()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub OnWorkerDoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+        ' Runs on a worker thread. The three fields are filled only when the query succeeds, and
+        ' the completion handler reads them only in that case.
+        _isConnected = QueryLatestDate(ad.AppConstants.LatestDate, _connection)
+        If _isConnected Then
+            CheckDateMatch(ad.AppConstants.ConfigKey, ad.AppConstants.LatestDate, _connection)
+            _settingsStore = SelectValue(ad.AppConstants.ConfigKey, _connection)
+            _dataStore = InvokeValueOperator(ad.AppConstants.ConfigKey, _connection)
+        End If
+    End Sub
+
+    Private Sub OnWorkerCompleted2(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If Not _isConnected Then
+            GetStatusLabel2(Me).Text = en.AppResources.GetString(3672)
+            GetDesignerLabel(Me).WorkerReportsProgress = True
+            GetDesignerLabel(Me).WorkerSupportsCancellation = True
+            ' RunWorkerAsync throws while the worker is running, hence the IsBusy check.
+            If Not GetDesignerLabel(Me).IsBusy Then
+                GetDesignerLabel(Me).RunWorkerAsync()
+            End If
+            Exit Sub
+        End If
+
+        ' A machine code that does not match disables the control, shows the notice and ends the
+        ' process.
+        If GetMachineCode(_settingsStore) <> ad.AppConstants.RegisteredCode Then
+            GetDesignerStatus(Me).Enabled = False
+            Dim licenceDialog As New Global.Dialogs.AboutDialog(en.AppResources.GetString(3706), en.AppResources.GetString(3734))
+            licenceDialog.ShowDialog()
+            End
+        End If
+
+        ' _isBusy stops a second completion from opening another renewal form while one is still
+        ' shown.
+        If Not _isBusy Then
+            Dim expiryDate As Date
+            ' The date goes through a format string and back, so only the parts that format keeps
+            ' are compared. CDate parses with the current culture.
+            expiryDate = CDate(Format(CDate(GetExpiryDate(_dataStore)), en.AppResources.GetString(3630)))
+            If ad.AppConstants.LatestDate > expiryDate Then
+                _isBusy = True
+                If _isEnabled Then
+                    Dim expiredDialog As New Global.Dialogs.AboutDialog(en.AppResources.GetString(3742), en.AppResources.GetString(3734))
+                    expiredDialog.ShowDialog()
+                    End
+                End If
+                Dim renewForm As New App.Forms.MainForm()
+                renewForm.ShowDialog()
+                _isBusy = False
+            End If
+        End If
+    End Sub
+
+    Private Sub LoadConnectionSettings()
+        ' All six values come from the same file and section, with "" when a key is missing.
+        _connectionString = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3822), "")
+        _portName = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3836), "")
+        _baudRate = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3856), "")
+        _connectionPort = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3872), "")
+        _connectionName = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3892), "")
+        _connectionUser = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3916), "")
+    End Sub
+
+    Private Sub ApplyPortSettings()
+        ' Val of an empty value gives a baud rate of 0, which SerialPort rejects.
+        GetDesignerTimer(Me).BaudRate = CInt(Val(_baudRate))
+        GetDesignerTimer(Me).PortName = _portName
+        ' CInt on an empty value throws. Connect catches that and leaves the port closed.
+        GetDesignerTimer(Me).DataBits = CInt(_connectionPort)
+        ' Stop bits and parity are stored as the numeric values of their enums.
+        GetDesignerTimer(Me).StopBits = CType(CInt(_connectionName), System.IO.Ports.StopBits)
+        GetDesignerTimer(Me).Parity = CType(CInt(_connectionUser), System.IO.Ports.Parity)
+    End Sub
+
+    Public Sub OpenPort()
+        Try
+            ' The flag is cleared before Close so that a DataReceived event still pending does not
+            ' invoke a read on the closed port.
+            _isPortOpen = False
+            GetDesignerPanel(Me).Enabled = False
+            GetDesignerTimer(Me).Close()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Public Sub Connect()
+        LoadConnectionSettings()
+        ' The port is opened only when this setting matches. Otherwise the port and panel are left
+        ' as they are.
+        If _connectionString = en.AppResources.GetString(3548) Then
+            Try
+                ApplyPortSettings()
+                GetDesignerTimer(Me).Open()
+                _isPortOpen = True
+                GetDesignerPanel(Me).Enabled = True
+            Catch ex As Exception
+                _isPortOpen = False
+                GetDesignerPanel(Me).Enabled = False
+            End Try
+        End If
+    End Sub
+
+    Public Sub OnDataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs)
+        If _isPortOpen Then
+            ' This handler runs on the serial port's thread, so the read is marshalled to the UI
+            ' thread. Clearing the flag lets only one reading through until OnConnectionLost sets
+            ' it again. Data arriving in between is discarded.
+            Me.Invoke(New EventHandler(AddressOf OnDataRead))
+            _isPortOpen = False
+        End If
+        GetDesignerTimer(Me).DiscardInBuffer()
+    End Sub
+
+    Private Sub OnDataRead(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim data As String
+        Try
+            ' The 100 ms wait lets the rest of the message arrive before ReadExisting. It runs on
+            ' the UI thread, so the window is frozen for that time.
+            If GetDesignerTimer(Me).BytesToRead > 0 Then
+                System.Threading.Thread.Sleep(100)
+                data = CStr(GetDesignerTimer(Me).ReadExisting())
+                GetDesignerTimer(Me).DiscardInBuffer()
+                ad.AppConstants.Value = ParseMessage(data)
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Function ParseMessage(ByVal message As String) As String
+        Dim parts As String()
+        Dim count As Long
+        Dim index As Long
+        Dim value As Double
+        Try
+            ' The text is reversed before splitting on "=", so every part is read back to front.
+            ' The marker test and the 7-character length test apply to the reversed text.
+            message = StrReverse(message)
+            parts = message.Split("="c)
+            count = parts.Length
+            For index = 0 To count - 1
+                If InStr(parts(index), en.AppResources.GetString(3940), CompareMethod.Binary) > 0 Then
+                    If Len(parts(index)) = 7 Then
+                        ' Val reads only the leading number: a part starting "12.50" gives 12.5,
+                        ' returned as "12.5". A part starting with a letter gives 0.
+                        value = Val(parts(index))
+                        ad.AppConstants.Value = value.ToString()
+                        value = Val(parts(index))
+                        Return value.ToString()
+                    End If
+                End If
+            Next
+            ' Returned when no part has the marker at exactly 7 characters, and on any exception.
+            Return en.AppResources.GetString(3946)
+        Catch ex As Exception
+            Return en.AppResources.GetString(3946)
+        End Try
+    End Function
+
+    Private Sub OnConnectionLost(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        _isPortOpen = True
+    End Sub
+
+    Private Sub OnOpenDialogOne(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim dialog As New App.Dialogs.AboutDialog()
+        dialog.ShowDialog()
+    End Sub
+
+    Private Sub OnOpenDialogTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim form As New App.Forms.MainForm()
+        form.ShowDialog()
+    End Sub
+
+    Private Sub OnOpenDialogThree(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim dialog As New dx.ProgressDialog()
+        dialog.ShowDialog()
+    End Sub
+
+    Private Sub OnOpenDialogFour(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim form As New MainApp.MainForm()
+        form.ShowDialog()
+    End Sub
+
+    Private Sub OnPrint(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' A new template is built when none exists yet or its form was disposed. Otherwise the
+        ' existing view is shown again.
+        If ItemCache Is Nothing Then
+            ItemCache = New WC_PrintTemplate.打印模板()
+            ItemView = BindForm(GetRjdValue(GetTabControl(Me)), ItemCache)
+            IsDirty = True
+            Exit Sub
+        End If
+        If ItemCache.IsDisposed Then
+            ItemCache = New WC_PrintTemplate.打印模板()
+            ItemView = BindForm(GetRjdValue(GetTabControl(Me)), ItemCache)
+            IsDirty = True
+        Else
+            BindWindow(GetRjdValue(GetTabControl(Me)), ItemView)
+        End If
+    End Sub
+
+    Private Sub OnSelectModeOne(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim setup As New Installer.SetupForm(1)
+        setup.ShowDialog()
+    End Sub
+
+    Private Sub OnSelectModeTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim setup As New Installer.SetupForm(2)
+        setup.ShowDialog()
+    End Sub
+
+    Private Sub OnSelectModeThree(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim setup As New Installer.SetupForm(3)
+        setup.ShowDialog()
+    End Sub
+
+    Private Sub OnShowSettingsDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ReleaseObject(en.AppResources.GetString(3548))
+        Dim login As New LoginApp.LoginForm()
+        login.ShowDialog()
+    End Sub
+
+    Private Sub OnPreview(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Not IsBusy Then
+            ' OnPreview, OnApplyChanges and OnRefresh share IsBusy, Channel and FilterState.
+            ' Whichever runs first creates the single data-entry form, and the others only show it
+            ' again.
+            Channel = New App.DataEntry.DataEntryForm()
+            FilterState = BindForm(GetRjdValue(GetTabControl(Me)), Channel)
+            IsBusy = True
+            Exit Sub
+        End If
+        BindWindow(GetRjdValue(GetTabControl(Me)), FilterState)
+    End Sub
+
+    Public Sub OnSaveTemplate()
+        If Not IsSaved Then
+            OrderSource = New App.DataEntry2.BarcodeForm()
+            OrderCache = BindForm(GetRjdValue(GetTabControl(Me)), OrderSource)
+            IsSaved = True
+            Exit Sub
+        End If
+        BindWindow(GetRjdValue(GetTabControl(Me)), OrderCache)
+    End Sub
+
+    Public Sub OnApplyChanges()
+        If Not IsBusy Then
+            Channel = New App.DataEntry.DataEntryForm()
+            FilterState = BindForm(GetRjdValue(GetTabControl(Me)), Channel)
+            IsBusy = True
+            Exit Sub
+        End If
+        BindWindow(GetRjdValue(GetTabControl(Me)), FilterState)
+    End Sub
+
+    Private Sub OnKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.F1 Then
+            OnApplyChanges()
+            ' Handled stops further processing of F1 and F2 once they are acted on here.
+            e.Handled = True
+        End If
+        If e.KeyCode = Keys.F2 Then
+            OnSaveTemplate()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub OnRefresh(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Not IsBusy Then
+            Channel = New App.DataEntry.DataEntryForm()
+            FilterState = BindForm(GetRjdValue(GetTabControl(Me)), Channel)
+            IsBusy = True
+            Exit Sub
+        End If
+        BindWindow(GetRjdValue(GetTabControl(Me)), FilterState)
+    End Sub
+
+End Class
+End Namespace

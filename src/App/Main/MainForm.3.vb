@@ -1,0 +1,104 @@
+Namespace App.Main
+Partial Friend Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Private _components As Object
+
+    Private Sub HandleSaveClick(ByVal sender As Object, ByVal e As EventArgs)
+        If Not IsSaved Then
+            OrderSource = New App.DataEntry2.BarcodeForm()
+            OrderCache = BindForm(GetRjdValue(GetTabControl(Me)), OrderSource)
+            ' The flag is set only after BindForm returns, so if binding throws, the next click
+            ' builds the window again.
+            IsSaved = True
+        Else
+            ' The cached value must convert to k.PrintJob, or CType throws InvalidCastException.
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(OrderCache, k.PrintJob))
+        End If
+    End Sub
+
+    Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As EventArgs)
+        ' This uses the same fields and flag as HandleSaveClick, so either click opens one shared
+        ' barcode window.
+        If Not IsSaved Then
+            OrderSource = New App.DataEntry2.BarcodeForm()
+            OrderCache = BindForm(GetRjdValue(GetTabControl(Me)), OrderSource)
+            IsSaved = True
+        Else
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(OrderCache, k.PrintJob))
+        End If
+    End Sub
+
+    Private Sub HandleLoadClick(ByVal sender As Object, ByVal e As EventArgs)
+        If Not IsLinked Then
+            DeviceCache = New Global.bp.MainForm()
+            DeviceState = BindForm(GetRjdValue(GetTabControl(Me)), DeviceCache)
+            IsLinked = True
+        Else
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(DeviceState, k.PrintJob))
+        End If
+    End Sub
+
+    Private Sub HandleExportClick(ByVal sender As Object, ByVal e As EventArgs)
+        If Not IsLoaded Then
+            ConfigSource = New RecordViewer.RecordListForm()
+            ConfigCache = BindForm(GetRjdValue(GetTabControl(Me)), ConfigSource)
+            IsLoaded = True
+        Else
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ConfigCache, k.PrintJob))
+        End If
+    End Sub
+
+    Private Sub HandlePrintClick(ByVal sender As Object, ByVal e As EventArgs)
+        If Not IsActive Then
+            ReaderSource = New App.Records.RecordForm()
+            ReaderCache = BindForm(GetRjdValue(GetTabControl(Me)), ReaderSource)
+            IsActive = True
+        Else
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ReaderCache, k.PrintJob))
+        End If
+    End Sub
+
+    Private Sub HandleSearchClick(ByVal sender As Object, ByVal e As EventArgs)
+        If Not HasScan Then
+            ScanSource = New Dialogs2.BrowserDialog()
+            ScanCache = BindForm(GetRjdValue(GetTabControl(Me)), ScanSource)
+            HasScan = True
+        Else
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ScanCache, k.PrintJob))
+        End If
+    End Sub
+
+    Private Sub HandleRefreshClick(ByVal sender As Object, ByVal e As EventArgs)
+        ' This shares its fields and flag with HandleSearchClick, so both clicks reach the same
+        ' browser window.
+        If Not HasScan Then
+            ScanSource = New Dialogs2.BrowserDialog()
+            ScanCache = BindForm(GetRjdValue(GetTabControl(Me)), ScanSource)
+            HasScan = True
+        Else
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ScanCache, k.PrintJob))
+        End If
+    End Sub
+
+    Private Sub HandleHelpClick(ByVal sender As Object, ByVal e As EventArgs)
+        ' This form is not cached, so every click shows a new installer.
+        Dim installer As New Global.App.Installer.MainForm()
+        ShowFormDialog(installer)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            ' Owned components are released only on an explicit Dispose, not during finalization.
+            If disposing AndAlso _components IsNot Nothing Then
+                DisposeObject(_components)
+            End If
+        Finally
+            ' This runs in Finally so the form is released even if disposing its components
+            ' throws.
+            DisposeForm(Me, disposing)
+        End Try
+    End Sub
+End Class
+End Namespace

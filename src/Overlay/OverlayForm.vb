@@ -1,0 +1,182 @@
+Imports System.Drawing.Drawing2D
+Imports System.Runtime.InteropServices
+Imports y
+
+Namespace Overlay
+
+    Partial Friend Class OverlayForm
+
+        Private t As Form
+
+        Public Sub New(ByVal t As v.DesignerFormBase)
+            csb(Me)
+            Me.t = t
+            InitializeComponent()
+            Me.TopMost = t.TopMost
+            ' The target is raised above the overlay, so the shadow shows only in the 5 px margin.
+            t.BringToFront()
+            Me.ShowInTaskbar = False
+            Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+            ' The overlay extends 5 px past the target on every side, so a target at (100, 100)
+            ' sized 300×200 gets an overlay at (95, 95) sized 310×210.
+            Me.Location = New Point(t.Location.X - 5, t.Location.Y - 5)
+            Me.Icon = t.Icon ' 设置图标相同
+            Me.ShowIcon = t.ShowIcon
+            Me.Width = t.Width + 10
+            Me.Height = t.Height + 10
+            Me.Text = t.Text ' 标题
+            AddHandler t.LocationChanged, New EventHandler(AddressOf t_LocationChanged)
+            AddHandler t.SizeChanged, New EventHandler(AddressOf t_SizeChanged)
+            AddHandler t.VisibleChanged, New EventHandler(AddressOf t_VisiableChanged)
+            RenderLayeredBitmap()
+            SetClickThroughStyle()
+        End Sub
+
+        ''' <summary>
+        ''' Repeats the constructor's setup. Every call adds the three handlers again, so each
+        ''' target event then runs them once per call.
+        ''' </summary>
+        Private Sub AttachToTarget()
+            Me.TopMost = t.TopMost
+            t.BringToFront()
+            Me.ShowInTaskbar = False
+            Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+            Me.Location = New Point(t.Location.X - 5, t.Location.Y - 5)
+            Me.Icon = t.Icon ' 设置图标相同
+            Me.ShowIcon = t.ShowIcon
+            Me.Width = t.Width + 10
+            Me.Height = t.Height + 10
+            Me.Text = t.Text ' 标题
+            AddHandler t.LocationChanged, New EventHandler(AddressOf t_LocationChanged)
+            AddHandler t.SizeChanged, New EventHandler(AddressOf t_SizeChanged)
+            AddHandler t.VisibleChanged, New EventHandler(AddressOf t_VisiableChanged)
+            RenderLayeredBitmap()
+            SetClickThroughStyle()
+        End Sub
+
+        Protected Overrides ReadOnly Property CreateParams() As CreateParams
+            Get
+                Dim cp As CreateParams = MyBase.CreateParams
+                ' The window must be layered from creation, because the per-pixel bitmap update in
+                ' RenderLayeredBitmap only works on a layered window.
+                cp.ExStyle = cp.ExStyle Or &H80000 ' WS_EX_LAYERED
+                Return cp
+            End Get
+        End Property
+
+        Private Sub InitializeStyles()
+            Me.SetStyle(ControlStyles.UserPaint Or _
+                ControlStyles.ResizeRedraw Or _
+                ControlStyles.AllPaintingInWmPaint Or _
+                ControlStyles.DoubleBuffer Or _
+                ControlStyles.OptimizedDoubleBuffer, True)
+            Me.UpdateStyles()
+            Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        End Sub
+
+        Private Sub t_LocationChanged(ByVal sender As Object, ByVal e As EventArgs)
+            ' Uses the same 5 px offset as the constructor.
+            Me.Location = New Point(t.Left - 5, t.Top - 5)
+        End Sub
+
+        Private Sub t_SizeChanged(ByVal sender As Object, ByVal e As EventArgs)
+            Me.Width = t.Width + 10
+            Me.Height = t.Height + 10
+            ' The bitmap is sized from the target, so it has to be redrawn whenever the size
+            ' changes.
+            RenderLayeredBitmap()
+        End Sub
+
+        Private Sub t_VisiableChanged(ByVal sender As Object, ByVal e As EventArgs)
+            Me.Visible = t.Visible
+        End Sub
+
+        Private Sub SetClickThroughStyle()
+            Dim exStyle As Integer = NativeWindowMethods.cxt(Me.Handle, -20)
+            ' Index -20 is the extended style. &H80020 keeps WS_EX_LAYERED (&H80000) and adds
+            ' WS_EX_TRANSPARENT (&H20), which lets mouse input fall through to the windows below.
+            Dim result As Integer = NativeWindowMethods.cxu(Me.Handle, -20, &H80020)
+        End Sub
+
+        Public Sub RenderLayeredBitmap()
+            Dim bmp As Bitmap
+            '定义闭合图形
+            Dim rect As Rectangle
+            '创建GDI+绘图对象
+            Dim grphs As System.Drawing.Graphics
+            Dim oldBits As IntPtr
+            Dim hScreenDC As IntPtr
+            Dim hBitmap As IntPtr
+            Dim hMemDC As IntPtr
+            Dim saveInHmnBmp As Boolean
+            Dim topSize As NativeWindowMethods.NativeSize
+            Dim pBlend As NativeWindowMethods.BlendFunction
+            Dim srcLoc As NativeWindowMethods.NativePoint
+
+            bmp = New Bitmap(t.Width + 10, t.Height + 10)
+            '定义闭合图形
+            rect = New Rectangle(20, 20, 20, 20)
+            '创建GDI+绘图对象
+            grphs = Graphics.FromImage(bmp)
+            grphs.SmoothingMode = SmoothingMode.HighQuality
+            grphs.PixelOffsetMode = PixelOffsetMode.HighQuality
+            r.RenderHost.crb(grphs, Resources.ImageAssets.GetBitmap60(), Me.ClientRectangle, Rectangle.FromLTRB(rect.X, rect.Y, rect.Width, rect.Height), 1, 1)
+
+            ' The layered update needs a 32-bit bitmap with alpha, and any other format is
+            ' rejected before any device contexts are taken.
+            saveInHmnBmp = Not Image.IsCanonicalPixelFormat(bmp.PixelFormat) Or Not Image.IsAlphaPixelFormat(bmp.PixelFormat)
+            If saveInHmnBmp Then
+                Throw New ApplicationException("The bitmap must be a 32-bit image with an alpha channel.")
+            End If
+
+            oldBits = IntPtr.Zero
+            '获取屏幕的设备上下文
+            hScreenDC = NativeWindowMethods.cxw(IntPtr.Zero)
+            hBitmap = IntPtr.Zero
+            '建立一个与屏幕设备上下文兼容的内存设备上下文
+            hMemDC = NativeWindowMethods.cxv(hScreenDC)
+            Try
+                Dim topLoc As New NativeWindowMethods.NativePoint(Me.Left, Me.Top)
+                topSize = New NativeWindowMethods.NativeSize(Me.Width, Me.Height)
+                pBlend = New NativeWindowMethods.BlendFunction()
+                srcLoc = New NativeWindowMethods.NativePoint(0, 0)
+                hBitmap = bmp.GetHbitmap(Color.FromArgb(0))
+                '选择新的GDI+位图图象进入设备上下文
+                oldBits = NativeWindowMethods.cxx(hMemDC, hBitmap)
+                pBlend.cym = 0
+                pBlend.cyo = Byte.Parse("255")
+                pBlend.cyp = 1
+                pBlend.cyn = 0
+                NativeWindowMethods.cyb(Me.Handle, hScreenDC, topLoc, topSize, hMemDC, srcLoc, 0, pBlend, 2)
+            Finally
+                ' The previous object goes back into the memory DC before the bitmap is freed,
+                ' because a bitmap still selected into a DC cannot be deleted. This cleanup runs
+                ' even if the update throws.
+                If hBitmap <> IntPtr.Zero Then
+                    NativeWindowMethods.cxx(hMemDC, oldBits)
+                    NativeWindowMethods.cya(hBitmap)
+                End If
+                NativeWindowMethods.cxy(IntPtr.Zero, hScreenDC)
+                NativeWindowMethods.cxz(hMemDC)
+            End Try
+        End Sub
+
+        Private Sub FrmShadow_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        End Sub
+
+        Partial Friend Class StyleHelper
+
+            Public Sub New()
+                cui(Me)
+            End Sub
+
+            Public Shared Sub AddLayeredStyles(ByVal frm As Object)
+                Dim style As Integer = NativeWindowMethods.cxt(CType(New HandleRef(frm, DirectCast(frm, Control).Handle), IntPtr), -16)
+                NativeWindowMethods.cxu(CType(New HandleRef(frm, DirectCast(frm, Control).Handle), IntPtr), -16, style Or &H80000 Or &H20000)
+            End Sub
+
+        End Class
+
+    End Class
+
+End Namespace

@@ -1,0 +1,10 @@
+Namespace RichTextEditor
+    Partial Friend Class RichTextEditor2
+        Inherits UserControl
+
+        ''' <summary>
+        ''' Friend scope: only code in this assembly can use this callback type.
+        ''' </summary>
+        Friend Delegate Sub EditorState(sender As Object, e As dk.BackgroundJob)
+    End Class
+End Namespace

@@ -1,0 +1,285 @@
+Namespace RichTextEditor
+    Partial Friend Class RichTextEditor2
+        Inherits System.Windows.Forms.UserControl
+
+        Private _boundSource As Object
+        Private _pendingUpdate As Boolean
+        Private _applyOnLeave As Boolean
+        Private _applyOnChange As Boolean
+        Private _allowColorInFontDialog As Boolean
+        Private _isEnabledC As Boolean
+        Private _isEnabledD As Boolean
+        Private _bulletsEnabled As Boolean
+        Private _changedHandler As EventHandler
+        Private _currentBinding As EditorState
+
+        Private Sub RefreshLayout(ByVal sender As Object, ByVal e As EventArgs)
+            ' The toolbar keeps its own height and the editor fills the rest, e.g. a control 300
+            ' high with a 25-high toolbar puts the editor at y=25 with height 275. Without the
+            ' toolbar the editor fills the whole control.
+            Dim isEnabled As Boolean = _isEnabledC
+            If isEnabled Then
+                SetControlBounds(GetToolStrip(Me), 0, 0, GetControlWidth(Me), GetControlHeight(GetToolStrip(Me)))
+                SetControlBounds(GetEditor(Me), 0, GetControlHeight(GetToolStrip(Me)), GetControlWidth(Me), ReadControlHeight(Me) - GetControlHeight(GetToolStrip(Me)))
+            Else
+                SetControlBounds(GetEditor(Me), 0, 0, GetControlWidth(Me), ReadControlHeight(Me))
+            End If
+        End Sub
+
+        Private Sub InitializeValidation(ByVal sender As Object, ByVal e As EventArgs)
+            ' With this mode, a cancelled validation keeps focus inside the control, as
+            ' HandleFormClosing does when the font name cannot be applied.
+            SetUserControlAutoValidate(Me, AutoValidate.EnablePreventFocusChange)
+            RaiseValueChanged(sender, e)
+            FocusControl(GetEditor(Me))
+        End Sub
+
+        Private Sub HandleLayoutChanged(ByVal sender As Object, ByVal e As EventArgs)
+            RefreshLayout(sender, e)
+        End Sub
+
+#Region "处理快捷键"
+        Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+            Dim job As New dk.BackgroundJob(e)
+            ' The bound handler gets the first chance to supply text; the built-in shortcuts below
+            ' run only when it supplies none.
+            Dim handler As EditorState = _currentBinding
+            If handler IsNot Nothing Then
+                InvokeResultCallback(handler, Me, job)
+            End If
+            Dim insertText As String = CStr(RunBackgroundJob(job))
+
+            ' The tilde and quote cases are reached only while Ctrl or Alt is held, because this
+            ' condition wraps the whole Select.
+            If IsTextEmpty(insertText) AndAlso (IsControlKeyPressed(e) OrElse IsAltKeyPressed(e)) Then
+                Select Case GetKeyCode(e)
+                    Case Keys.C
+                        If IsControlKeyPressed(e) AndAlso IsAltKeyPressed(e) Then
+                            insertText = Localization.AppResources.rbj(37760)
+                        End If
+                    Case Keys.L
+                        If IsControlKeyPressed(e) AndAlso IsShiftKeyPressed(e) Then
+                            ' While bullets are disabled this combination is swallowed so the
+                            ' editor does not act on it.
+                            If Not _bulletsEnabled Then
+                                SetSuppressKeyPress(e, True)
+                                Exit Sub
+                            End If
+                        End If
+                    Case Keys.R
+                        If IsControlKeyPressed(e) AndAlso IsAltKeyPressed(e) Then
+                            insertText = Localization.AppResources.rbj(37766)
+                        End If
+                    Case Keys.T
+                        If IsControlKeyPressed(e) AndAlso IsAltKeyPressed(e) Then
+                            insertText = Localization.AppResources.rbj(37772)
+                        End If
+                    Case Keys.Subtract, Keys.OemMinus
+                        If IsControlKeyPressed(e) Then
+                            If IsAltKeyPressed(e) Then
+                                insertText = Localization.AppResources.rbj(37662)
+                            Else
+                                insertText = Localization.AppResources.rbj(37668)
+                            End If
+                        End If
+                    Case Keys.Oemtilde
+                        If IsShiftKeyPressed(e) Then
+                            insertText = Localization.AppResources.rbj(37676)
+                        Else
+                            insertText = Localization.AppResources.rbj(37700)
+                        End If
+                    Case Keys.OemQuotes
+                        If IsShiftKeyPressed(e) Then
+                            insertText = Localization.AppResources.rbj(37718)
+                        Else
+                            insertText = Localization.AppResources.rbj(37742)
+                        End If
+                End Select
+            End If
+
+            ' insertText goes inside the selection's RTF group, before its last closing brace, so
+            ' the editor reads it as RTF rather than as plain characters.
+            If Not IsTextEmpty(insertText) Then
+                SuspendControlLayout(GetEditor(Me))
+                ' Clearing the selection first means the spliced RTF replaces nothing, and the
+                ' insert lands at the caret.
+                SetEditorSelectedText(GetEditor(Me), "")
+                Dim rtf As String = CStr(GetEditorSelectedRtf(GetEditor(Me)))
+                Dim index As Integer = LastIndexOfChar(rtf, "}"c)
+                rtf = CStr(ConcatThreeStrings(SubstringWithLength(rtf, 0, index - 1), insertText, SubstringFrom(rtf, index)))
+                SetEditorSelectedRtf(GetEditor(Me), rtf)
+                ' Moves the caret to just after the inserted text, with nothing selected.
+                SelectTextRange(GetEditor(Me), GetSelectionStart(GetEditor(Me)) + GetSelectionLength(GetEditor(Me)), 0)
+                ResumeControlLayout(GetEditor(Me))
+                ' Suppressing the key press stops the shortcut from also typing its own character.
+                SetSuppressKeyPress(e, True)
+            End If
+        End Sub
+#End Region
+
+#Region "控件状态"
+        Private Sub ApplyTextFormatting(ByVal sender As Object, ByVal e As EventArgs)
+            ' SelectionFont is Nothing when the selection mixes fonts; the font boxes and style
+            ' buttons then keep their previous state, while alignment and bullets are still
+            ' refreshed.
+            Dim hasFont As Boolean = GetEditorSelectionFont(GetEditor(Me)) IsNot Nothing
+            If hasFont Then
+                Dim selectionFont As Font = CType(GetEditorSelectionFont(GetEditor(Me)), Font)
+                SetHostText(GetFontNameComboBox(Me), GetFontName(selectionFont))
+                ' The flag is up only while the size box is filled from the selection, so code
+                ' that checks it can tell this from user input.
+                _pendingUpdate = True
+                SetHostText(GetFontSizeComboBox(Me), FloatToString(GetFontSizeInPoints(selectionFont)))
+                _pendingUpdate = False
+                SetButtonChecked(GetBoldButton(Me), IsFontBold(selectionFont))
+                SetButtonChecked(GetItalicButton(Me), IsFontItalic(selectionFont))
+                SetButtonChecked(GetUnderlineButton(Me), IsFontUnderlined(selectionFont))
+                selectionFont = Nothing
+            End If
+            SetButtonChecked(GetLeftAlignButton(Me), GetEditorAlignment(GetEditor(Me)) = HorizontalAlignment.Left)
+            SetButtonChecked(GetCenterAlignButton(Me), GetEditorAlignment(GetEditor(Me)) = HorizontalAlignment.Center)
+            SetButtonChecked(GetRightAlignButton(Me), GetEditorAlignment(GetEditor(Me)) = HorizontalAlignment.Right)
+            SetButtonChecked(GetBulletsButton(Me), IsEditorBulleted(GetEditor(Me)))
+        End Sub
+
+        '编辑菜单状态
+        Private Sub RaiseValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+            Dim hasText As Boolean = GetEditorTextLength(GetEditor(Me)) > 0
+            ' The search menu also depends on _isEnabledD, unlike the find items.
+            SetMenuEnabled(GetSearchMenu(Me), hasText AndAlso _isEnabledD)
+            SetItemEnabled(GetFindButton(Me), hasText)
+            SetMenuEnabled(GetFindMenu(Me), hasText)
+            ' Find-next needs both editor text and a non-empty _boundSource.
+            Dim canFindNext As Boolean = hasText AndAlso GetStringLength(_boundSource) > 0
+            SetItemEnabled(GetFindNextButton(Me), canFindNext)
+            SetMenuEnabled(GetFindNextMenu(Me), canFindNext)
+            ApplyTextFormatting(sender, e)
+            ' Copying the delegate to a local before the Nothing check avoids calling a handler
+            ' that was removed in between.
+            Dim handler As EventHandler = _changedHandler
+            If handler IsNot Nothing Then
+                InvokeEventHandler(handler, sender, e)
+            End If
+        End Sub
+#End Region
+
+        Private Sub OnFirstCommand(ByVal sender As Object, ByVal e As EventArgs)
+            CopyEditorText(GetEditor(Me))
+        End Sub
+
+        Private Sub OnSecondCommand(ByVal sender As Object, ByVal e As EventArgs)
+            SelectAllText(GetEditor(Me))
+        End Sub
+
+        Private Sub OnThirdCommand(ByVal sender As Object, ByVal e As EventArgs)
+            CutEditorText(GetEditor(Me))
+        End Sub
+
+        Private Sub OnFourthCommand(ByVal sender As Object, ByVal e As EventArgs)
+            PasteEditorText(GetEditor(Me))
+        End Sub
+
+        Private Sub OnFifthCommand(ByVal sender As Object, ByVal e As EventArgs)
+            UndoEditorEdit(GetEditor(Me))
+        End Sub
+
+        Private Sub OnSixthCommand(ByVal sender As Object, ByVal e As EventArgs)
+            RedoEditorEdit(GetEditor(Me))
+        End Sub
+
+        Private Sub HandleDialogClose(ByVal sender As Object, ByVal e As EventArgs)
+            SetFontDialogFont(GetPrimaryStub(Me), GetSelectionFont())
+            SetFontDialogShowColor(GetPrimaryStub(Me), _allowColorInFontDialog)
+            If _allowColorInFontDialog Then
+                SetFontDialogColor(GetPrimaryStub(Me), ResolveForeColor())
+            End If
+            ' Only Cancel counts as a refusal; any other dialog result is applied.
+            Dim accepted As Boolean = Not (ShowCommonDialog(GetPrimaryStub(Me)) = DialogResult.Cancel)
+            If Not accepted Then Exit Sub
+            ' A font or colour the editor rejects only beeps, and the state refresh below still
+            ' runs.
+            Try
+                SetEditorSelectionFont(GetEditor(Me), GetFontDialogFont(GetPrimaryStub(Me)))
+                If _allowColorInFontDialog Then
+                    SetEditorSelectionColor(GetEditor(Me), GetFontDialogColor(GetPrimaryStub(Me)))
+                End If
+            Catch ex As Exception
+                BeepSound()
+            End Try
+            RaiseValueChanged(sender, e)
+            UpdateSelectionState()
+        End Sub
+
+        Private Sub OnDialogClosed(ByVal sender As Object, ByVal e As EventArgs)
+            HandleDialogClose(sender, e)
+        End Sub
+
+        Private Sub HandleOkClick(ByVal sender As Object, ByVal e As EventArgs)
+            SetColorDialogColor(GetPanelData(Me), ResolveForeColor())
+            Dim accepted As Boolean = Not (ShowCommonDialog(GetPanelData(Me)) = DialogResult.Cancel)
+            If Not accepted Then Exit Sub
+            SetEditorSelectionColor(GetEditor(Me), GetColorDialogColor(GetPanelData(Me)))
+            RaiseValueChanged(sender, e)
+            UpdateSelectionState()
+        End Sub
+
+        Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As EventArgs)
+            ' This sets the editor's background colour, and the dialog starts from the current
+            ' background.
+            SetColorDialogColor(GetPanelData(Me), ResolveBackColor())
+            Dim accepted As Boolean = Not (ShowCommonDialog(GetPanelData(Me)) = DialogResult.Cancel)
+            If Not accepted Then Exit Sub
+            SetEditorBackColor(GetEditor(Me), GetColorDialogColor(GetPanelData(Me)))
+            RaiseValueChanged(sender, e)
+            UpdateSelectionState()
+        End Sub
+
+        Private Sub PopulateFontFamilies(ByVal sender As Object, ByVal e As EventArgs)
+            Dim items As ComboBox.ObjectCollection = CType(GetComboItems(GetFontNameComboBox(Me)), ComboBox.ObjectCollection)
+            ' Clearing first keeps repeated calls from adding each family twice.
+            ClearComboItems(items)
+            For Each family As FontFamily In CType(GetInstalledFontFamilies(), FontFamily())
+                AddComboItem(items, GetFontFamilyName(family))
+            Next
+            items = Nothing
+        End Sub
+
+        Private Sub RefreshFontControls(ByVal sender As Object, ByVal e As EventArgs)
+            ' On success focus moves on to the size box; otherwise it stays on the name box so the
+            ' name can be corrected.
+            If TrySetFontFamily(_applyOnLeave) Then
+                FocusToolStripHost(GetFontSizeComboBox(Me))
+            Else
+                FocusToolStripHost(GetFontNameComboBox(Me))
+            End If
+        End Sub
+
+        Private Sub ApplyFontStyle(ByVal sender As Object, ByVal e As EventArgs)
+            TrySetFontFamily(_applyOnChange)
+            ' Puts the caret at the end of the font name text.
+            SetComboSelectionStart(GetFontNameComboBox(Me), GetStringLength(GetToolStripHostText(GetFontNameComboBox(Me))))
+        End Sub
+
+        Private Sub UpdateFontSizeCombo(ByVal sender As Object, ByVal e As EventArgs)
+            Dim combo As ToolStripComboBox = CType(GetFontNameComboBox(Me), ToolStripComboBox)
+            ' The typed text and selection are saved here and restored after the apply step, so
+            ' typing is not disturbed by whatever that step does to the box.
+            Dim typedText As String = CStr(GetToolStripHostText(combo))
+            Dim selectionStart As Integer = GetComboSelectionStart(combo)
+            Dim selectionLength As Integer = GetComboSelectionLength(combo)
+            TrySetFontFamily(_applyOnChange)
+            SetHostText(combo, typedText)
+            SelectComboRange(combo, selectionStart, selectionLength)
+            combo = Nothing
+        End Sub
+
+        Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+            If TrySetFontFamily(_applyOnLeave) Then
+                UpdateSelectionState()
+            Else
+                ' Cancelling keeps focus here until the font name can be applied.
+                SetCancelFlag(e, True)
+            End If
+        End Sub
+    End Class
+End Namespace
