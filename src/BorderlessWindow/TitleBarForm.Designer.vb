@@ -36,7 +36,7 @@ Partial Class TitleBarForm
         Me.Panel1.Controls.Add(Me.PngButton1)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
-        Me.Panel1.Name = en.AppResources.rbj(2300)
+        Me.Panel1.Name = Localization.AppResources.rbj(2300)
         Me.Panel1.Size = New System.Drawing.Size(338, 30)
         Me.Panel1.TabIndex = 86
         '
@@ -52,10 +52,10 @@ Partial Class TitleBarForm
         Me.PngButton1.mit(System.Drawing.Color.White)
         Me.PngButton1.mil(Global.Resources.ImageAssets.GetBitmap50())
         Me.PngButton1.Location = New System.Drawing.Point(295, 0)
-        Me.PngButton1.Name = en.AppResources.rbj(6910)
+        Me.PngButton1.Name = Localization.AppResources.rbj(6910)
         Me.PngButton1.Size = New System.Drawing.Size(43, 24)
         Me.PngButton1.TabIndex = 8
-        Me.HelpToolTip.SetToolTip(Me.PngButton1, en.AppResources.rbj(6934))
+        Me.HelpToolTip.SetToolTip(Me.PngButton1, Localization.AppResources.rbj(6934))
         '
         'TitleBarForm
         '
@@ -65,7 +65,7 @@ Partial Class TitleBarForm
         Me.Controls.Add(Me.Panel1)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = en.AppResources.rbj(6942)
+        Me.Name = Localization.AppResources.rbj(6942)
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = ""

@@ -1,4 +1,4 @@
-Imports en
+Imports Localization
 
 Namespace MainForms
     <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

@@ -1,6 +1,6 @@
 Imports MySql.Data.MySqlClient
 Imports ad
-Imports en
+Imports Localization
 
 Namespace MainForms
     Friend Class ActivationForm

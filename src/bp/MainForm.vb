@@ -18,13 +18,13 @@ Partial Class MainForm
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         startDatePicker1.Format = DateTimePickerFormat.Custom
-        CallByName(Me.startDatePicker1, en.AppResources.GetString(29232), CallType.Let, en.AppResources.GetString(23026))
+        CallByName(Me.startDatePicker1, Localization.AppResources.GetString(29232), CallType.Let, Localization.AppResources.GetString(23026))
         Me.startDatePicker1.CustomFormat = 155
         ' Inserting at 1 and then 3 puts the start picker right after ToolStripLabel1 and the end
         ' picker right after ToolStripLabel2, ahead of the query button.
         ToolStrip1.Items.Insert(1, New ToolStripControlHost(CType(Me.startDatePicker1, Control)))
         endDatePicker2.Format = DateTimePickerFormat.Custom
-        CallByName(Me.endDatePicker2, en.AppResources.GetString(29232), CallType.Let, en.AppResources.GetString(23026))
+        CallByName(Me.endDatePicker2, Localization.AppResources.GetString(29232), CallType.Let, Localization.AppResources.GetString(23026))
         endDatePicker2.CustomFormat = 155
         ToolStrip1.Items.Insert(3, New ToolStripControlHost(CType(Me.endDatePicker2, Control)))
         AddHandler Me.BackgroundWorker1.DoWork, AddressOf BackgroundWorker1_DoWork
@@ -38,17 +38,17 @@ Partial Class MainForm
 
         ' Both pickers take their date from the start picker's value, so the range begins and ends
         ' on one day before the suffixes are added.
-        Dim today As DateTime = CDate(Format(CallByName(Me.startDatePicker1, en.AppResources.GetString(29032), CallType.Get), en.AppResources.GetString(3216)))
-        CallByName(Me.startDatePicker1, en.AppResources.GetString(29032), CallType.Let, CStr(today) & en.AppResources.GetString(3240))
-        CallByName(Me.endDatePicker2, en.AppResources.GetString(29032), CallType.Let, CStr(today) & en.AppResources.GetString(3262))
+        Dim today As DateTime = CDate(Format(CallByName(Me.startDatePicker1, Localization.AppResources.GetString(29032), CallType.Get), Localization.AppResources.GetString(3216)))
+        CallByName(Me.startDatePicker1, Localization.AppResources.GetString(29032), CallType.Let, CStr(today) & Localization.AppResources.GetString(3240))
+        CallByName(Me.endDatePicker2, Localization.AppResources.GetString(29032), CallType.Let, CStr(today) & Localization.AppResources.GetString(3262))
         ' The pickers are held as Object so CallByName can set properties late-bound. The typed
         ' references kept here are what the query handlers read.
         Me.startPicker = CType(Me.startDatePicker1, DateTimePicker)
         Me.endPicker = CType(Me.endDatePicker2, DateTimePicker)
         ' Grid settings are applied on load, before any button can call LoadData.
-        Me.BsDataGridView1.SelectClause = en.AppResources.GetString(29046)
-        Me.BsDataGridView1.DisplayColumns = en.AppResources.GetString(29152)
-        Me.BsDataGridView1.PrimaryKey = en.AppResources.GetString(10228)
+        Me.BsDataGridView1.SelectClause = Localization.AppResources.GetString(29046)
+        Me.BsDataGridView1.DisplayColumns = Localization.AppResources.GetString(29152)
+        Me.BsDataGridView1.PrimaryKey = Localization.AppResources.GetString(10228)
 
     End Sub
     Private Sub RemoveOutList_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
@@ -98,7 +98,7 @@ Partial Class MainForm
         Me.BsDataGridView1.SetConnection(conn.GetMySqlConnection())
         Me.startPicker = CType(Me.startDatePicker1, DateTimePicker)
         Me.endPicker = CType(Me.endDatePicker2, DateTimePicker)
-        Me.BsDataGridView1.QueryCondition = en.AppResources.GetString(29260) & Format(Me.startPicker.Value, en.AppResources.GetString(3630)) & en.AppResources.GetString(10692) & Format(Me.endPicker.Value, en.AppResources.GetString(3630)) & en.AppResources.GetString(12922)
+        Me.BsDataGridView1.QueryCondition = Localization.AppResources.GetString(29260) & Format(Me.startPicker.Value, Localization.AppResources.GetString(3630)) & Localization.AppResources.GetString(10692) & Format(Me.endPicker.Value, Localization.AppResources.GetString(3630)) & Localization.AppResources.GetString(12922)
         Me.BsDataGridView1.LoadData()
 
     End Sub
@@ -106,7 +106,7 @@ Partial Class MainForm
     Private Sub ToolStripButton2_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton2.Click
         Dim exported As Boolean = GridExport.DataGridExporter.ExportWithDialog(Me.BsDataGridView1.DataGridView1, "GK_InvalidForm")
         If exported Then
-            Dim dlg As New Dialogs.AboutDialog(en.AppResources.GetString(29304), en.AppResources.GetString(3734))
+            Dim dlg As New Dialogs.AboutDialog(Localization.AppResources.GetString(29304), Localization.AppResources.GetString(3734))
             dlg.ShowDialog()
         End If
 
@@ -124,7 +124,7 @@ Partial Class MainForm
             Me.startPicker = CType(Me.startDatePicker1, DateTimePicker)
             Me.endPicker = CType(Me.endDatePicker2, DateTimePicker)
             ' The term is trimmed and escaped before it is joined into the condition text.
-            Me.BsDataGridView1.QueryCondition = en.AppResources.GetString(29348) & MySql.Data.MySqlClient.MySqlHelper.EscapeString(Me.ToolStripTextBox1.Text.Trim()) & en.AppResources.GetString(12922)
+            Me.BsDataGridView1.QueryCondition = Localization.AppResources.GetString(29348) & MySql.Data.MySqlClient.MySqlHelper.EscapeString(Me.ToolStripTextBox1.Text.Trim()) & Localization.AppResources.GetString(12922)
             Me.BsDataGridView1.LoadData()
 
         End If
@@ -147,7 +147,7 @@ Partial Class MainForm
                 Me.endPicker = CType(Me.endDatePicker2, DateTimePicker)
                 ' The bill number comes from the list's first column and is limited to the current
                 ' picker range.
-                Me.BsDataGridView1.QueryCondition = en.AppResources.GetString(29318) & MySql.Data.MySqlClient.MySqlHelper.EscapeString(str) & en.AppResources.GetString(21228) & Format(Me.startPicker.Value, en.AppResources.GetString(3630)) & en.AppResources.GetString(10692) & Format(Me.endPicker.Value, en.AppResources.GetString(3630)) & en.AppResources.GetString(12922)
+                Me.BsDataGridView1.QueryCondition = Localization.AppResources.GetString(29318) & MySql.Data.MySqlClient.MySqlHelper.EscapeString(str) & Localization.AppResources.GetString(21228) & Format(Me.startPicker.Value, Localization.AppResources.GetString(3630)) & Localization.AppResources.GetString(10692) & Format(Me.endPicker.Value, Localization.AppResources.GetString(3630)) & Localization.AppResources.GetString(12922)
                 Me.BsDataGridView1.LoadData()
             End If
 
@@ -181,7 +181,7 @@ Partial Class MainForm
             currentRowIndex = Me.BsDataGridView1.DataGridView1.CurrentCell.RowIndex
             Dim billNo As String = CStr(Me.BsDataGridView1.DataGridView1.Rows(CInt(currentRowIndex)).Cells(1).Value)
             If billNo <> "" Then
-                Dim confirm As New App.Prompts.ConfirmDialog(en.AppResources.GetString(23652) & Trim(billNo), en.AppResources.GetString(9018))
+                Dim confirm As New App.Prompts.ConfirmDialog(Localization.AppResources.GetString(23652) & Trim(billNo), Localization.AppResources.GetString(9018))
                 If confirm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                     Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
                     conn.MySqlProvider.ApplySettings(ad.AppConstants.ConnectionSettings)
@@ -191,10 +191,10 @@ Partial Class MainForm
                         ' The row is removed only after the database delete reports success, so a
                         ' failure leaves the grid as it was.
                         Me.BsDataGridView1.DataGridView1.Rows.RemoveAt(CInt(currentRowIndex))
-                        Dim okDialog As New Dialogs.AboutDialog(en.AppResources.GetString(23670), en.AppResources.GetString(3734))
+                        Dim okDialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(23670), Localization.AppResources.GetString(3734))
                         okDialog.ShowDialog()
                     Else
-                        Dim failDialog As New Dialogs.AboutDialog(en.AppResources.GetString(23684), en.AppResources.GetString(3734))
+                        Dim failDialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(23684), Localization.AppResources.GetString(3734))
                         failDialog.ShowDialog()
                     End If
                     conn.IsOpen()

@@ -12,19 +12,19 @@ Partial Friend Class SettingsForm
 
 #Region "事件"
     Private Sub SettingsForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        checkBox1Setting = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8828), "")
-        textBox1Setting = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8854), "")
-        checkBox2Setting = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8874), "")
-        textBox2Setting = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8902), "")
+        checkBox1Setting = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8828), "")
+        textBox1Setting = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8854), "")
+        checkBox2Setting = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8874), "")
+        textBox2Setting = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8902), "")
         ' Setting Checked raises CheckedChanged, which writes the key straight back to the INI
         ' file. A missing or unrecognised value leaves the box unchecked and the key untouched
         ' until the user toggles it.
-        If checkBox1Setting = en.AppResources.GetString(3548) Then
+        If checkBox1Setting = Localization.AppResources.GetString(3548) Then
             CheckBox1.Checked = True
         Else
             CheckBox1.Checked = False
         End If
-        If checkBox2Setting = en.AppResources.GetString(3548) Then
+        If checkBox2Setting = Localization.AppResources.GetString(3548) Then
             CheckBox2.Checked = True
         Else
             CheckBox2.Checked = False
@@ -34,12 +34,12 @@ Partial Friend Class SettingsForm
         ' This runs before ShowValues and the OptionSetting checks, which read ad.AppConstants.
         ad.AppConstants.ResetDataSource()
         ShowValues()
-        If ad.AppConstants.OptionSetting1 = en.AppResources.GetString(3548) Then
+        If ad.AppConstants.OptionSetting1 = Localization.AppResources.GetString(3548) Then
             CheckBox3.Checked = True
         Else
             CheckBox3.Checked = False
         End If
-        If ad.AppConstants.OptionSetting2 = en.AppResources.GetString(3548) Then
+        If ad.AppConstants.OptionSetting2 = Localization.AppResources.GetString(3548) Then
             CheckBox4.Checked = True
         Else
             CheckBox4.Checked = False
@@ -48,22 +48,22 @@ Partial Friend Class SettingsForm
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         Dim SearchPath As New OpenFileDialog
-        SearchPath.Filter = en.AppResources.GetString(47234)
+        SearchPath.Filter = Localization.AppResources.GetString(47234)
         SearchPath.ShowDialog()
         ' A cancelled dialog leaves FileName empty, so the stored path is kept. A chosen path is
         ' written at once, before any save.
         If SearchPath.FileName <> "" Then
-            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8854), SearchPath.FileName)
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8854), SearchPath.FileName)
             TextBox1.Text = SearchPath.FileName
         End If
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim SearchPath As New OpenFileDialog
-        SearchPath.Filter = en.AppResources.GetString(47234)
+        SearchPath.Filter = Localization.AppResources.GetString(47234)
         SearchPath.ShowDialog()
         If SearchPath.FileName <> "" Then
-            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8902), SearchPath.FileName)
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8902), SearchPath.FileName)
             TextBox2.Text = SearchPath.FileName
         End If
     End Sub
@@ -74,17 +74,17 @@ Partial Friend Class SettingsForm
     ''' </summary>
     Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         If CheckBox1.Checked Then
-            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8828), en.AppResources.GetString(3548))
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8828), Localization.AppResources.GetString(3548))
         Else
-            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8828), en.AppResources.GetString(3946))
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8828), Localization.AppResources.GetString(3946))
         End If
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         If CheckBox2.Checked Then
-            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8874), en.AppResources.GetString(3548))
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8874), Localization.AppResources.GetString(3548))
         Else
-            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(8874), en.AppResources.GetString(3946))
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(8874), Localization.AppResources.GetString(3946))
         End If
     End Sub
 
@@ -127,13 +127,13 @@ Partial Friend Class SettingsForm
     Private Sub SaveValues()
         ' Val keeps only the leading number, so "12abc" is stored as "12" and a blank or
         ' non-numeric box as "0".
-        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(6446), CStr(Val(TextBox3.Text)))
-        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(6478), CStr(Val(TextBox5.Text)))
-        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(6512), TextBox6.Text)
+        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(6446), CStr(Val(TextBox3.Text)))
+        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(6478), CStr(Val(TextBox5.Text)))
+        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(6512), TextBox6.Text)
         ' CheckBox3 and CheckBox4 are written only here, unlike CheckBox1 and CheckBox2. CStr
         ' converts the Object that IIf returns.
-        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(6542), CStr(IIf(CheckBox3.Checked, en.AppResources.GetString(3548), en.AppResources.GetString(3946))))
-        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(6430), en.AppResources.GetString(6578), CStr(IIf(CheckBox4.Checked, en.AppResources.GetString(3548), en.AppResources.GetString(3946))))
+        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(6542), CStr(IIf(CheckBox3.Checked, Localization.AppResources.GetString(3548), Localization.AppResources.GetString(3946))))
+        Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(6578), CStr(IIf(CheckBox4.Checked, Localization.AppResources.GetString(3548), Localization.AppResources.GetString(3946))))
         ' This follows the writes, so later reads of ad.AppConstants come after the new values are
         ' in the file.
         ad.AppConstants.ResetDataSource()
@@ -143,7 +143,7 @@ Partial Friend Class SettingsForm
         ' Values are saved before the dialog opens, so they are stored whether or not it is
         ' dismissed.
         SaveValues()
-        Dim dialog As New Dialogs.AboutDialog(en.AppResources.GetString(46406), en.AppResources.GetString(3734))
+        Dim dialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(46406), Localization.AppResources.GetString(3734))
         dialog.ShowDialog()
     End Sub
 

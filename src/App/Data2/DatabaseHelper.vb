@@ -15,14 +15,14 @@ Namespace App.Data2
             Dim parameter As SqlParameter
             Dim secondCommand As SqlCommand, textCommand As SqlCommand
 
-            databaseName = CStr(ReadSetting(ConcatenateText(GetStartupPath(), en.AppResources.rbj(31540)), en.AppResources.rbj(32096), en.AppResources.rbj(32152), ""))
+            databaseName = CStr(ReadSetting(ConcatenateText(GetStartupPath(), Localization.AppResources.rbj(31540)), Localization.AppResources.rbj(32096), Localization.AppResources.rbj(32152), ""))
             connection = New SqlConnection(CStr(GetConnectionString()))
             OpenConnection(connection)
 
-            procedureName = en.AppResources.rbj(40724)
+            procedureName = Localization.AppResources.rbj(40724)
             firstCommand = New SqlCommand(procedureName, connection)
             SetCommandType(firstCommand, CommandType.StoredProcedure)
-            parameter = CType(AddParameter(GetParameters(firstCommand), en.AppResources.rbj(40754), SqlDbType.VarChar, 20), SqlParameter)
+            parameter = CType(AddParameter(GetParameters(firstCommand), Localization.AppResources.rbj(40754), SqlDbType.VarChar, 20), SqlParameter)
             SetDirection(parameter, ParameterDirection.Input)
             SetValue(parameter, databaseName)
             Try
@@ -30,16 +30,16 @@ Namespace App.Data2
             Catch ex As Exception
             End Try
 
-            procedureName = en.AppResources.rbj(40782)
+            procedureName = Localization.AppResources.rbj(40782)
             secondCommand = New SqlCommand(procedureName, connection)
             SetCommandType(secondCommand, CommandType.StoredProcedure)
-            parameter = CType(AddParameter(GetParameters(secondCommand), en.AppResources.rbj(40816), SqlDbType.VarChar, 20), SqlParameter)
+            parameter = CType(AddParameter(GetParameters(secondCommand), Localization.AppResources.rbj(40816), SqlDbType.VarChar, 20), SqlParameter)
             SetDirection(parameter, ParameterDirection.Input)
-            SetValue(parameter, en.AppResources.rbj(40836))
-            parameter = CType(AddParameter(GetParameters(secondCommand), en.AppResources.rbj(40754), SqlDbType.VarChar, 20), SqlParameter)
+            SetValue(parameter, Localization.AppResources.rbj(40836))
+            parameter = CType(AddParameter(GetParameters(secondCommand), Localization.AppResources.rbj(40754), SqlDbType.VarChar, 20), SqlParameter)
             SetDirection(parameter, ParameterDirection.Input)
             SetValue(parameter, databaseName)
-            parameter = CType(AddParameter(GetParameters(secondCommand), en.AppResources.rbj(40848), SqlDbType.NVarChar, 260), SqlParameter)
+            parameter = CType(AddParameter(GetParameters(secondCommand), Localization.AppResources.rbj(40848), SqlDbType.NVarChar, 260), SqlParameter)
             SetDirection(parameter, ParameterDirection.Input)
             SetValue(parameter, value)
             Try
@@ -47,7 +47,7 @@ Namespace App.Data2
             Catch ex As Exception
             End Try
 
-            commandText = CStr(ConcatenateThree(ToText(ConcatenateThree(ToText(en.AppResources.rbj(40878)), databaseName, en.AppResources.rbj(40914))), databaseName, en.AppResources.rbj(40926)))
+            commandText = CStr(ConcatenateThree(ToText(ConcatenateThree(ToText(Localization.AppResources.rbj(40878)), databaseName, Localization.AppResources.rbj(40914))), databaseName, Localization.AppResources.rbj(40926)))
             textCommand = New SqlCommand(commandText, connection)
             SetCommandType(textCommand, CommandType.Text)
             Try
@@ -69,9 +69,9 @@ Namespace App.Data2
             Dim commandText As String
             Dim command As SqlCommand
 
-            databaseName = CStr(ReadSetting(ConcatenateText(GetStartupPath(), en.AppResources.rbj(31540)), en.AppResources.rbj(32096), en.AppResources.rbj(32152), ""))
+            databaseName = CStr(ReadSetting(ConcatenateText(GetStartupPath(), Localization.AppResources.rbj(31540)), Localization.AppResources.rbj(32096), Localization.AppResources.rbj(32152), ""))
             connection = New SqlConnection(CStr(GetConnectionString()))
-            commandText = CStr(FormatText(en.AppResources.rbj(40950), databaseName, databaseName, value))
+            commandText = CStr(FormatText(Localization.AppResources.rbj(40950), databaseName, databaseName, value))
             command = New SqlCommand(commandText, connection)
             SetCommandType(command, CommandType.Text)
             OpenConnection(connection)
@@ -88,7 +88,7 @@ Namespace App.Data2
         End Function
 
         Private Shared Function BuildConnectionString() As String
-            Return CStr(ConcatenateAll(New String() {en.AppResources.rbj(41506), CStr(ReadSetting(ConcatenateText(GetStartupPath(), en.AppResources.rbj(31540)), en.AppResources.rbj(32096), en.AppResources.rbj(32112), "")), en.AppResources.rbj(41524), CStr(ReadSetting(ConcatenateText(GetStartupPath(), en.AppResources.rbj(31540)), en.AppResources.rbj(32096), en.AppResources.rbj(32132), "")), en.AppResources.rbj(41538), CStr(GetResource(ReadSetting(ConcatenateText(GetStartupPath(), en.AppResources.rbj(31540)), en.AppResources.rbj(32096), en.AppResources.rbj(32172), ""), en.AppResources.rbj(32184))), en.AppResources.rbj(41552), CStr(ReadSetting(ConcatenateText(GetStartupPath(), en.AppResources.rbj(31540)), en.AppResources.rbj(32096), en.AppResources.rbj(32152), ""))}))
+            Return CStr(ConcatenateAll(New String() {Localization.AppResources.rbj(41506), CStr(ReadSetting(ConcatenateText(GetStartupPath(), Localization.AppResources.rbj(31540)), Localization.AppResources.rbj(32096), Localization.AppResources.rbj(32112), "")), Localization.AppResources.rbj(41524), CStr(ReadSetting(ConcatenateText(GetStartupPath(), Localization.AppResources.rbj(31540)), Localization.AppResources.rbj(32096), Localization.AppResources.rbj(32132), "")), Localization.AppResources.rbj(41538), CStr(GetResource(ReadSetting(ConcatenateText(GetStartupPath(), Localization.AppResources.rbj(31540)), Localization.AppResources.rbj(32096), Localization.AppResources.rbj(32172), ""), Localization.AppResources.rbj(32184))), Localization.AppResources.rbj(41552), CStr(ReadSetting(ConcatenateText(GetStartupPath(), Localization.AppResources.rbj(31540)), Localization.AppResources.rbj(32096), Localization.AppResources.rbj(32152), ""))}))
         End Function
 
         Friend Shared Sub InitializeEnvironment()

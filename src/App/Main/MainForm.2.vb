@@ -32,7 +32,7 @@ Partial Class MainForm
 
     Private Sub OnWorkerCompleted2(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         If Not _isConnected Then
-            GetStatusLabel2(Me).Text = en.AppResources.GetString(3672)
+            GetStatusLabel2(Me).Text = Localization.AppResources.GetString(3672)
             GetDesignerLabel(Me).WorkerReportsProgress = True
             GetDesignerLabel(Me).WorkerSupportsCancellation = True
             ' RunWorkerAsync throws while the worker is running, hence the IsBusy check.
@@ -46,7 +46,7 @@ Partial Class MainForm
         ' process.
         If GetMachineCode(_settingsStore) <> ad.AppConstants.RegisteredCode Then
             GetDesignerStatus(Me).Enabled = False
-            Dim licenceDialog As New Global.Dialogs.AboutDialog(en.AppResources.GetString(3706), en.AppResources.GetString(3734))
+            Dim licenceDialog As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(3706), Localization.AppResources.GetString(3734))
             licenceDialog.ShowDialog()
             End
         End If
@@ -57,11 +57,11 @@ Partial Class MainForm
             Dim expiryDate As Date
             ' The date goes through a format string and back, so only the parts that format keeps
             ' are compared. CDate parses with the current culture.
-            expiryDate = CDate(Format(CDate(GetExpiryDate(_dataStore)), en.AppResources.GetString(3630)))
+            expiryDate = CDate(Format(CDate(GetExpiryDate(_dataStore)), Localization.AppResources.GetString(3630)))
             If ad.AppConstants.LatestDate > expiryDate Then
                 _isBusy = True
                 If _isEnabled Then
-                    Dim expiredDialog As New Global.Dialogs.AboutDialog(en.AppResources.GetString(3742), en.AppResources.GetString(3734))
+                    Dim expiredDialog As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(3742), Localization.AppResources.GetString(3734))
                     expiredDialog.ShowDialog()
                     End
                 End If
@@ -74,12 +74,12 @@ Partial Class MainForm
 
     Private Sub LoadConnectionSettings()
         ' All six values come from the same file and section, with "" when a key is missing.
-        _connectionString = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3822), "")
-        _portName = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3836), "")
-        _baudRate = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3856), "")
-        _connectionPort = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3872), "")
-        _connectionName = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3892), "")
-        _connectionUser = BuildQuery(Application.StartupPath & en.AppResources.GetString(3770), en.AppResources.GetString(3796), en.AppResources.GetString(3916), "")
+        _connectionString = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3822), "")
+        _portName = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3836), "")
+        _baudRate = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3856), "")
+        _connectionPort = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3872), "")
+        _connectionName = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3892), "")
+        _connectionUser = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3916), "")
     End Sub
 
     Private Sub ApplyPortSettings()
@@ -109,7 +109,7 @@ Partial Class MainForm
         LoadConnectionSettings()
         ' The port is opened only when this setting matches. Otherwise the port and panel are left
         ' as they are.
-        If _connectionString = en.AppResources.GetString(3548) Then
+        If _connectionString = Localization.AppResources.GetString(3548) Then
             Try
                 ApplyPortSettings()
                 GetDesignerTimer(Me).Open()
@@ -161,7 +161,7 @@ Partial Class MainForm
             parts = message.Split("="c)
             count = parts.Length
             For index = 0 To count - 1
-                If InStr(parts(index), en.AppResources.GetString(3940), CompareMethod.Binary) > 0 Then
+                If InStr(parts(index), Localization.AppResources.GetString(3940), CompareMethod.Binary) > 0 Then
                     If Len(parts(index)) = 7 Then
                         ' Val reads only the leading number: a part starting "12.50" gives 12.5,
                         ' returned as "12.5". A part starting with a letter gives 0.
@@ -173,9 +173,9 @@ Partial Class MainForm
                 End If
             Next
             ' Returned when no part has the marker at exactly 7 characters, and on any exception.
-            Return en.AppResources.GetString(3946)
+            Return Localization.AppResources.GetString(3946)
         Catch ex As Exception
-            Return en.AppResources.GetString(3946)
+            Return Localization.AppResources.GetString(3946)
         End Try
     End Function
 
@@ -237,7 +237,7 @@ Partial Class MainForm
     End Sub
 
     Private Sub OnShowSettingsDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ReleaseObject(en.AppResources.GetString(3548))
+        ReleaseObject(Localization.AppResources.GetString(3548))
         Dim login As New LoginApp.LoginForm()
         login.ShowDialog()
     End Sub

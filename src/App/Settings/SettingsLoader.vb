@@ -14,11 +14,11 @@ Namespace App.Settings
             Password = ""
             DatabaseName = ""
             ProviderName = ""
-            ServerAddress = GetResourceValue(en.AppResources.rbj(39620), en.AppResources.rbj(14878))
-            UserName = GetResourceValue(en.AppResources.rbj(40040), en.AppResources.rbj(14878))
-            Password = GetResourceValue(en.AppResources.rbj(40172), en.AppResources.rbj(14878))
-            DatabaseName = GetResourceValue(en.AppResources.rbj(40336), en.AppResources.rbj(14878))
-            ProviderName = GetResourceValue(en.AppResources.rbj(40500), en.AppResources.rbj(14878))
+            ServerAddress = GetResourceValue(Localization.AppResources.rbj(39620), Localization.AppResources.rbj(14878))
+            UserName = GetResourceValue(Localization.AppResources.rbj(40040), Localization.AppResources.rbj(14878))
+            Password = GetResourceValue(Localization.AppResources.rbj(40172), Localization.AppResources.rbj(14878))
+            DatabaseName = GetResourceValue(Localization.AppResources.rbj(40336), Localization.AppResources.rbj(14878))
+            ProviderName = GetResourceValue(Localization.AppResources.rbj(40500), Localization.AppResources.rbj(14878))
         End Sub
 
         Public Sub ExpandPlaceholders(ByVal text As String, ByVal prefix As String)
@@ -27,11 +27,11 @@ Namespace App.Settings
             For index As Integer = length To 1 Step -1
                 result = CStr(Concatenate(result, Substring(text, index, 1)))
             Next
-            Password = Concatenate(en.AppResources.rbj(40696), result)
-            DatabaseName = Concatenate(prefix, en.AppResources.rbj(40696))
+            Password = Concatenate(Localization.AppResources.rbj(40696), result)
+            DatabaseName = Concatenate(prefix, Localization.AppResources.rbj(40696))
             result = CStr(DecodeValue(text))
-            result = CStr(ReplaceText(result, en.AppResources.rbj(10184), ""))
-            ProviderName = Concatenate(en.AppResources.rbj(40704), result)
+            result = CStr(ReplaceText(result, Localization.AppResources.rbj(10184), ""))
+            ProviderName = Concatenate(Localization.AppResources.rbj(40704), result)
         End Sub
 
         Friend Shared Sub InitializeEnvironment()

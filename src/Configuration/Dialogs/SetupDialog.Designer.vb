@@ -124,7 +124,7 @@ Partial Class SetupDialog
         Me.TextBox5.Location = New System.Drawing.Point(107, 230)
         Me.TextBox5.MaxLength = 50
         Me.TextBox5.Name = "TextBox5"
-        Me.validator1.SetRequiredMessage(Me.TextBox5, en.AppResources.rbj(31662))
+        Me.validator1.SetRequiredMessage(Me.TextBox5, Localization.AppResources.rbj(31662))
         Me.TextBox5.HintText = ""
         Me.TextBox5.ShowCustomContextMenu = True
         Me.TextBox5.Size = New System.Drawing.Size(159, 21)
@@ -137,9 +137,9 @@ Partial Class SetupDialog
         Me.TextBox4.Location = New System.Drawing.Point(107, 189)
         Me.TextBox4.MaxLength = 50
         Me.TextBox4.Name = "TextBox4"
-        Me.validator1.SetRegularExpression(Me.TextBox4, en.AppResources.rbj(31702))
-        Me.validator1.SetRegularExpressionMessage(Me.TextBox4, en.AppResources.rbj(31734))
-        Me.validator1.SetRequiredMessage(Me.TextBox4, en.AppResources.rbj(31756))
+        Me.validator1.SetRegularExpression(Me.TextBox4, Localization.AppResources.rbj(31702))
+        Me.validator1.SetRegularExpressionMessage(Me.TextBox4, Localization.AppResources.rbj(31734))
+        Me.validator1.SetRequiredMessage(Me.TextBox4, Localization.AppResources.rbj(31756))
         Me.TextBox4.HintText = ""
         Me.TextBox4.ShowCustomContextMenu = True
         Me.TextBox4.Size = New System.Drawing.Size(159, 21)
@@ -153,7 +153,7 @@ Partial Class SetupDialog
         Me.TextBox3.Location = New System.Drawing.Point(107, 147)
         Me.TextBox3.MaxLength = 50
         Me.TextBox3.Name = "TextBox3"
-        Me.validator1.SetRequiredMessage(Me.TextBox3, en.AppResources.rbj(31774))
+        Me.validator1.SetRequiredMessage(Me.TextBox3, Localization.AppResources.rbj(31774))
         Me.TextBox3.HintText = ""
         Me.TextBox3.ShowCustomContextMenu = True
         Me.TextBox3.Size = New System.Drawing.Size(159, 21)
@@ -167,10 +167,10 @@ Partial Class SetupDialog
         Me.TextBox2.Location = New System.Drawing.Point(107, 104)
         Me.TextBox2.MaxLength = 6
         Me.TextBox2.Name = "TextBox2"
-        Me.validator1.SetRangeMessage(Me.TextBox2, en.AppResources.rbj(31792))
-        Me.validator1.SetRangeOfLowerBound(Me.TextBox2, en.AppResources.rbj(3548))
-        Me.validator1.SetRangeOfUpperBound(Me.TextBox2, en.AppResources.rbj(31816))
-        Me.validator1.SetRequiredMessage(Me.TextBox2, en.AppResources.rbj(31830))
+        Me.validator1.SetRangeMessage(Me.TextBox2, Localization.AppResources.rbj(31792))
+        Me.validator1.SetRangeOfLowerBound(Me.TextBox2, Localization.AppResources.rbj(3548))
+        Me.validator1.SetRangeOfUpperBound(Me.TextBox2, Localization.AppResources.rbj(31816))
+        Me.validator1.SetRequiredMessage(Me.TextBox2, Localization.AppResources.rbj(31830))
         Me.TextBox2.HintText = ""
         Me.TextBox2.ShowCustomContextMenu = True
         Me.TextBox2.Size = New System.Drawing.Size(159, 21)
@@ -183,9 +183,9 @@ Partial Class SetupDialog
         Me.TextBox1.Location = New System.Drawing.Point(107, 62)
         Me.TextBox1.MaxLength = 500
         Me.TextBox1.Name = "TextBox1"
-        Me.validator1.SetRegularExpression(Me.TextBox1, en.AppResources.rbj(31850))
-        Me.validator1.SetRegularExpressionMessage(Me.TextBox1, en.AppResources.rbj(32048))
-        Me.validator1.SetRequiredMessage(Me.TextBox1, en.AppResources.rbj(32070))
+        Me.validator1.SetRegularExpression(Me.TextBox1, Localization.AppResources.rbj(31850))
+        Me.validator1.SetRegularExpressionMessage(Me.TextBox1, Localization.AppResources.rbj(32048))
+        Me.validator1.SetRequiredMessage(Me.TextBox1, Localization.AppResources.rbj(32070))
         Me.TextBox1.HintText = ""
         Me.TextBox1.ShowCustomContextMenu = True
         Me.TextBox1.Size = New System.Drawing.Size(159, 21)

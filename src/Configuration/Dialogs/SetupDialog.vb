@@ -7,13 +7,13 @@ Friend Class SetupDialog
         Me.rkq = System.Windows.Forms.FormBorderStyle.FixedSingle
         ' Section "cygl" and these key names must match WriteInputLog; a missing key leaves the
         ' box empty.
-        Me.TextBox1.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "jjr", "")
-        Me.TextBox2.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "sjr", "")
-        Me.TextBox3.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "phone", "")
-        Me.TextBox5.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "yundanhao", "")
+        Me.TextBox1.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "jjr", "")
+        Me.TextBox2.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "sjr", "")
+        Me.TextBox3.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "phone", "")
+        Me.TextBox5.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "yundanhao", "")
         ' The weight value is read through dnd and written through dnc, both with resource 32184;
         ' change the two calls together or saved values will not load back.
-        Me.TextBox4.Text = ad.AppConstants.dnd(Native.Ini.IniFileAccess.dke(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "weight", ""), en.AppResources.rbj(32184))
+        Me.TextBox4.Text = ad.AppConstants.dnd(Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "weight", ""), Localization.AppResources.rbj(32184))
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
@@ -30,18 +30,18 @@ Friend Class SetupDialog
             Return
         End If
         Me.Focus()
-        Dim kjfk1 As New Global.Dialogs.AboutDialog(en.AppResources.rbj(32216), "提示信息")
+        Dim kjfk1 As New Global.Dialogs.AboutDialog(Localization.AppResources.rbj(32216), "提示信息")
         kjfk1.TopMost = True
         kjfk1.ShowDialog()
     End Sub
 
     Public Sub WriteInputLog()
         Try
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "jjr", Trim(Me.TextBox1.Text))
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "sjr", Trim(Me.TextBox2.Text))
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "phone", Trim(Me.TextBox3.Text))
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "yundanhao", Trim(Me.TextBox5.Text))
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & en.AppResources.rbj(31540), "cygl", "weight", ad.AppConstants.dnc(Trim(Me.TextBox4.Text), en.AppResources.rbj(32184)))
+            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "jjr", Trim(Me.TextBox1.Text))
+            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "sjr", Trim(Me.TextBox2.Text))
+            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "phone", Trim(Me.TextBox3.Text))
+            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "yundanhao", Trim(Me.TextBox5.Text))
+            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "weight", ad.AppConstants.dnc(Trim(Me.TextBox4.Text), Localization.AppResources.rbj(32184)))
         Catch ex As Exception
         End Try
     End Sub
@@ -74,7 +74,7 @@ Friend Class SetupDialog
             CType(CType(ad.AppConstants.dmi, DataAccess.ConnectionManager).SqlProvider, dw.ReportSender).ojf(Trim(Me.TextBox1.Text), Trim(Me.TextBox2.Text), Trim(Me.TextBox3.Text), Trim(Me.TextBox4.Text), Trim(Me.TextBox5.Text))
             ' This path saves without testing the connection.
             WriteInputLog()
-            Dim kjfk As New Global.Dialogs.AboutDialog(en.AppResources.rbj(32236), "提示信息")
+            Dim kjfk As New Global.Dialogs.AboutDialog(Localization.AppResources.rbj(32236), "提示信息")
             kjfk.ShowDialog()
         Else
             Return
