@@ -85,7 +85,7 @@ Namespace ResizableLabels
         End Sub
 
         Public Sub New()
-            AppServices.AppBootstrap.EnsureInitialized()
+            AppServices.AppBootstrap.rdt()
             PrepareLabel(Me)
 
             ' 设置控件的背景色和鼠标形状

@@ -92,7 +92,7 @@ Namespace App.Data2
         End Function
 
         Friend Shared Sub InitializeEnvironment()
-            eo.AppBootstrap.rdt()
+            AppServices.AppBootstrap.rdt()
         End Sub
 
         Friend Shared Function GetStartupPath() As Object

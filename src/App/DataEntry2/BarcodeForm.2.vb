@@ -212,7 +212,7 @@ Partial Class BarcodeForm
     End Sub
 
     Friend Shared Sub RunApplication()
-        AppServices.AppBootstrap.Start()
+        AppServices.AppBootstrap.rdt()
     End Sub
 End Class
 End Namespace

@@ -35,7 +35,7 @@ Namespace App.Settings
         End Sub
 
         Friend Shared Sub InitializeEnvironment()
-            eo.AppBootstrap.rdt()
+            AppServices.AppBootstrap.rdt()
         End Sub
 
         Friend Shared Function GetResourceValue(ByVal key As Object, ByVal section As Object) As Object
