@@ -45,12 +45,12 @@ Partial Class TitleBarForm
         Me.PngButton1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PngButton1.BackColor = System.Drawing.Color.Transparent
         Me.PngButton1.BackgroundImage = Global.Resources.ImageAssets.GetBitmap50()
-        Me.PngButton1.mip(Global.Resources.ImageAssets.GetBitmap52())
-        Me.PngButton1.mir("")
-        Me.PngButton1.min(Global.Resources.ImageAssets.GetBitmap51())
-        Me.PngButton1.miv(255)
-        Me.PngButton1.mit(System.Drawing.Color.White)
-        Me.PngButton1.mil(Global.Resources.ImageAssets.GetBitmap50())
+        Me.PngButton1.ClickImage = Global.Resources.ImageAssets.GetBitmap52()
+        Me.PngButton1.ClickText = ""
+        Me.PngButton1.HoverImage = Global.Resources.ImageAssets.GetBitmap51()
+        Me.PngButton1.HoverOpacity = 255
+        Me.PngButton1.IdleBackColor = System.Drawing.Color.White
+        Me.PngButton1.IdleImage = Global.Resources.ImageAssets.GetBitmap50()
         Me.PngButton1.Location = New System.Drawing.Point(295, 0)
         Me.PngButton1.Name = Localization.AppResources.rbj(6910)
         Me.PngButton1.Size = New System.Drawing.Size(43, 24)

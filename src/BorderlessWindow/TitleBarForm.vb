@@ -24,7 +24,7 @@ Partial Class TitleBarForm
         ' caption bar and runs its own move loop until the button is released.
         Call SendMessage(Me.Handle, &HA1, 2, 0)
     End Sub
-    Private Sub TitleBarForm_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub TitleBarForm_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim g As Graphics = e.Graphics
         Dim pe As Pen = New Pen(Color.FromArgb(96, 155, 173), 1.0F)
         ' The body starts below the title strip, and the minus one keeps the right and bottom
@@ -86,8 +86,8 @@ Partial Class TitleBarForm
         Me.Close()
     End Sub
 
-    Private Sub TitleBarForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        rkr = False
+    Private Sub TitleBarForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ShowMaximizeButton = False
     End Sub
 
 End Class

@@ -84,12 +84,12 @@ Partial Class MainView
         '
         Me.PngButton1.BackColor = System.Drawing.Color.Transparent
         Me.PngButton1.BackgroundImage = Global.Resources.ImageAssets.GetBitmap56()
-        Me.PngButton1.Image = Global.Resources.ImageAssets.GetBitmap56()
-        Me.PngButton1.tooltiptext = ""
-        Me.PngButton1.NormalImage = Global.Resources.ImageAssets.GetBitmap57()
-        Me.PngButton1.Opacity = 255
-        Me.PngButton1.ButtonBackColor = System.Drawing.Color.White
-        Me.PngButton1.HoverImage = Global.Resources.ImageAssets.GetBitmap56()
+        Me.PngButton1.ClickImage = Global.Resources.ImageAssets.GetBitmap56()
+        Me.PngButton1.ClickText = ""
+        Me.PngButton1.HoverImage = Global.Resources.ImageAssets.GetBitmap57()
+        Me.PngButton1.HoverOpacity = 255
+        Me.PngButton1.IdleBackColor = System.Drawing.Color.White
+        Me.PngButton1.IdleImage = Global.Resources.ImageAssets.GetBitmap56()
         Me.PngButton1.Cursor = System.Windows.Forms.Cursors.Hand
         Me.PngButton1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PngButton1.Location = New System.Drawing.Point(0, 0)

@@ -118,7 +118,7 @@ Class FadeButton
         If Me._fadeOffset > 0 Then
             Me._fadeOffset -= 6
         Else
-            Me.tmrOn.Enabled = False
+            Me.tmrOut.Enabled = False
             Me._fadeOffset = 0
         End If
 
@@ -308,6 +308,12 @@ Class FadeButton
 
         Dim screenGraphics As Graphics = e.Graphics
         screenGraphics.DrawImage(bufferBitmap, 0, 0)
+    End Sub
+
+    ''' <summary>
+    ''' Start-up hook; the designer part and the fields set everything the button needs.
+    ''' </summary>
+    Private Sub lpf(ByVal button As FadeButton)
     End Sub
 End Class
 End Namespace

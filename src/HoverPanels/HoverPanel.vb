@@ -51,5 +51,11 @@ Partial Friend Class HoverPanel
             MyBase.OnMouseLeave(e)
         End If
     End Sub
+
+    ''' <summary>
+    ''' Start-up hook; the constructor sets the panel's styles itself.
+    ''' </summary>
+    Private Sub mba(ByVal panel As HoverPanel)
+    End Sub
 End Class
 End Namespace

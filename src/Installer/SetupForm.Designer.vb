@@ -61,12 +61,12 @@ Partial Class SetupForm
         '
         'CommandLink3
         '
-        Me.CommandLink3.rne = True
-        Me.CommandLink3.rnf = "系统管理"
+        Me.CommandLink3.Flat = True
+        Me.CommandLink3.Explanation = "系统管理"
         Me.CommandLink3.Dock = System.Windows.Forms.DockStyle.Top
         Me.CommandLink3.Font = New System.Drawing.Font("", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink3.rnd = Nothing
-        Me.CommandLink3.rng = Global.Resources.ImageAssets.GetBitmap06()
+        Me.CommandLink3.Heading = Nothing
+        Me.CommandLink3.IconImage = Global.Resources.ImageAssets.GetBitmap06()
         Me.CommandLink3.Location = New System.Drawing.Point(0, 102)
         Me.CommandLink3.Name = "CommandLink3"
         Me.CommandLink3.Size = New System.Drawing.Size(153, 50)
@@ -84,12 +84,12 @@ Partial Class SetupForm
         '
         'CommandLink2
         '
-        Me.CommandLink2.rne = True
-        Me.CommandLink2.rnf = "系统工具"
+        Me.CommandLink2.Flat = True
+        Me.CommandLink2.Explanation = "系统工具"
         Me.CommandLink2.Dock = System.Windows.Forms.DockStyle.Top
         Me.CommandLink2.Font = New System.Drawing.Font("", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink2.rnd = Nothing
-        Me.CommandLink2.rng = Global.Resources.ImageAssets.GetBitmap16()
+        Me.CommandLink2.Heading = Nothing
+        Me.CommandLink2.IconImage = Global.Resources.ImageAssets.GetBitmap16()
         Me.CommandLink2.Location = New System.Drawing.Point(0, 51)
         Me.CommandLink2.Name = "CommandLink2"
         Me.CommandLink2.Size = New System.Drawing.Size(153, 50)
@@ -107,12 +107,12 @@ Partial Class SetupForm
         '
         'CommandLink1
         '
-        Me.CommandLink1.rne = True
-        Me.CommandLink1.rnf = "基础数据"
+        Me.CommandLink1.Flat = True
+        Me.CommandLink1.Explanation = "基础数据"
         Me.CommandLink1.Dock = System.Windows.Forms.DockStyle.Top
         Me.CommandLink1.Font = New System.Drawing.Font("", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink1.rnd = Nothing
-        Me.CommandLink1.rng = Global.Resources.ImageAssets.GetBitmap01()
+        Me.CommandLink1.Heading = Nothing
+        Me.CommandLink1.IconImage = Global.Resources.ImageAssets.GetBitmap01()
         Me.CommandLink1.Location = New System.Drawing.Point(0, 0)
         Me.CommandLink1.Name = "CommandLink1"
         Me.CommandLink1.Size = New System.Drawing.Size(153, 50)

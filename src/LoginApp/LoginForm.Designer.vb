@@ -113,7 +113,7 @@ Partial Class LoginForm
         Me.Controls.Add(Me.MyPanel1)
         Me.Name = "Entrance"
         Me.ShowIcon = False
-        Me.rkr = False
+        Me.ShowMaximizeButton = False
         Me.Text = "Entrance"
         Me.Controls.SetChildIndex(Me.MyPanel1, 0)
         Me.Controls.SetChildIndex(Me.Label1, 0)

@@ -13,8 +13,8 @@ Class LoginForm
     End Sub
 
     Private Sub LoginForm_Load(sender As Object, e As EventArgs) Handles Me.Load
-        rkq = FormBorderStyle.FixedSingle
-        rkr = False
+        WindowBorderStyle = FormBorderStyle.FixedSingle
+        ShowMaximizeButton = False
         PngButton1.Enabled = False
     End Sub
 

@@ -28,7 +28,7 @@ Partial Class MainForm
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.MyComboBox1 = New dc.CustomComboBox()
+        Me.MyComboBox1 = New Combos.CustomComboBox()
         Me.MyTextBox5 = New TextBoxControls.CustomTextBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.MyTextBox4 = New TextBoxControls.CustomTextBox()
@@ -240,7 +240,7 @@ Partial Class MainForm
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents MyComboBox1 As dc.CustomComboBox
+    Friend WithEvents MyComboBox1 As Combos.CustomComboBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
 
 End Class

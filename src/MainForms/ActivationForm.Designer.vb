@@ -80,12 +80,12 @@ Namespace MainForms
             'CrystalButton1
             '
             Me.CrystalButton1.BackColor = System.Drawing.Color.Transparent
-            Me.CrystalButton1.SetAccentColor(System.Drawing.Color.FromArgb(126, 216, 218))
-            Me.CrystalButton1.SetCaption(AppResources.rbj(9372))
-            Me.CrystalButton1.SetTopAlpha(192)
-            Me.CrystalButton1.SetBottomAlpha(255)
-            Me.CrystalButton1.SetTextAlpha(255)
-            Me.CrystalButton1.SetTextColor(System.Drawing.Color.FromArgb(60, 60, 60))
+            Me.CrystalButton1.AccentColor = System.Drawing.Color.FromArgb(126, 216, 218)
+            Me.CrystalButton1.Caption = AppResources.rbj(9372)
+            Me.CrystalButton1.TopAlpha = 192
+            Me.CrystalButton1.BottomAlpha = 255
+            Me.CrystalButton1.TextAlpha = 255
+            Me.CrystalButton1.TextColor = System.Drawing.Color.FromArgb(60, 60, 60)
             Me.CrystalButton1.Font = New System.Drawing.Font(AppResources.rbj(2358), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
             Me.CrystalButton1.Location = New System.Drawing.Point(364, 274)
             Me.CrystalButton1.Margin = New System.Windows.Forms.Padding(5, 6, 5, 6)
@@ -178,12 +178,12 @@ Namespace MainForms
             '
             Me.PngButton1.BackColor = System.Drawing.Color.Transparent
             Me.PngButton1.BackgroundImage = Global.Resources.ImageAssets.GetBitmap50()
-            Me.PngButton1.mip(Global.Resources.ImageAssets.GetBitmap52())
-            Me.PngButton1.mir("")
-            Me.PngButton1.min(Global.Resources.ImageAssets.GetBitmap51())
-            Me.PngButton1.miv(255)
-            Me.PngButton1.mit(System.Drawing.Color.White)
-            Me.PngButton1.mil(Global.Resources.ImageAssets.GetBitmap50())
+            Me.PngButton1.ClickImage = Global.Resources.ImageAssets.GetBitmap52()
+            Me.PngButton1.ClickText = ""
+            Me.PngButton1.HoverImage = Global.Resources.ImageAssets.GetBitmap51()
+            Me.PngButton1.HoverOpacity = 255
+            Me.PngButton1.IdleBackColor = System.Drawing.Color.White
+            Me.PngButton1.IdleImage = Global.Resources.ImageAssets.GetBitmap50()
             Me.PngButton1.Location = New System.Drawing.Point(557, 0)
             Me.PngButton1.Name = AppResources.rbj(6910)
             Me.PngButton1.Size = New System.Drawing.Size(43, 24)

@@ -119,7 +119,7 @@ Namespace MainForms
 
         Private Sub ActivationForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
             _connection.MySqlProvider.oii(AppConstants.dmk)
-            rkr = False
+            ShowMaximizeButton = False
             BsProgressBar1.StartAnimation()
             _serialNumber = CreateCheckStr(4)
             CreateCheckCodeImage(_serialNumber)
@@ -259,7 +259,7 @@ Namespace MainForms
             If _connected Then
                 ShowLoginControls()
                 Me.Focus()
-                rkr = True
+                ShowMaximizeButton = True
                 Me.TopMost = True
             Else
                 Me.Focus()

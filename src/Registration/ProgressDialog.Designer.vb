@@ -155,11 +155,11 @@ Partial Class ProgressDialog
         'CommandLink1
         '
         Me.CommandLink1.BackColor = System.Drawing.Color.LightSkyBlue
-        Me.CommandLink1.Highlight = True
-        Me.CommandLink1.CommandText = ""
+        Me.CommandLink1.Flat = True
+        Me.CommandLink1.Explanation = ""
         Me.CommandLink1.Font = New System.Drawing.Font(AppResources.GetString(2358), 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink1.DescriptionText = AppResources.GetString(43074)
-        Me.CommandLink1.CommandImage = Nothing
+        Me.CommandLink1.Heading = AppResources.GetString(43074)
+        Me.CommandLink1.IconImage = Nothing
         Me.CommandLink1.Location = New System.Drawing.Point(121, 278)
         Me.CommandLink1.Name = AppResources.GetString(3056)
         Me.CommandLink1.Size = New System.Drawing.Size(243, 39)

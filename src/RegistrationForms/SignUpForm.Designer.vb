@@ -157,11 +157,11 @@ Partial Class SignUpForm
         'CommandLink1
         '
         Me.CommandLink1.BackColor = System.Drawing.Color.LightSkyBlue
-        Me.CommandLink1.rne = True
-        Me.CommandLink1.rnf = Nothing
+        Me.CommandLink1.Flat = True
+        Me.CommandLink1.Explanation = Nothing
         Me.CommandLink1.Font = New System.Drawing.Font("微软雅黑", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink1.rnd = "wzjoagor88"
-        Me.CommandLink1.rng = Nothing
+        Me.CommandLink1.Heading = "wzjoagor88"
+        Me.CommandLink1.IconImage = Nothing
         Me.CommandLink1.Location = New System.Drawing.Point(127, 340)
         Me.CommandLink1.Name = "CommandLink1"
         Me.CommandLink1.Size = New System.Drawing.Size(243, 39)
@@ -256,7 +256,7 @@ Partial Class SignUpForm
         Me.Controls.Add(Me.MyTextBox1)
         Me.Name = "TextBox1"
         Me.ShowIcon = False
-        Me.rkr = False
+        Me.ShowMaximizeButton = False
         Me.Text = "TextBox1"
         Me.Controls.SetChildIndex(Me.MyTextBox1, 0)
         Me.Controls.SetChildIndex(Me.MyTextBox2, 0)

@@ -8,7 +8,7 @@ Partial Class SignUpForm
 	Public Shared CaptchaText As Object = ""
 
 	Private Sub TextBox1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-		rkq = System.Windows.Forms.FormBorderStyle.FixedSingle
+		WindowBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
 		CaptchaText = GetRand(4)
 		Barcode(CStr(CaptchaText))
 	End Sub

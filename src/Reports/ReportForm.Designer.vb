@@ -358,13 +358,13 @@ Partial Class ReportForm
         'CommandLink2
         '
         Me.CommandLink2.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer))
-        Me.CommandLink2.rne = False
-        Me.CommandLink2.rnf = Global.Localization.AppResources.rbj(2706)
+        Me.CommandLink2.Flat = False
+        Me.CommandLink2.Explanation = Global.Localization.AppResources.rbj(2706)
         Me.CommandLink2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.CommandLink2.Font = New System.Drawing.Font("微软雅黑", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink2.rnd = Global.Localization.AppResources.rbj(3016)
-        Me.CommandLink2.rng = Global.Resources.ImageAssets.GetBitmap25()
-        Me.CommandLink2.rnh = New System.Drawing.Size(32, 32)
+        Me.CommandLink2.Heading = Global.Localization.AppResources.rbj(3016)
+        Me.CommandLink2.IconImage = Global.Resources.ImageAssets.GetBitmap25()
+        Me.CommandLink2.IconSize = New System.Drawing.Size(32, 32)
         Me.CommandLink2.Location = New System.Drawing.Point(0, 0)
         Me.CommandLink2.Name = "CommandLink2"
         Me.CommandLink2.Size = New System.Drawing.Size(441, 126)
@@ -373,13 +373,13 @@ Partial Class ReportForm
         'CommandLink1
         '
         Me.CommandLink1.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer))
-        Me.CommandLink1.rne = False
-        Me.CommandLink1.rnf = Global.Localization.AppResources.rbj(2696)
+        Me.CommandLink1.Flat = False
+        Me.CommandLink1.Explanation = Global.Localization.AppResources.rbj(2696)
         Me.CommandLink1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.CommandLink1.Font = New System.Drawing.Font("微软雅黑", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink1.rnd = Global.Localization.AppResources.rbj(3016)
-        Me.CommandLink1.rng = Global.Resources.ImageAssets.GetBitmap03()
-        Me.CommandLink1.rnh = New System.Drawing.Size(32, 32)
+        Me.CommandLink1.Heading = Global.Localization.AppResources.rbj(3016)
+        Me.CommandLink1.IconImage = Global.Resources.ImageAssets.GetBitmap03()
+        Me.CommandLink1.IconSize = New System.Drawing.Size(32, 32)
         Me.CommandLink1.Location = New System.Drawing.Point(0, 0)
         Me.CommandLink1.Name = "CommandLink1"
         Me.CommandLink1.Size = New System.Drawing.Size(441, 126)
@@ -388,13 +388,13 @@ Partial Class ReportForm
         'CommandLink4
         '
         Me.CommandLink4.BackColor = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(235, Byte), Integer))
-        Me.CommandLink4.rne = False
-        Me.CommandLink4.rnf = Global.Localization.AppResources.rbj(2706)
+        Me.CommandLink4.Flat = False
+        Me.CommandLink4.Explanation = Global.Localization.AppResources.rbj(2706)
         Me.CommandLink4.Dock = System.Windows.Forms.DockStyle.Fill
         Me.CommandLink4.Font = New System.Drawing.Font("微软雅黑", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink4.rnd = Global.Localization.AppResources.rbj(3016)
-        Me.CommandLink4.rng = Global.Resources.ImageAssets.GetBitmap25()
-        Me.CommandLink4.rnh = New System.Drawing.Size(32, 32)
+        Me.CommandLink4.Heading = Global.Localization.AppResources.rbj(3016)
+        Me.CommandLink4.IconImage = Global.Resources.ImageAssets.GetBitmap25()
+        Me.CommandLink4.IconSize = New System.Drawing.Size(32, 32)
         Me.CommandLink4.Location = New System.Drawing.Point(0, 0)
         Me.CommandLink4.Name = "CommandLink4"
         Me.CommandLink4.Size = New System.Drawing.Size(441, 125)
@@ -403,13 +403,13 @@ Partial Class ReportForm
         'CommandLink3
         '
         Me.CommandLink3.BackColor = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(240, Byte), Integer))
-        Me.CommandLink3.rne = False
-        Me.CommandLink3.rnf = Global.Localization.AppResources.rbj(2696)
+        Me.CommandLink3.Flat = False
+        Me.CommandLink3.Explanation = Global.Localization.AppResources.rbj(2696)
         Me.CommandLink3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.CommandLink3.Font = New System.Drawing.Font("微软雅黑", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CommandLink3.rnd = Global.Localization.AppResources.rbj(3016)
-        Me.CommandLink3.rng = Global.Resources.ImageAssets.GetBitmap03()
-        Me.CommandLink3.rnh = New System.Drawing.Size(32, 32)
+        Me.CommandLink3.Heading = Global.Localization.AppResources.rbj(3016)
+        Me.CommandLink3.IconImage = Global.Resources.ImageAssets.GetBitmap03()
+        Me.CommandLink3.IconSize = New System.Drawing.Size(32, 32)
         Me.CommandLink3.Location = New System.Drawing.Point(0, 0)
         Me.CommandLink3.Name = "CommandLink3"
         Me.CommandLink3.Size = New System.Drawing.Size(441, 125)

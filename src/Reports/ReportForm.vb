@@ -126,10 +126,10 @@ Partial Class ReportForm
             Chart2.Series(AppResources.rbj(2696)).Points(Chart2.Series(AppResources.rbj(2696)).Points.Count - 1).AxisLabel = day.Day.ToString() & AppResources.rbj(3196)
         Next
         ' Tiles 3 and 4 show the last day; tiles 1 and 2 show the day before.
-        CommandLink3.rnd = AppResources.rbj(3202) & data2(1).TotalValue.ToString() & AppResources.rbj(3208)
-        CommandLink4.rnd = AppResources.rbj(3202) & data2(2).TotalValue.ToString() & AppResources.rbj(3208)
-        CommandLink1.rnd = AppResources.rbj(3202) & data3(1).TotalValue.ToString() & AppResources.rbj(3208)
-        CommandLink2.rnd = AppResources.rbj(3202) & data3(2).TotalValue.ToString() & AppResources.rbj(3208)
+        CommandLink3.Heading = AppResources.rbj(3202) & data2(1).TotalValue.ToString() & AppResources.rbj(3208)
+        CommandLink4.Heading = AppResources.rbj(3202) & data2(2).TotalValue.ToString() & AppResources.rbj(3208)
+        CommandLink1.Heading = AppResources.rbj(3202) & data3(1).TotalValue.ToString() & AppResources.rbj(3208)
+        CommandLink2.Heading = AppResources.rbj(3202) & data3(2).TotalValue.ToString() & AppResources.rbj(3208)
         LinkLabel2.Enabled = True
         LoadingCircle1.rlc = False
         LoadingCircle1.Visible = False

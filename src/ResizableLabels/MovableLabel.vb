@@ -182,5 +182,11 @@ Namespace ResizableLabels
             End If
             SetMode(DragState.None)
         End Sub
+
+        ''' <summary>
+        ''' Start-up hook; the constructor sets up the label itself.
+        ''' </summary>
+        Private Sub PrepareLabel(ByVal label As MovableLabel)
+        End Sub
     End Class
 End Namespace

@@ -46,12 +46,12 @@ Partial Class ValidatedEntryForm
         '
         Me.CommandLink2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.CommandLink2.BackColor = System.Drawing.Color.Transparent
-        Me.CommandLink2.rne = True
-        Me.CommandLink2.rnf = ""
+        Me.CommandLink2.Flat = True
+        Me.CommandLink2.Explanation = ""
         Me.CommandLink2.Font = New System.Drawing.Font("微软雅黑", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.CommandLink2.rnd = "暂无"
-        Me.CommandLink2.rng = Nothing
-        Me.CommandLink2.rnh = New System.Drawing.Size(16, 16)
+        Me.CommandLink2.Heading = "暂无"
+        Me.CommandLink2.IconImage = Nothing
+        Me.CommandLink2.IconSize = New System.Drawing.Size(16, 16)
         Me.CommandLink2.Location = New System.Drawing.Point(217, 91)
         Me.CommandLink2.Name = "CommandLink2"
         Me.CommandLink2.Size = New System.Drawing.Size(81, 29)
@@ -61,12 +61,12 @@ Partial Class ValidatedEntryForm
         '
         Me.CommandLink1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.CommandLink1.BackColor = System.Drawing.Color.Transparent
-        Me.CommandLink1.rne = True
-        Me.CommandLink1.rnf = ""
+        Me.CommandLink1.Flat = True
+        Me.CommandLink1.Explanation = ""
         Me.CommandLink1.Font = New System.Drawing.Font("微软雅黑", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.CommandLink1.rnd = "确认"
-        Me.CommandLink1.rng = Nothing
-        Me.CommandLink1.rnh = New System.Drawing.Size(16, 16)
+        Me.CommandLink1.Heading = "确认"
+        Me.CommandLink1.IconImage = Nothing
+        Me.CommandLink1.IconSize = New System.Drawing.Size(16, 16)
         Me.CommandLink1.Location = New System.Drawing.Point(130, 91)
         Me.CommandLink1.Name = "CommandLink1"
         Me.CommandLink1.Size = New System.Drawing.Size(81, 29)
@@ -95,7 +95,7 @@ Partial Class ValidatedEntryForm
         Me.Controls.Add(Me.CommandLink2)
         Me.Controls.Add(Me.CommandLink1)
         Me.Name = "ceshi"
-        Me.rkr = False
+        Me.ShowMaximizeButton = False
         Me.Text = "ceshi"
         Me.Controls.SetChildIndex(Me.CommandLink1, 0)
         Me.Controls.SetChildIndex(Me.CommandLink2, 0)

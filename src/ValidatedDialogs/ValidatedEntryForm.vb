@@ -5,7 +5,7 @@ Namespace ValidatedDialogs
 Partial Friend Class ValidatedEntryForm
     '输入
     Private Sub ceshi_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.rkq = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.WindowBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MyTextBox2.Text = ad.AppConstants.dnk(Native.Ini.IniFileAccess.dke(Application.StartupPath + "\图片\快件跟踪.jpg", "", "", ""))
     End Sub
 #Region "下载"

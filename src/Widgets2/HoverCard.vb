@@ -198,5 +198,8 @@ Partial Class HoverCard
     RaiseEvent StateChanged(sender, e)
   End Sub
 #End Region
+  Private Sub AttachLoad(ByVal card As HoverCard)
+    AddHandler card.Load, AddressOf UCItem_Load
+  End Sub
 End Class
 End Namespace

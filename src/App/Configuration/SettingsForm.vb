@@ -143,7 +143,7 @@ Partial Friend Class SettingsForm
         ' Values are saved before the dialog opens, so they are stored whether or not it is
         ' dismissed.
         SaveValues()
-        Dim dialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(46406), Localization.AppResources.GetString(3734))
+        Dim dialog As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(46406), Localization.AppResources.GetString(3734))
         dialog.ShowDialog()
     End Sub
 

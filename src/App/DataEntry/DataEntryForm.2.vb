@@ -43,7 +43,7 @@ Namespace App.DataEntry
                 SetPrinterName(GetPagePrinterSettings(GetDefaultPageSettings(GetPrinterSettings(GetMenuStripHost(Me)))), Messages.AppConstants.BarcodeTypeNames.dqa)
                 StartPrint(GetMenuStripHost(Me))
             Catch ex As Exception
-                Dim dialog As New Dialogs.AboutDialog(Localization.AppResources.rbj(23698), Localization.AppResources.rbj(3734))
+                Dim dialog As New Global.Dialogs.AboutDialog(Localization.AppResources.rbj(23698), Localization.AppResources.rbj(3734))
                 ShowAsDialog(dialog)
             End Try
         End Sub
@@ -117,7 +117,7 @@ Namespace App.DataEntry
                     End Select
                 Next
             Else
-                Dim dialog As New Dialogs.AboutDialog(Localization.AppResources.rbj(23790), Localization.AppResources.rbj(3734))
+                Dim dialog As New Global.Dialogs.AboutDialog(Localization.AppResources.rbj(23790), Localization.AppResources.rbj(3734))
                 ShowAsDialog(dialog)
             End If
         End Sub

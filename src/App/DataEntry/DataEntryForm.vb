@@ -138,7 +138,7 @@ Namespace App.DataEntry
                                             End If
                                         Else
                                             HasAccessRight()
-                                            Dim notSavedDialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(23596), Localization.AppResources.GetString(3734))
+                                            Dim notSavedDialog As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23596), Localization.AppResources.GetString(3734))
                                             notSavedDialog.ShowDialog()
                                         End If
                                         ' This Return ends the confirmed path so the save below
@@ -162,14 +162,14 @@ Namespace App.DataEntry
                                 End If
                             Else
                                 HasAccessRight()
-                                Dim failedDialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(23610), Localization.AppResources.GetString(3734))
+                                Dim failedDialog As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23610), Localization.AppResources.GetString(3734))
                                 failedDialog.ShowDialog()
                             End If
                         End If
                         HasPendingChanges(connection)
                     Else
                         HasAccessRight()
-                        Dim missingDialog As New Dialogs.AboutDialog(Localization.AppResources.GetString(23624), Localization.AppResources.GetString(3734))
+                        Dim missingDialog As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23624), Localization.AppResources.GetString(3734))
                         missingDialog.ShowDialog()
                     End If
                 Else

@@ -63,7 +63,7 @@ Partial Class BarcodeForm
             PrintDocument1.PrinterSettings.DefaultPageSettings.PrinterSettings.PrinterName = Messages.AppConstants.BarcodeTypeNames.PrinterName
             PrintDocument1.Print()
         Catch ex As Exception
-            Dim dlg As New Dialogs.AboutDialog(Localization.AppResources.GetString(23698), Localization.AppResources.GetString(3734))
+            Dim dlg As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23698), Localization.AppResources.GetString(3734))
             dlg.ShowDialog()
         End Try
     End Sub
@@ -88,7 +88,7 @@ Partial Class BarcodeForm
         Dim barcodeText As String
         Dim fieldText As String
         Dim fieldRect As System.Drawing.Rectangle
-        Dim dlg As Dialogs.AboutDialog
+        Dim dlg As Global.Dialogs.AboutDialog
 
         upper = 0
         ' Only items 1 through upper are drawn. A template whose upper bound is 0 or less prints
@@ -151,7 +151,7 @@ Partial Class BarcodeForm
                 End If
             Next
         Else
-            dlg = New Dialogs.AboutDialog(Localization.AppResources.GetString(23790), Localization.AppResources.GetString(3734))
+            dlg = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23790), Localization.AppResources.GetString(3734))
             dlg.ShowDialog()
         End If
     End Sub

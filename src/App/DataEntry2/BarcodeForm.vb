@@ -98,7 +98,7 @@ Partial Friend Class BarcodeForm
         Dim connection As DataAccess.ConnectionManager
         Dim dataItem As bf.DataRecord
         Dim outbound As OutboundData.OutboundRecord
-        Dim message As Dialogs.AboutDialog
+        Dim message As Global.Dialogs.AboutDialog
         Dim confirm As App.Prompts.ConfirmDialog
         Dim operatorConnection As DataAccess.ConnectionManager
         Dim operatorItem As ec.OperatorRecord
@@ -150,7 +150,7 @@ Partial Friend Class BarcodeForm
                         If CompareStrings(Messages.AppConstants.VerifyItemFlag, Localization.AppResources.GetString(3548), False) = 0 Then
                             If CompareStrings(TrimString(GetItemOrderNo(dataItem)), "", False) = 0 Then
                                 IsEepEnabled()
-                                message = New Dialogs.AboutDialog(Localization.AppResources.GetString(24016), Localization.AppResources.GetString(3734))
+                                message = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(24016), Localization.AppResources.GetString(3734))
                                 ShowFormDialog(message)
                                 Exit Sub
                             End If
@@ -174,7 +174,7 @@ Partial Friend Class BarcodeForm
                                     End If
                                 Else
                                     IsEepEnabled()
-                                    message = New Dialogs.AboutDialog(Localization.AppResources.GetString(23596), Localization.AppResources.GetString(3734))
+                                    message = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23596), Localization.AppResources.GetString(3734))
                                     ShowFormDialog(message)
                                 End If
                                 Exit Sub
@@ -190,14 +190,14 @@ Partial Friend Class BarcodeForm
                             End If
                         Else
                             IsEepEnabled()
-                            message = New Dialogs.AboutDialog(Localization.AppResources.GetString(23610), Localization.AppResources.GetString(3734))
+                            message = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23610), Localization.AppResources.GetString(3734))
                             ShowFormDialog(message)
                         End If
                     End If
                     CheckLzOgm(connection)
                 Else
                     IsEepEnabled()
-                    message = New Dialogs.AboutDialog(Localization.AppResources.GetString(23624), Localization.AppResources.GetString(3734))
+                    message = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23624), Localization.AppResources.GetString(3734))
                     ShowFormDialog(message)
                 End If
             Else

@@ -152,7 +152,7 @@ Partial Class AboutDialog
         Me.Controls.Add(Me.Panel1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "请购买"
-        Me.Resizable = False
+        Me.ShowMaximizeButton = False
         Me.Text = "请购买"
         Me.Controls.SetChildIndex(Me.Panel1, 0)
         Me.Controls.SetChildIndex(Me.Label4, 0)

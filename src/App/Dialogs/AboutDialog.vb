@@ -13,7 +13,7 @@ Friend Class AboutDialog
         Process.Start("http://www.courier-portal.example/login.aspx")
     End Sub
 
-    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label8.Click
         Label8.Text = "请登陆网站下单"
     End Sub
 

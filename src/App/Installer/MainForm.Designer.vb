@@ -111,12 +111,12 @@ Partial Class MainForm
         '
         Me.PngButton1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PngButton1.BackColor = System.Drawing.Color.Transparent
-        Me.PngButton1.Image = Nothing
-        Me.PngButton1.ImageUrl = ""
-        Me.PngButton1.InActiveImage = Nothing
-        Me.PngButton1.InActiveImageAlpha = 255
-        Me.PngButton1.InActiveImageColor1 = System.Drawing.Color.White
-        Me.PngButton1.InActiveImageHover = Nothing
+        Me.PngButton1.ClickImage = Nothing
+        Me.PngButton1.ClickText = ""
+        Me.PngButton1.HoverImage = Nothing
+        Me.PngButton1.HoverOpacity = 255
+        Me.PngButton1.IdleBackColor = System.Drawing.Color.White
+        Me.PngButton1.IdleImage = Nothing
         Me.PngButton1.Location = New System.Drawing.Point(386, 0)
         Me.PngButton1.Name = "PngButton1"
         Me.PngButton1.Size = New System.Drawing.Size(43, 23)
@@ -134,13 +134,13 @@ Partial Class MainForm
         '
         'CommandLink1
         '
-        Me.CommandLink1.DefaultOne = True
-        Me.CommandLink1.NoteText = ""
+        Me.CommandLink1.Flat = True
+        Me.CommandLink1.Explanation = ""
         Me.CommandLink1.Enabled = False
         Me.CommandLink1.Font = New System.Drawing.Font("宋体", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.CommandLink1.HeaderText = "最小化"
-        Me.CommandLink1.Image = Global.Resources.ImageAssets.GetBitmap25()
-        Me.CommandLink1.ImageSize = New System.Drawing.Size(16, 16)
+        Me.CommandLink1.Heading = "最小化"
+        Me.CommandLink1.IconImage = Global.Resources.ImageAssets.GetBitmap25()
+        Me.CommandLink1.IconSize = New System.Drawing.Size(16, 16)
         Me.CommandLink1.Location = New System.Drawing.Point(336, 6)
         Me.CommandLink1.Name = "CommandLink1"
         Me.CommandLink1.Size = New System.Drawing.Size(81, 29)

@@ -1,7 +1,7 @@
 Namespace App.Prompts
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ConfirmDialog
-    Inherits DesignerFormBase
+    Inherits v.DesignerFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -22,8 +22,8 @@ Partial Class ConfirmDialog
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Panel2 = New System.Windows.Forms.Panel()
-        Me.CommandLink2 = New CommandLinkButton()
-        Me.CommandLink1 = New CommandLinkButton()
+        Me.CommandLink2 = New dp.CommandLinkButton()
+        Me.CommandLink1 = New dp.CommandLinkButton()
         Me.Panel2.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -61,10 +61,10 @@ Partial Class ConfirmDialog
         '
         'CommandLink2
         '
-        Me.CommandLink2.LinkText = ""
+        Me.CommandLink2.Explanation = ""
         Me.CommandLink2.Font = New System.Drawing.Font(Localization.AppResources.GetString(8994), 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.CommandLink2.Description = Localization.AppResources.GetString(9010)
-        Me.CommandLink2.ImageSize = New System.Drawing.Size(16, 16)
+        Me.CommandLink2.Heading = Localization.AppResources.GetString(9010)
+        Me.CommandLink2.IconSize = New System.Drawing.Size(16, 16)
         Me.CommandLink2.Location = New System.Drawing.Point(306, 102)
         Me.CommandLink2.Name = Localization.AppResources.GetString(3028)
         Me.CommandLink2.Size = New System.Drawing.Size(81, 29)
@@ -72,10 +72,10 @@ Partial Class ConfirmDialog
         '
         'CommandLink1
         '
-        Me.CommandLink1.LinkText = ""
+        Me.CommandLink1.Explanation = ""
         Me.CommandLink1.Font = New System.Drawing.Font(Localization.AppResources.GetString(8994), 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.CommandLink1.Description = Localization.AppResources.GetString(9002)
-        Me.CommandLink1.ImageSize = New System.Drawing.Size(16, 16)
+        Me.CommandLink1.Heading = Localization.AppResources.GetString(9002)
+        Me.CommandLink1.IconSize = New System.Drawing.Size(16, 16)
         Me.CommandLink1.Location = New System.Drawing.Point(219, 102)
         Me.CommandLink1.Name = Localization.AppResources.GetString(3056)
         Me.CommandLink1.Size = New System.Drawing.Size(81, 29)
@@ -104,7 +104,7 @@ Partial Class ConfirmDialog
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents CommandLink1 As CommandLinkButton
-    Friend WithEvents CommandLink2 As CommandLinkButton
+    Friend WithEvents CommandLink1 As dp.CommandLinkButton
+    Friend WithEvents CommandLink2 As dp.CommandLinkButton
 End Class
 End Namespace

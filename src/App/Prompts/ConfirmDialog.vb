@@ -5,6 +5,13 @@ Namespace App.Prompts
 Friend Class ConfirmDialog
     Public Declare Function ReleaseCapture Lib "user32.dll" () As Boolean
     Public Declare Function SendMessage Lib "user32.dll" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+
+    Public Sub New(ByVal message As String, ByVal title As String)
+        InitializeComponent()
+        Label1.Text = message
+        Me.Text = title
+    End Sub
+
     Private Sub caozuo_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Close box, Alt+F4 or closing by the owner all arrive here without OK, so the caller only
         ' ever sees OK or No.

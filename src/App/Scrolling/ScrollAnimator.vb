@@ -85,5 +85,12 @@ Namespace App.Scrolling
             FrameCount = 0
         End Sub
 
+
+        ''' <summary>
+        ''' Start-up hook; the constructor sets every field itself.
+        ''' </summary>
+        Private Sub Initialize(ByVal animator As ScrollAnimator)
+        End Sub
+
     End Class
 End Namespace

@@ -288,5 +288,13 @@ Partial Friend Class DottedSplitter
     Friend Shared Sub DisposeBrush(ByVal brush As Object)
         DirectCast(brush, System.Drawing.Brush).Dispose()
     End Sub
+
+    ''' <summary>
+    ''' The splitter paints itself in OnPaintBackground, double-buffered and again on every resize.
+    ''' </summary>
+    Friend Shared Sub ApplyControlStyles(ByVal control As Object)
+        DirectCast(control, DottedSplitter).SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or _
+            ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
+    End Sub
 End Class
 End Namespace

@@ -45,11 +45,11 @@ Partial Class SetupDialog
         'CommandLink2
         '
         Me.CommandLink2.BackColor = System.Drawing.Color.Transparent
-        Me.CommandLink2.rne = True
-        Me.CommandLink2.rnf = ""
+        Me.CommandLink2.Flat = True
+        Me.CommandLink2.Explanation = ""
         Me.CommandLink2.Font = New System.Drawing.Font("Consolas", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.CommandLink2.rnd = "保存"
-        Me.CommandLink2.rnh = New System.Drawing.Size(16, 16)
+        Me.CommandLink2.Heading = "保存"
+        Me.CommandLink2.IconSize = New System.Drawing.Size(16, 16)
         Me.CommandLink2.Location = New System.Drawing.Point(185, 281)
         Me.CommandLink2.Name = "CommandLink2"
         Me.CommandLink2.Size = New System.Drawing.Size(81, 29)
@@ -58,11 +58,11 @@ Partial Class SetupDialog
         'CommandLink1
         '
         Me.CommandLink1.BackColor = System.Drawing.Color.Transparent
-        Me.CommandLink1.rne = True
-        Me.CommandLink1.rnf = ""
+        Me.CommandLink1.Flat = True
+        Me.CommandLink1.Explanation = ""
         Me.CommandLink1.Font = New System.Drawing.Font("Consolas", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.CommandLink1.rnd = "取消"
-        Me.CommandLink1.rnh = New System.Drawing.Size(16, 16)
+        Me.CommandLink1.Heading = "取消"
+        Me.CommandLink1.IconSize = New System.Drawing.Size(16, 16)
         Me.CommandLink1.Location = New System.Drawing.Point(89, 281)
         Me.CommandLink1.Name = "CommandLink1"
         Me.CommandLink1.Size = New System.Drawing.Size(81, 29)
@@ -210,7 +210,7 @@ Partial Class SetupDialog
         Me.Controls.Add(Me.CommandLink2)
         Me.Controls.Add(Me.CommandLink1)
         Me.Name = "快件修改"
-        Me.rkr = False
+        Me.ShowMaximizeButton = False
         Me.Text = "快件修改"
         Me.Controls.SetChildIndex(Me.CommandLink1, 0)
         Me.Controls.SetChildIndex(Me.CommandLink2, 0)

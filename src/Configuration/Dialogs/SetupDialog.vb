@@ -4,7 +4,7 @@ Friend Class SetupDialog
     Private reserved As Long
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.rkq = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.WindowBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         ' Section "cygl" and these key names must match WriteInputLog; a missing key leaves the
         ' box empty.
         Me.TextBox1.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "jjr", "")

@@ -1,0 +1,160 @@
+Imports System.Drawing.Drawing2D
+
+Namespace cs
+''' <summary>
+''' Spinning busy indicator: rlb spokes, rld pixels thick, running from radius rla out to rkz
+''' around the centre in colour rky. While rlc is on, the bright spoke moves on one place every
+''' rle milliseconds and the spokes behind it fade. rlf applies a style preset.
+''' </summary>
+Friend Class ItemPicker
+    Inherits Control
+
+    Public Enum ContentMode
+        LargeMetro
+    End Enum
+
+    Private WithEvents spinTimer As New Timer()
+    Private position As Integer = 0
+    Private mActive As Boolean = False
+    Private mColor As Color = Color.DarkGray
+    Private mInnerRadius As Integer = 5
+    Private mSpokeCount As Integer = 12
+    Private mOuterRadius As Integer = 11
+    Private mSpeed As Integer = 100
+    Private mThickness As Integer = 2
+    Private mMode As ContentMode = ContentMode.LargeMetro
+
+    Public Sub New()
+        Me.SetStyle(ControlStyles.SupportsTransparentBackColor Or ControlStyles.UserPaint Or _
+                    ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or _
+                    ControlStyles.ResizeRedraw, True)
+        spinTimer.Interval = mSpeed
+    End Sub
+
+    ''' <summary>On: the spokes turn.</summary>
+    Public Property rlc() As Boolean
+        Get
+            Return mActive
+        End Get
+        Set(ByVal value As Boolean)
+            mActive = value
+            spinTimer.Enabled = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    ''' <summary>Spoke colour.</summary>
+    Public Property rky() As Color
+        Get
+            Return mColor
+        End Get
+        Set(ByVal value As Color)
+            mColor = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    ''' <summary>Inner radius.</summary>
+    Public Property rla() As Integer
+        Get
+            Return mInnerRadius
+        End Get
+        Set(ByVal value As Integer)
+            mInnerRadius = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    ''' <summary>Number of spokes.</summary>
+    Public Property rlb() As Integer
+        Get
+            Return mSpokeCount
+        End Get
+        Set(ByVal value As Integer)
+            mSpokeCount = value
+            position = 0
+            Me.Invalidate()
+        End Set
+    End Property
+
+    ''' <summary>Outer radius.</summary>
+    Public Property rkz() As Integer
+        Get
+            Return mOuterRadius
+        End Get
+        Set(ByVal value As Integer)
+            mOuterRadius = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    ''' <summary>Milliseconds per step.</summary>
+    Public Property rle() As Integer
+        Get
+            Return mSpeed
+        End Get
+        Set(ByVal value As Integer)
+            mSpeed = value
+            spinTimer.Interval = Math.Max(value, 1)
+        End Set
+    End Property
+
+    ''' <summary>Spoke thickness.</summary>
+    Public Property rld() As Integer
+        Get
+            Return mThickness
+        End Get
+        Set(ByVal value As Integer)
+            mThickness = value
+            Me.Invalidate()
+        End Set
+    End Property
+
+    ''' <summary>Style preset; LargeMetro is 12 spokes 2 thick from radius 5 to 11.</summary>
+    Public Property rlf() As ContentMode
+        Get
+            Return mMode
+        End Get
+        Set(ByVal value As ContentMode)
+            mMode = value
+            If value = ContentMode.LargeMetro Then
+                mInnerRadius = 5
+                mOuterRadius = 11
+                mSpokeCount = 12
+                mThickness = 2
+                position = 0
+            End If
+            Me.Invalidate()
+        End Set
+    End Property
+
+    Private Sub spinTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles spinTimer.Tick
+        position = (position + 1) Mod Math.Max(mSpokeCount, 1)
+        Me.Invalidate()
+    End Sub
+
+    Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+        MyBase.OnPaint(e)
+        If mSpokeCount <= 0 Then Return
+        e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
+        Dim cx As Single = Me.Width / 2.0F, cy As Single = Me.Height / 2.0F
+        For i As Integer = 0 To mSpokeCount - 1
+            Dim angle As Double = 2 * Math.PI * i / mSpokeCount
+            ' The spoke at position is the brightest; the ones behind it fade out.
+            Dim age As Integer = (position - i + mSpokeCount) Mod mSpokeCount
+            Dim alpha As Integer = 255 - age * 200 \ mSpokeCount
+            Using pen As New Pen(Color.FromArgb(alpha, mColor), mThickness)
+                pen.StartCap = LineCap.Round
+                pen.EndCap = LineCap.Round
+                e.Graphics.DrawLine(pen, CSng(cx + mInnerRadius * Math.Cos(angle)), CSng(cy + mInnerRadius * Math.Sin(angle)), _
+                                    CSng(cx + mOuterRadius * Math.Cos(angle)), CSng(cy + mOuterRadius * Math.Sin(angle)))
+            End Using
+        Next
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then spinTimer.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
+End Class
+End Namespace
