@@ -6,7 +6,11 @@ Public Class BaseFormsTests
     ''' Shows the dialog modally, runs the action once it is on screen, and returns its answer.
     ''' </summary>
     Private Shared Function Answer(ByVal dialog As Form, ByVal action As Action) As DialogResult
-        AddHandler dialog.Shown, Sub(sender, e) action()
+        AddHandler dialog.Shown, Sub(sender, e)
+                                     action()
+                                     ' A button that did nothing ends the dialog as Abort instead of hanging the test.
+                                     If dialog.DialogResult = DialogResult.None Then dialog.DialogResult = DialogResult.Abort
+                                 End Sub
         Using dialog
             Return dialog.ShowDialog()
         End Using
