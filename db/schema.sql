@@ -14,6 +14,9 @@ CREATE TABLE IF NOT EXISTS TB_KuaiJian (
   WenTiShuoMing VARCHAR(255) NOT NULL DEFAULT '',
   ShouJianRenID INT NULL,
   LingQuRenID INT NULL,
+  -- the update of Warehouse/DatabaseGateway finds the row by the sequence number that the
+  -- insert writes to SiXuHao, and names it XuHao
+  XuHao INT AS (SiXuHao) VIRTUAL,
   KEY ix_kuaijian_danhao (DanHao),
   KEY ix_kuaijian_riqi (ChuKuRiQi)
 ) DEFAULT CHARSET=utf8mb4;
@@ -47,7 +50,7 @@ CREATE TABLE IF NOT EXISTS sys_data_zhaopin (
 
 CREATE TABLE IF NOT EXISTS yhsq (
   id INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
-  zdr VARCHAR(64) NOT NULL DEFAULT '',
+  zdr DATETIME NULL,
   zhanghao VARCHAR(64) NOT NULL DEFAULT '',
   youxiang VARCHAR(128) NOT NULL DEFAULT '',
   shibiema VARCHAR(64) NOT NULL DEFAULT '',

@@ -1,5 +1,5 @@
 Imports MySql.Data.MySqlClient
-Imports Entities
+Imports aw
 Imports Localization
 Imports Messages
 
@@ -11,7 +11,7 @@ Namespace AccountStore
             Dim tableName As String
             Dim sql As String
             Dim conn As MySqlConnection
-            conn = AppConstants.DbManager.GetMySqlConnection()
+            conn = AppConstants.DbConnection.GetMySqlConnection()
             sql = AppResources.GetString(13470) & Format(CType(startPicker, DateTimePicker).Value, AppResources.GetString(3630)) & AppResources.GetString(10692) & Format(CType(endPicker, DateTimePicker).Value, AppResources.GetString(3630)) & AppResources.GetString(6854)
             tableName = AppResources.GetString(10710)
             table = FillTableFromQuery(sql, tableName, conn)
@@ -45,7 +45,7 @@ Namespace AccountStore
             Dim sql As String
             Dim cmd As MySqlCommand
             Dim reader As MySqlDataReader
-            conn = AppConstants.DbManager.GetMySqlConnection()
+            conn = AppConstants.DbConnection.GetMySqlConnection()
             sql = AppResources.GetString(13584) & DirectCast(key, String) & AppResources.GetString(6854)
             cmd = New MySqlCommand(sql, conn)
             reader = cmd.ExecuteReader()
@@ -68,7 +68,7 @@ Namespace AccountStore
             Dim reader As MySqlDataReader
 
             entry = New AccountEntry
-            conn = AppConstants.DbManager.GetMySqlConnection()
+            conn = AppConstants.DbConnection.GetMySqlConnection()
             sql = AppResources.GetString(13644) & DirectCast(key, String) & AppResources.GetString(6854)
             cmd = New MySqlCommand(sql, conn)
             reader = cmd.ExecuteReader()
@@ -97,8 +97,8 @@ Namespace AccountStore
             Dim hasParams As Boolean
 
             sql = AppResources.GetString(13742)
-            params = {New MySqlParameter(AppResources.GetString(12586), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(13878), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(11084), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(13892), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(12600), MySqlDbType.VarChar)}
-            conn = AppConstants.DbManager.GetMySqlConnection()
+            params = {New MySqlParameter(AppResources.GetString(12586), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(13878), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(11084), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(13892), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(12600), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(11596) & AccountEntry.ColumnNames(5), MySqlDbType.VarChar)}
+            conn = AppConstants.DbConnection.GetMySqlConnection()
             cmd = New MySqlCommand(sql, conn)
             hasParams = (params IsNot Nothing)
             If hasParams = True Then
@@ -125,8 +125,8 @@ Namespace AccountStore
             Dim hasParams As Boolean
 
             sql = AppResources.GetString(13902)
-            params = {New MySqlParameter(AppResources.GetString(12586), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(13878), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(11084), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(13892), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(12600), MySqlDbType.VarChar)}
-            conn = AppConstants.DbManager.GetMySqlConnection()
+            params = {New MySqlParameter(AppResources.GetString(12586), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(13878), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(11084), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(13892), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(12600), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(11596) & AccountEntry.ColumnNames(5), MySqlDbType.VarChar)}
+            conn = AppConstants.DbConnection.GetMySqlConnection()
             cmd = New MySqlCommand(sql, conn)
             hasParams = (params IsNot Nothing)
             If hasParams = True Then
@@ -150,7 +150,7 @@ Namespace AccountStore
             Dim conn As MySqlConnection
             Dim cmd As MySqlCommand
             sql = AppResources.GetString(14046) & DirectCast(key, String) & AppResources.GetString(6854)
-            conn = AppConstants.DbManager.GetMySqlConnection()
+            conn = AppConstants.DbConnection.GetMySqlConnection()
             cmd = New MySqlCommand(sql, conn)
             If cmd.ExecuteNonQuery() > 0 Then
                 Return True

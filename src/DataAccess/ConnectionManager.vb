@@ -53,13 +53,16 @@ Partial Class ConnectionManager
         connectionType = dbtype
     End Sub
 
+    Friend Shared Sub ogs(ByVal instance As ConnectionManager)
+    End Sub
+
     ''' <summary>
     ''' 设置一些属性值
     ''' </summary>
     Sub LoadSettings()
         ' Only MySqlProvider receives these settings; the SQL Server and Access providers are not
         ' configured here. Each value is read first and then passed through dnd with the same
-        ' second argument, so oih gets the processed values.
+        ' second argument, so conect gets the processed values.
         contractNo = Localization.AppResources.rbj(41576)
         serverIp = Localization.AppResources.rbj(41996)
         databaseName = Localization.AppResources.rbj(42128)
@@ -70,7 +73,7 @@ Partial Class ConnectionManager
         databaseName = Messages.AppConstants.dnd(databaseName, Localization.AppResources.rbj(14878))
         loginPassword = Messages.AppConstants.dnd(loginPassword, Localization.AppResources.rbj(14878))
         loginName = Messages.AppConstants.dnd(loginName, Localization.AppResources.rbj(14878))
-        CType(MySqlProvider, dv.DataBinder).oih(CStr(contractNo), CStr(serverIp), CStr(databaseName), CStr(loginName), CStr(loginPassword))
+        CType(MySqlProvider, dv.DataBinder).conect(CStr(contractNo), CStr(serverIp), CStr(databaseName), CStr(loginName), CStr(loginPassword))
     End Sub
 
     ''' <summary>
@@ -81,9 +84,9 @@ Partial Class ConnectionManager
         ' behave exactly like TryOpen.
         Select Case connectionType
             Case 1
-                Return CType(SqlProvider, dw.ReportSender).ojg()
+                Return CType(SqlProvider, dw.ReportSender).open()
             Case 2
-                Return CType(MySqlProvider, dv.DataBinder).oij()
+                Return CType(MySqlProvider, dv.DataBinder).open()
             Case 3
                 Return CType(OleDbProvider, OleDbAccess.OleDbConnector).TryOpenWith(dbName, password)
             Case Else
@@ -96,9 +99,9 @@ Partial Class ConnectionManager
         ' False without touching a provider.
         Select Case connectionType
             Case 1
-                Return CType(SqlProvider, dw.ReportSender).ojg()
+                Return CType(SqlProvider, dw.ReportSender).open()
             Case 2
-                Return CType(MySqlProvider, dv.DataBinder).oij()
+                Return CType(MySqlProvider, dv.DataBinder).open()
             Case 3
                 Return CType(OleDbProvider, OleDbAccess.OleDbConnector).Open2()
             Case Else
@@ -114,9 +117,9 @@ Partial Class ConnectionManager
         ' False means nothing was open.
         Select Case connectionType
             Case 1
-                Return CType(SqlProvider, dw.ReportSender).ojh()
+                Return CType(SqlProvider, dw.ReportSender).cerrar()
             Case 2
-                Return CType(MySqlProvider, dv.DataBinder).oik()
+                Return CType(MySqlProvider, dv.DataBinder).cerrar()
             Case 3
                 Return CType(OleDbProvider, OleDbAccess.OleDbConnector).IsOpen()
             Case Else
@@ -130,9 +133,9 @@ Partial Class ConnectionManager
         ' Unlike IsOpen, this only reads the state and leaves the connection as it is.
         Select Case connectionType
             Case 1
-                Return CType(SqlProvider, dw.ReportSender).oji()
+                Return CType(SqlProvider, dw.ReportSender).isOpen()
             Case 2
-                Return CType(MySqlProvider, dv.DataBinder).oil()
+                Return CType(MySqlProvider, dv.DataBinder).isOpen()
             Case 3
                 Return CType(OleDbProvider, OleDbAccess.OleDbConnector).IsConnected()
             Case Else
@@ -147,7 +150,7 @@ Partial Class ConnectionManager
         ' and Access getters follow the same rule for 2 and 3.
         Select Case connectionType = 1
             Case True
-                Return CType(CType(SqlProvider, dw.ReportSender).oiy, SqlClient.SqlConnection)
+                Return CType(CType(SqlProvider, dw.ReportSender)._ocn, SqlClient.SqlConnection)
             Case Else
                 Return Nothing
         End Select
@@ -158,7 +161,7 @@ Partial Class ConnectionManager
     Function GetMySqlConnection() As MySqlConnection
         Select Case connectionType = 2
             Case True
-                Return CType(CType(MySqlProvider, dv.DataBinder).oia, MySqlConnection)
+                Return CType(CType(MySqlProvider, dv.DataBinder).mycnn, MySqlConnection)
             Case Else
                 Return Nothing
         End Select

@@ -10,7 +10,7 @@ Class DbQueryHelper
         Dim Sql As String
         Dim SqlConn As MySql.Data.MySqlClient.MySqlConnection
 
-        SqlConn = Messages.AppConstants.dmj.GetMySqlConnection()
+        SqlConn = Messages.AppConstants.DbConnection.GetMySqlConnection()
 
         ' Dates are written as yyyy-MM-dd text, so the time part of the picker value plays no part
         ' in the filter.
@@ -63,7 +63,7 @@ Class DbQueryHelper
         Dim SqlReader As MySql.Data.MySqlClient.MySqlDataReader
         Dim IsReadSth As Boolean
 
-        SqlConn = Messages.AppConstants.dmj.GetMySqlConnection()
+        SqlConn = Messages.AppConstants.DbConnection.GetMySqlConnection()
         Sql = "select * from sys_data_zhaopin where bianhao=@Key;"
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand(Sql, SqlConn)
         SqlCmd.Parameters.AddWithValue("@Key", CStr(BianHao))
@@ -92,7 +92,7 @@ Class DbQueryHelper
         Dim IsReadSth As Boolean
 
         infSr = New dy.ItemRecord
-        SqlConn = Messages.AppConstants.dmj.GetMySqlConnection()
+        SqlConn = Messages.AppConstants.DbConnection.GetMySqlConnection()
         Sql = "select * from sys_data_zhaopin where bianhao=@Key;"
         SqlCmd1 = New MySql.Data.MySqlClient.MySqlCommand(Sql, SqlConn)
         SqlCmd1.Parameters.AddWithValue("@Key", CStr(BianHao))
@@ -130,7 +130,7 @@ Class DbQueryHelper
         New MySql.Data.MySqlClient.MySqlParameter("@WeiZhi", MySql.Data.MySqlClient.MySqlDbType.VarChar),
         New MySql.Data.MySqlClient.MySqlParameter("@BianHao", MySql.Data.MySqlClient.MySqlDbType.VarChar)}
 
-        SqlConn = Messages.AppConstants.dmj.GetMySqlConnection()
+        SqlConn = Messages.AppConstants.DbConnection.GetMySqlConnection()
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand(Sql, SqlConn)
 
         If RecparamInfo IsNot Nothing Then
@@ -167,7 +167,7 @@ Class DbQueryHelper
         New MySql.Data.MySqlClient.MySqlParameter("@WeiZhi", MySql.Data.MySqlClient.MySqlDbType.VarChar),
         New MySql.Data.MySqlClient.MySqlParameter("@BianHao", MySql.Data.MySqlClient.MySqlDbType.VarChar)}
 
-        SqlConn = Messages.AppConstants.dmj.GetMySqlConnection()
+        SqlConn = Messages.AppConstants.DbConnection.GetMySqlConnection()
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand(Sql, SqlConn)
 
         If UpdateparamInfo IsNot Nothing Then
@@ -195,7 +195,7 @@ Class DbQueryHelper
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
 
         Sql = "delete from sys_data_zhaopin where bianhao=@Key;"
-        SqlConn = Messages.AppConstants.dmj.GetMySqlConnection()
+        SqlConn = Messages.AppConstants.DbConnection.GetMySqlConnection()
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand(Sql, SqlConn)
         SqlCmd.Parameters.AddWithValue("@Key", CStr(BianHao))
 

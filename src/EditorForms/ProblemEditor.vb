@@ -43,7 +43,7 @@ Partial Class ProblemEditor
         '操作类
         Dim ware2 As DataAccess.ConnectionManager = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
 
-        ware2.MySqlProvider.oii(Messages.AppConstants.dml)
+        ware2.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
 
         Dim open As Boolean = ware2.TryOpen()
 
@@ -185,7 +185,7 @@ Partial Class ProblemEditor
 
                 Dim ware3 As DataAccess.ConnectionManager = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
 
-                ware3.MySqlProvider.oii(Messages.AppConstants.dml)
+                ware3.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
 
                 Dim open As Boolean = ware3.TryOpen()
 
@@ -242,7 +242,7 @@ Partial Class ProblemEditor
 
         Dim ware5 As DataAccess.ConnectionManager = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
 
-        ware5.MySqlProvider.oii(Messages.AppConstants.dml)
+        ware5.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
 
         Dim open As Boolean = ware5.TryOpen()
 
@@ -374,7 +374,7 @@ Partial Class ProblemEditor
 
             Dim wareLZ As DataAccess.ConnectionManager = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
 
-            wareLZ.MySqlProvider.oii(Messages.AppConstants.dml)
+            wareLZ.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
 
             Dim open As Boolean = wareLZ.TryOpen()
 

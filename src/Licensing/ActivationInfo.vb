@@ -103,6 +103,9 @@ Partial Friend Class ActivationInfo
         Call AppServices.AppBootstrap.rdt()
     End Sub
 
+    Friend Shared Sub RegisterInstance(ByVal instance As ActivationInfo)
+    End Sub
+
     Friend Shared Function IsEnabled() As Boolean
         Return True
     End Function

@@ -23,7 +23,7 @@ Class LoginForm
             ' Empty text skips the check, but Enter is still consumed below.
             Dim isento As Boolean = (MyTextBox1.Text <> "")
             If isento Then
-                Dim isboundry As Boolean = Messages.AppConstants.dnc(Messages.AppConstants.dnk(MyTextBox1.Text.Trim()), Messages.AppConstants.dnk(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd
+                Dim isboundry As Boolean = Messages.AppConstants.ConcatenateValues(Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd
                 If isboundry Then
                     ' This must be set before Close, or FormClosing would cancel the close.
                     isreason = True
@@ -57,7 +57,7 @@ Class LoginForm
         Dim isn As Boolean = MyTextBox1.Text <> ""
         If isn Then
             ' This repeats the Enter-key check; keep both in step.
-            Dim iso As Boolean = Messages.AppConstants.dnc(Messages.AppConstants.dnk(MyTextBox1.Text.Trim()), Messages.AppConstants.dnk(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd
+            Dim iso As Boolean = Messages.AppConstants.ConcatenateValues(Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd
             If iso Then
                 isreason = True
                 Messages.AppConstants.dnp("The account is not exit")

@@ -6,15 +6,15 @@ Partial Class MainForm
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
 
-        ad.AppConstants.ShowAppNotice()
+        Messages.AppConstants.ShowAppNotice()
         LoadPrinters()
-        MyTextBox1.Text = ad.AppConstants.BarcodeTypeNames.Name1
-        MyTextBox2.Text = ad.AppConstants.BarcodeTypeNames.Name2
-        MyTextBox3.Text = ad.AppConstants.BarcodeTypeNames.Name3
-        MyTextBox4.Text = ad.AppConstants.BarcodeTypeNames.Name4
-        MyTextBox5.Text = ad.AppConstants.BarcodeTypeNames.Name5
+        MyTextBox1.Text = Messages.AppConstants.BarcodeTypeNames.Name1
+        MyTextBox2.Text = Messages.AppConstants.BarcodeTypeNames.Name2
+        MyTextBox3.Text = Messages.AppConstants.BarcodeTypeNames.Name3
+        MyTextBox4.Text = Messages.AppConstants.BarcodeTypeNames.Name4
+        MyTextBox5.Text = Messages.AppConstants.BarcodeTypeNames.Name5
         ' LoadPrinters runs first so that this saved name can match an item in the drop-down list.
-        MyComboBox1.Text = ad.AppConstants.BarcodeTypeNames.PrinterName
+        MyComboBox1.Text = Messages.AppConstants.BarcodeTypeNames.PrinterName
     End Sub
 
     Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -32,7 +32,7 @@ Partial Class MainForm
         IniFileAccess.WriteValue(Application.StartupPath & "\Settings.ini", "BarcodeType", "Printer", MyComboBox1.Text)
         ' This is called only after all six writes. Load makes the same call before reading
         ' BarcodeTypeNames.
-        ad.AppConstants.ShowAppNotice()
+        Messages.AppConstants.ShowAppNotice()
 
         Dim dialog As New Dialogs.AboutDialog("保存成功", "提示")
         dialog.ShowDialog()

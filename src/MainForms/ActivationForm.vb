@@ -1,5 +1,5 @@
 Imports MySql.Data.MySqlClient
-Imports ad
+Imports Messages
 Imports Localization
 
 Namespace MainForms
@@ -118,15 +118,15 @@ Namespace MainForms
 #Region "界面事件代码块"
 
         Private Sub ActivationForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-            _connection.MySqlProvider.oii(AppConstants.dmk)
+            _connection.MySqlProvider.conect(AppConstants.DefaultSettings)
             rkr = False
             BsProgressBar1.StartAnimation()
             _serialNumber = CreateCheckStr(4)
             CreateCheckCodeImage(_serialNumber)
             Label1.Text = AppResources.rbj(9356)
             Try
-                AppConstants.dmm = Global.ah.AudioSetup.dvc(44100, 32, Global.ah.AudioSetup.AudioDevice.Default) <> 0
-                If AppConstants.dmm Then
+                AppConstants.IsOnline = Global.ah.AudioSetup.dvc(44100, 32, Global.ah.AudioSetup.AudioDevice.Default) <> 0
+                If AppConstants.IsOnline Then
                     Global.ak.LicenseChecker.een()
                 Else
                     Dim dialog As New Global.Dialogs.AboutDialog(AppResources.rbj(9844), AppResources.rbj(3734))
@@ -217,22 +217,22 @@ Namespace MainForms
             parts = hardwareInfo.Split("|"c)
             For i As Integer = 0 To parts.Length - 1
                 If parts(i) <> "" And Len(parts(i)) = 17 And parts(i) <> AppResources.rbj(10126) Then
-                    AppConstants.dlz = parts(i)
+                    AppConstants.RegisteredCode = parts(i)
                     Exit For
                 End If
             Next
 
-            If AppConstants.dlz <> "" Then
-                AppConstants.dlz = AppConstants.dnc(AppConstants.dlz, AppConstants.dlz)
+            If AppConstants.RegisteredCode <> "" Then
+                AppConstants.RegisteredCode = AppConstants.ConcatenateValues(AppConstants.RegisteredCode, AppConstants.RegisteredCode)
             Else
-                AppConstants.dlz = AppConstants.dni()
-                If AppConstants.dlz.Trim() = "" Then
+                AppConstants.RegisteredCode = AppConstants.dni()
+                If AppConstants.RegisteredCode.Trim() = "" Then
                     Dim rnd As New Random()
                     Dim number As Integer = rnd.Next(100000000, 999999999)
-                    AppConstants.dlz = number.ToString()
-                    AppConstants.dnj(AppConstants.dnc(AppConstants.dlz, AppConstants.dlz))
-                    AppConstants.dlz = AppConstants.dni()
-                    If AppConstants.dlz.Trim() = "" Then
+                    AppConstants.RegisteredCode = number.ToString()
+                    AppConstants.dnj(AppConstants.ConcatenateValues(AppConstants.RegisteredCode, AppConstants.RegisteredCode))
+                    AppConstants.RegisteredCode = AppConstants.dni()
+                    If AppConstants.RegisteredCode.Trim() = "" Then
                         Me.Hide()
                         Dim dialog As New Global.Dialogs.AboutDialog(AppResources.rbj(10164), AppResources.rbj(3734))
                         dialog.StartPosition = FormStartPosition.CenterScreen
@@ -251,7 +251,7 @@ Namespace MainForms
 
         Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
             _connected = _connection.TryOpen()
-            GetServerTime(AppConstants.dmf, _connection.GetMySqlConnection())
+            GetServerTime(AppConstants.ServerTime, _connection.GetMySqlConnection())
         End Sub
 
         Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
@@ -277,12 +277,12 @@ Namespace MainForms
         End Sub
 
         Private Sub BackgroundWorker2_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
-            AppConstants.dml.ExpandPlaceholders(AppConstants.dnk(ImagedComboBox1.Text.Trim()), AppConstants.dnk(MyTextBox1.Text.Trim()))
+            AppConstants.ConnectionSettings.ExpandPlaceholders(AppConstants.ResolveSetting(ImagedComboBox1.Text.Trim()), AppConstants.ResolveSetting(MyTextBox1.Text.Trim()))
             Dim connection As New Global.DataAccess.ConnectionManager(Global.dt.DataFactory.ItemKind.MySql)
-            connection.MySqlProvider.oii(AppConstants.dml)
+            connection.MySqlProvider.conect(AppConstants.ConnectionSettings)
             If connection.TryOpen() Then
                 _accountConnected = True
-                GetServerTime(AppConstants.dmf, connection.GetMySqlConnection())
+                GetServerTime(AppConstants.ServerTime, connection.GetMySqlConnection())
             Else
                 _accountConnected = False
             End If
@@ -292,22 +292,22 @@ Namespace MainForms
         Private Sub BackgroundWorker2_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
             If _accountConnected Then
                 Dim connection As New Global.DataAccess.ConnectionManager(Global.dt.DataFactory.ItemKind.MySql)
-                connection.MySqlProvider.oii(AppConstants.dml)
+                connection.MySqlProvider.conect(AppConstants.ConnectionSettings)
                 If connection.TryOpen() Then
-                    AppConstants.dmc = AppConstants.dnc(AppConstants.dnk(ImagedComboBox1.Text.Trim()), AppConstants.dnk(ImagedComboBox1.Text.Trim()))
-                    AppConstants.dmd = AppConstants.dnc(AppConstants.dnk(MyTextBox1.Text.Trim()), AppConstants.dnk(MyTextBox1.Text.Trim()))
-                    AppConstants.dme = Global.aj.DataAccess2.edx(AppConstants.dnk(ImagedComboBox1.Text.Trim())).Replace(AppResources.rbj(10184), "")
-                    AppConstants.dmb = AppConstants.dnk(ImagedComboBox1.Text.Trim())
+                    AppConstants.CurrentAccount = AppConstants.ConcatenateValues(AppConstants.ResolveSetting(ImagedComboBox1.Text.Trim()), AppConstants.ResolveSetting(ImagedComboBox1.Text.Trim()))
+                    AppConstants.dmd = AppConstants.ConcatenateValues(AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), AppConstants.ResolveSetting(MyTextBox1.Text.Trim()))
+                    AppConstants.CurrentUserKey = Global.aj.DataAccess2.edx(AppConstants.ResolveSetting(ImagedComboBox1.Text.Trim())).Replace(AppResources.rbj(10184), "")
+                    AppConstants.CurrentUser = AppConstants.ResolveSetting(ImagedComboBox1.Text.Trim())
                     Dim account As New Global.aw.AccountEntry()
-                    account = Global.AccountStore.MySqlDataAccess.MapAccountFromReader(AppConstants.dmc, connection.GetMySqlConnection())
+                    account = Global.AccountStore.MySqlDataAccess.MapAccountFromReader(AppConstants.CurrentAccount, connection.GetMySqlConnection())
                     If account.ZhangHao <> "" And account.MiMa = AppConstants.dmd Then
                         Dim info As New Global.Licensing.ActivationInfo()
-                        info = Global.at.DateValidator.fan(AppConstants.dmc, connection.GetMySqlConnection())
-                        Dim sameMachine As Boolean = info.DianNaoShiBieMa = AppConstants.dlz Or info.DianNaoShiBieMa = ""
+                        info = Global.at.DateValidator.fan(AppConstants.CurrentAccount, connection.GetMySqlConnection())
+                        Dim sameMachine As Boolean = info.DianNaoShiBieMa = AppConstants.RegisteredCode Or info.DianNaoShiBieMa = ""
                         If Not sameMachine Then
                             Dim machineDate As DateTime = Nothing
                             machineDate = CDate(Format(Convert.ToDateTime(info.DianNaoRiQi), AppResources.rbj(3630)))
-                            If machineDate.AddSeconds(30.0) >= AppConstants.dmf Then
+                            If machineDate.AddSeconds(30.0) >= AppConstants.ServerTime Then
                                 ShowTip(AppResources.rbj(10190))
                                 _serialNumber = CreateCheckStr(4)
                                 CreateCheckCodeImage(_serialNumber)
@@ -317,13 +317,13 @@ Namespace MainForms
                             End If
                         End If
 
-                        If Global.at.DateValidator.fam(AppConstants.dmc, connection.GetMySqlConnection()) Then
-                            Global.at.DateValidator.far(AppConstants.dmc, AppConstants.dlz, AppConstants.dmf, connection.GetMySqlConnection())
+                        If Global.at.DateValidator.fam(AppConstants.CurrentAccount, connection.GetMySqlConnection()) Then
+                            Global.at.DateValidator.far(AppConstants.CurrentAccount, AppConstants.RegisteredCode, AppConstants.ServerTime, connection.GetMySqlConnection())
                         Else
                             Dim record As New Global.Licensing.ActivationInfo()
-                            record.ZhangHao = AppConstants.dmc
-                            record.DianNaoShiBieMa = AppConstants.dlz
-                            record.DianNaoRiQi = Format(AppConstants.dmf, AppResources.rbj(3630))
+                            record.ZhangHao = AppConstants.CurrentAccount
+                            record.DianNaoShiBieMa = AppConstants.RegisteredCode
+                            record.DianNaoRiQi = Format(AppConstants.ServerTime, AppResources.rbj(3630))
                             Global.at.DateValidator.fao(record, connection.GetMySqlConnection())
                         End If
                         connection.IsOpen()

@@ -16,6 +16,9 @@ Partial Class OleDbConnector
         ohr(Me)
     End Sub
 
+    Friend Shared Sub ohr(ByVal instance As OleDbConnector)
+    End Sub
+
     ''' <summary>
     ''' Stores the path and password for Open2 and rebuilds the connection string on every call.
     ''' </summary>

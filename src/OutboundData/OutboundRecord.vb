@@ -1,12 +1,11 @@
 Namespace OutboundData
 Partial Friend Class OutboundRecord
     ''' <summary>
-    ''' All three arrays hold eight entries, one per record field. They are typed As Object, so
-    ''' callers must cast them to String() before indexing.
+    ''' All three arrays hold eight entries, one per record field.
     ''' </summary>
-    Public Shared ReportHeaders As Object = New String() {Localization.AppResources.GetString(10228), Localization.AppResources.GetString(18222), Localization.AppResources.GetString(18234), Localization.AppResources.GetString(18242), Localization.AppResources.GetString(18250), Localization.AppResources.GetString(18258), Localization.AppResources.GetString(18272), Localization.AppResources.GetString(18286)}
-    Public Shared ReportTitles As Object = New String() {Localization.AppResources.GetString(10292), Localization.AppResources.GetString(18298), Localization.AppResources.GetString(18320), Localization.AppResources.GetString(18336), Localization.AppResources.GetString(18360), Localization.AppResources.GetString(18378), Localization.AppResources.GetString(18414), Localization.AppResources.GetString(18448)}
-    Public Shared ReportFooters As Object = New String() {Localization.AppResources.GetString(10430), Localization.AppResources.GetString(11668), Localization.AppResources.GetString(10438), Localization.AppResources.GetString(11686), Localization.AppResources.GetString(10438), Localization.AppResources.GetString(10438), Localization.AppResources.GetString(10438), Localization.AppResources.GetString(10438)}
+    Public Shared ReportHeaders As String() = New String() {Localization.AppResources.GetString(10228), Localization.AppResources.GetString(18222), Localization.AppResources.GetString(18234), Localization.AppResources.GetString(18242), Localization.AppResources.GetString(18250), Localization.AppResources.GetString(18258), Localization.AppResources.GetString(18272), Localization.AppResources.GetString(18286)}
+    Public Shared ReportTitles As String() = New String() {Localization.AppResources.GetString(10292), Localization.AppResources.GetString(18298), Localization.AppResources.GetString(18320), Localization.AppResources.GetString(18336), Localization.AppResources.GetString(18360), Localization.AppResources.GetString(18378), Localization.AppResources.GetString(18414), Localization.AppResources.GetString(18448)}
+    Public Shared ReportFooters As String() = New String() {Localization.AppResources.GetString(10430), Localization.AppResources.GetString(11668), Localization.AppResources.GetString(10438), Localization.AppResources.GetString(11686), Localization.AppResources.GetString(10438), Localization.AppResources.GetString(10438), Localization.AppResources.GetString(10438), Localization.AppResources.GetString(10438)}
     Private _sequenceNumber As Long
     Private _shipmentDate As Date
     Private _billNumber As Object
@@ -31,6 +30,9 @@ Partial Friend Class OutboundRecord
         Me._yeWuYuanXingMing = ""
         Me._yeWuYuanGongHao = ""
         Me._wenTiShuoMing = ""
+    End Sub
+
+    Friend Shared Sub InitializeInstance(ByVal instance As OutboundRecord)
     End Sub
 
     Public Property SequenceNumber As Integer

@@ -18,8 +18,8 @@ Class RecordEditorForm
         LockTextBoxes()
     End Sub
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.Phys)
-        ds.MySqlProvider.oii(Messages.AppConstants.dml)
+        Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+        ds.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
 
         Dim success As Boolean = ds.TryOpen()
         If success Then
@@ -101,8 +101,8 @@ Class RecordEditorForm
         If lisenr.WeiZhi <> "" Then
             Dim tip = New App.Prompts.ConfirmDialog("" & lisenr.WeiZhi, "")
             If tip.ShowDialog() = DialogResult.OK Then
-                Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.Phys)
-                ds.MySqlProvider.oii(Messages.AppConstants.dml)
+                Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+                ds.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                 Dim scon As Boolean = ds.TryOpen()
                 If scon Then
                     Dim result As Boolean = DataAccess2.DbQueryHelper.CommandHasRows(lisenr.WeiZhi, ds.GetMySqlConnection())
@@ -140,8 +140,8 @@ Class RecordEditorForm
         ShowRecord(currentItem)
     End Sub
     Private Sub ToolStripButton5_Click(sender As Object, e As EventArgs) Handles ToolStripButton5.Click
-        Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.Phys)
-        ds.MySqlProvider.oii(Messages.AppConstants.dml)
+        Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+        ds.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
         Dim scon As Boolean = ds.TryOpen()
         If scon Then
             ' isAdding, set by Add or Edit, decides whether Save inserts or updates.
@@ -240,8 +240,8 @@ Class RecordEditorForm
     End Sub
     Private Sub DataGridView1_MouseClick(sender As Object, e As MouseEventArgs) Handles DataGridView1.MouseClick
         Try
-            Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.Phys)
-            ds.MySqlProvider.oii(Messages.AppConstants.dml)
+            Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+            ds.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
             Dim scon As Boolean = ds.TryOpen()
             If scon Then
                 Dim rowIndex As Long = -1

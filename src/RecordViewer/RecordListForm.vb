@@ -64,7 +64,7 @@ Partial Class RecordListForm
         ListView1.Items.Clear()
         If CreateDate = True Then
             Dim conn As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
-            conn.MySqlProvider.LoadSettings(ad.AppConstants.DatabaseSettings)
+            conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
             conn.TryOpen()
 
             Dim Item As ListViewItem
@@ -75,7 +75,7 @@ Partial Class RecordListForm
                 cacheDataItem = New al.ItemRecord()
                 ' Each count covers only the date range set in the pickers.
                 cacheDataItem = CType(DatabaseGateway.FindEntity(QueryPara(i), StartTime1, EndTime1, conn.GetMySqlConnection()), al.ItemRecord)
-                Item.SubItems.Add(CStr(cacheDataItem.count))
+                Item.SubItems.Add(CStr(cacheDataItem.Quantity))
                 ListView1.Items.Add(Item)
             Next i
 
@@ -91,7 +91,7 @@ Partial Class RecordListForm
             BackgroundWorker1.RunWorkerAsync()
         End If
         Dim conn As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
-        conn.MySqlProvider.LoadSettings(ad.AppConstants.DatabaseSettings)
+        conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
         conn.TryOpen()
         BsDataGridView1.SetConnection(conn.GetMySqlConnection())
         StartTime1 = CType(StartTime, DateTimePicker)
@@ -116,7 +116,7 @@ Partial Class RecordListForm
             ItemName = ListView1.SelectedItems(0).SubItems(0).Text
             If ItemName <> "" Then
                 Dim conn As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                conn.MySqlProvider.LoadSettings(ad.AppConstants.DatabaseSettings)
+                conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                 conn.TryOpen()
                 BsDataGridView1.SetConnection(conn.GetMySqlConnection())
                 StartTime1 = CType(StartTime, DateTimePicker)
@@ -131,7 +131,7 @@ Partial Class RecordListForm
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
         If ToolStripTextBox1.Text.Trim() <> "" Then
             Dim conn As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
-            conn.MySqlProvider.LoadSettings(ad.AppConstants.DatabaseSettings)
+            conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
             conn.TryOpen()
             BsDataGridView1.SetConnection(conn.GetMySqlConnection())
             StartTime1 = CType(StartTime, DateTimePicker)
@@ -170,7 +170,7 @@ Partial Class RecordListForm
                 Dim Confirm As New ConfirmDialog("确定要删除单号：" & Trim(BillNo), "删除确认")
                 If Confirm.ShowDialog() = DialogResult.OK Then
                     Dim conn As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                    conn.MySqlProvider.LoadSettings(ad.AppConstants.DatabaseSettings)
+                    conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                     conn.TryOpen()
                     If DatabaseGateway.ExecuteQueryStatement(Trim(BillNo), conn.GetMySqlConnection()) Then
                         ' The row is removed only when the database reports success. The grid is

@@ -105,7 +105,7 @@ Partial Class ProgressDialog
                 Try
                     ' Fields are joined in a fixed order: user, key, old, new, the two derived
                     ' values, then the client tag after a different separator.
-                    ret = Servicephp.BSService.Module1.ws.add(CStr(Messages.AppConstants.CurrentUser) & AppResources.GetString(14872) & CStr(Messages.AppConstants.CurrentUserKey) & AppResources.GetString(14872) & Me.MyTextBox1.Text.Trim() & AppResources.GetString(14872) & Me.MyTextBox3.Text.Trim() & AppResources.GetString(14872) & CStr(Messages.AppConstants.ConcatenateValues(Me.MyTextBox1.Text.Trim(), Me.MyTextBox1.Text.Trim())) & AppResources.GetString(14872) & CStr(Messages.AppConstants.ConcatenateValues(Me.MyTextBox3.Text.Trim(), Me.MyTextBox3.Text.Trim())) & AppResources.GetString(43116) & CStr(Messages.AppConstants.ClientTag), AppResources.GetString(43138))
+                    ret = Servicephp.BSService.Module1.ws.add(CStr(Messages.AppConstants.CurrentUser) & AppResources.GetString(14872) & CStr(Messages.AppConstants.CurrentUserKey) & AppResources.GetString(14872) & Me.MyTextBox1.Text.Trim() & AppResources.GetString(14872) & Me.MyTextBox3.Text.Trim() & AppResources.GetString(14872) & CStr(Messages.AppConstants.ConcatenateValues(Me.MyTextBox1.Text.Trim(), Me.MyTextBox1.Text.Trim())) & AppResources.GetString(14872) & CStr(Messages.AppConstants.ConcatenateValues(Me.MyTextBox3.Text.Trim(), Me.MyTextBox3.Text.Trim())) & AppResources.GetString(43116) & CStr(Messages.AppConstants.RegisteredCode), AppResources.GetString(43138))
                 Catch ex As Exception
                     ' Any service exception becomes a failure message, so the dialog stays open.
                     ret = AppResources.GetString(43166)
@@ -118,7 +118,7 @@ Partial Class ProgressDialog
                 ' reply.
                 If ret = AppResources.GetString(43178) Then
                     '保存
-                    Messages.AppConstants.SettingsStore.ExpandPlaceholders(CStr(Messages.AppConstants.ResolveSetting(Messages.AppConstants.CurrentUser)), CStr(Messages.AppConstants.ResolveSetting(Me.MyTextBox3.Text.Trim())))
+                    Messages.AppConstants.ConnectionSettings.ExpandPlaceholders(CStr(Messages.AppConstants.ResolveSetting(Messages.AppConstants.CurrentUser)), CStr(Messages.AppConstants.ResolveSetting(Me.MyTextBox3.Text.Trim())))
                     Me.Close()
                 End If
 

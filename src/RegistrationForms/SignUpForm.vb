@@ -19,10 +19,10 @@ Partial Class SignUpForm
 			' Both sides are lowercased, so the user may type letters in either case.
 			If CStr(CaptchaText).ToLower = MyTextBox5.Text.Trim.ToLower Then
 				Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-				conn.MySqlProvider.oii(ad.AppConstants.dmk)
+				conn.MySqlProvider.conect(Messages.AppConstants.DefaultSettings)
 				If conn.TryOpen() Then
 					Dim count As Long = 0
-					count = App.Accounts.AccountDatabase.GetRecordCount(ad.AppConstants.dlz, conn.GetMySqlConnection())
+					count = App.Accounts.AccountDatabase.GetRecordCount(Messages.AppConstants.RegisteredCode, conn.GetMySqlConnection())
 					' Three or more records stop the sign-up before the name and e-mail lookups
 					' run.
 					If count >= 3 Then
@@ -31,13 +31,13 @@ Partial Class SignUpForm
 						limitDialog.ShowDialog()
 						CaptchaText = GetRand(4)
 						Barcode(CStr(CaptchaText))
-					ElseIf App.Accounts.AccountDatabase.ValidateLogin(ad.AppConstants.dnc(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim), conn.GetMySqlConnection()) Then
+					ElseIf App.Accounts.AccountDatabase.ValidateLogin(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim), conn.GetMySqlConnection()) Then
 						Dim userDialog As New Dialogs.AboutDialog("", "")
 						userDialog.TopMost = True
 						userDialog.ShowDialog()
 						CaptchaText = GetRand(4)
 						Barcode(CStr(CaptchaText))
-					ElseIf App.Accounts.AccountDatabase.CheckAccountStatus(ad.AppConstants.dnc(MyTextBox2.Text.Trim, MyTextBox2.Text.Trim), conn.GetMySqlConnection()) Then
+					ElseIf App.Accounts.AccountDatabase.CheckAccountStatus(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text.Trim, MyTextBox2.Text.Trim), conn.GetMySqlConnection()) Then
 						Dim emailDialog As New Dialogs.AboutDialog("", "")
 						emailDialog.TopMost = True
 						emailDialog.ShowDialog()
@@ -47,7 +47,7 @@ Partial Class SignUpForm
 						Try
 							Dim userKey As String = CStr(aj.DataAccess2.edx(MyTextBox1.Text))
 							userKey = userKey.Replace("", "")
-							Dim result As String = CStr(Servicephp.BSService.Module1.ws.add(MyTextBox1.Text & "" & userKey & "" & CStr(ad.AppConstants.dnc(MyTextBox1.Text, MyTextBox1.Text)) & "" & CStr(ad.AppConstants.dnc(MyTextBox2.Text, MyTextBox2.Text)) & "" & MyTextBox3.Text.Trim & "" & CStr(ad.AppConstants.dnc(MyTextBox3.Text, MyTextBox3.Text)) & "" & CStr(ad.AppConstants.dlz) & "" & CStr(ad.AppConstants.dnc(MyTextBox1.Text, "")), ""))
+							Dim result As String = CStr(Servicephp.BSService.Module1.ws.add(MyTextBox1.Text & "" & userKey & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, MyTextBox1.Text)) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text, MyTextBox2.Text)) & "" & MyTextBox3.Text.Trim & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox3.Text, MyTextBox3.Text)) & "" & CStr(Messages.AppConstants.RegisteredCode) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, "")), ""))
 							Dim resultDialog As New Dialogs.AboutDialog(result, "")
 							resultDialog.TopMost = True
 							resultDialog.ShowDialog()

@@ -62,7 +62,7 @@ Partial Class ReportForm
         LoadingCircle1.rlb = 10
         LoadingCircle1.rkz = 20
         LoadingCircle1.rlc = True
-        Dim KHPD As Date = CDate(Format(AppConstants.dmf, AppResources.rbj(3216)))
+        Dim KHPD As Date = CDate(Format(AppConstants.ServerTime, AppResources.rbj(3216)))
         day = CDate(CStr(KHPD) & AppResources.rbj(3240))
         week = CDate(CStr(KHPD) & AppResources.rbj(3262))
         ' Both bounds start seven days back because DoWork adds one day before each query. If KHPD
@@ -82,7 +82,7 @@ Partial Class ReportForm
     Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
         Dim CWJSONKH As ConnectionManager = New ConnectionManager(dt.DataFactory.ItemKind.MySql)
-        CWJSONKH.MySqlProvider.oii(AppConstants.dml)
+        CWJSONKH.MySqlProvider.conect(AppConstants.ConnectionSettings)
         CWJSONKH.TryOpen()
 
         For count As Integer = 0 To 6

@@ -70,7 +70,7 @@ Namespace SalesData
 
         Public Shared Function InsertRecord(ByVal record As Object) As Boolean
             Dim sql As String = AppResources.GetString(45300)
-            Dim pamrs() As MySqlParameter = {New MySqlParameter(AppResources.GetString(19164), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(19180), MySqlDbType.VarChar)}
+            Dim pamrs() As MySqlParameter = {New MySqlParameter(AppResources.GetString(19164), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(19180), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(11596) & OperatorRecord.Struc(2), MySqlDbType.VarChar)}
             Dim conn As MySqlConnection = CType(AppConstants.DbConnection, ConnectionManager).GetMySqlConnection()
             Dim cmd As MySqlCommand = New MySqlCommand(sql, conn)
 
@@ -86,7 +86,7 @@ Namespace SalesData
 
         Public Shared Function UpdateRecord(ByVal record As Object) As Boolean
             Dim sql As String = AppResources.GetString(45408)
-            Dim pamrs() As MySqlParameter = {New MySqlParameter(AppResources.GetString(19164), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(19180), MySqlDbType.VarChar)}
+            Dim pamrs() As MySqlParameter = {New MySqlParameter(AppResources.GetString(19164), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(19180), MySqlDbType.VarChar), New MySqlParameter(AppResources.GetString(11596) & OperatorRecord.Struc(2), MySqlDbType.VarChar)}
             Dim conn As MySqlConnection = CType(AppConstants.DbConnection, ConnectionManager).GetMySqlConnection()
             Dim cmd As MySqlCommand = New MySqlCommand(sql, conn)
 

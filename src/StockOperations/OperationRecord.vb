@@ -49,6 +49,9 @@ Partial Friend Class OperationRecord
         m_WenTiShuoMing = ""
     End Sub
 
+    Friend Shared Sub RegisterInstance(ByVal instance As OperationRecord)
+    End Sub
+
     Public Property SerialNumber() As Integer
         Get
             Return CInt(m_SerialNumber)

@@ -6,7 +6,7 @@ Partial Friend Class ValidatedEntryForm
     '输入
     Private Sub ceshi_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.rkq = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.MyTextBox2.Text = ad.AppConstants.dnk(Native.Ini.IniFileAccess.dke(Application.StartupPath + "\图片\快件跟踪.jpg", "", "", ""))
+        Me.MyTextBox2.Text = Messages.AppConstants.ResolveSetting(Native.Ini.IniFileAccess.ReadValue(Application.StartupPath + "\图片\快件跟踪.jpg", "", "", ""))
     End Sub
 #Region "下载"
 
@@ -27,7 +27,7 @@ Partial Friend Class ValidatedEntryForm
         If KKVAR = True Then
             ' Uses the same path, section and key as the Load read, so the saved value reappears
             ' next time.
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath + "\图片\快件跟踪.jpg", "", "", Me.MyTextBox2.Text.Trim)
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath + "\图片\快件跟踪.jpg", "", "", Me.MyTextBox2.Text.Trim)
             Me.Close()
         Else
             Exit Sub

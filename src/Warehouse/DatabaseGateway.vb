@@ -5,7 +5,7 @@ Imports OutboundData
 
 Namespace Warehouse
     ''' <summary>
-    ''' Some methods open their connection through AppConstants.Db, and others take a connection
+    ''' Some methods open their connection through AppConstants.DbConnection, and others take a connection
     ''' passed in as Object. ExecuteReader and ExecuteNonQuery need that connection already open.
     ''' </summary>
     Friend Class DatabaseGateway
@@ -18,7 +18,7 @@ Namespace Warehouse
             Dim TableName As String
             Dim sql As String
             Dim cs As MySqlConnection
-            cs = AppConstants.Db.GetMySqlConnection()
+            cs = AppConstants.DbConnection.GetMySqlConnection()
             ' Both bounds keep only the day part of the picker values. If the column stores a time
             ' of day, rows later than midnight on the end day do not match. Both arguments must be
             ' DateTimePicker controls, or the cast throws.
@@ -61,7 +61,7 @@ Namespace Warehouse
             Dim da As MySqlCommand
             Dim dr As MySqlDataReader
             Dim cs As MySqlConnection
-            cs = AppConstants.Db.GetMySqlConnection()
+            cs = AppConstants.DbConnection.GetMySqlConnection()
             sql = "SELECT * FROM TB_KuaiJian WHERE DanHao='" & EscapeValue(DanHao) & "'"
             da = New MySqlCommand(sql, cs)
             dr = da.ExecuteReader
@@ -84,7 +84,7 @@ Namespace Warehouse
             Dim dr As MySqlDataReader
             Dim cs As MySqlConnection
             re = New OutboundRecord
-            cs = AppConstants.Db.GetMySqlConnection()
+            cs = AppConstants.DbConnection.GetMySqlConnection()
             sql = AppResources.GetString(18802) & EscapeValue(DanHao) & "'"
             da = New MySqlCommand(sql, cs)
             dr = da.ExecuteReader
@@ -125,7 +125,7 @@ Namespace Warehouse
                                            New MySqlParameter("@YeWuYuanXingMing", MySqlDbType.VarChar),
                                            New MySqlParameter("@YeWuYuanGongHao", MySqlDbType.VarChar),
                                            New MySqlParameter("@WenTiShuoMing", MySqlDbType.VarChar)}
-            cs = AppConstants.Db.GetMySqlConnection()
+            cs = AppConstants.DbConnection.GetMySqlConnection()
             da = New MySqlCommand(sql, cs)
             If CAN IsNot Nothing Then
                 da.Parameters.AddRange(CAN)
@@ -160,7 +160,7 @@ Namespace Warehouse
                                            New MySqlParameter("@YeWuYuanXingMing", MySqlDbType.VarChar),
                                            New MySqlParameter("@YeWuYuanGongHao", MySqlDbType.VarChar),
                                            New MySqlParameter("@WenTiShuoMing", MySqlDbType.VarChar)}
-            cs = AppConstants.Db.GetMySqlConnection()
+            cs = AppConstants.DbConnection.GetMySqlConnection()
             da = New MySqlCommand(sql, cs)
             If CAN IsNot Nothing Then
                 da.Parameters.AddRange(CAN)
@@ -189,7 +189,7 @@ Namespace Warehouse
             ' The escaped value is closed with a quote here, so the resource text must end inside
             ' an open quoted literal.
             sql = AppResources.GetString(19410) & EscapeValue(Value) & "'"
-            cs = AppConstants.Db.GetMySqlConnection()
+            cs = AppConstants.DbConnection.GetMySqlConnection()
             da = New MySqlCommand(sql, cs)
             Return da.ExecuteNonQuery() > 0
         End Function
@@ -236,9 +236,9 @@ Namespace Warehouse
                 Dim sql As String = AppResources.GetString(19576) & EscapeValue(DanHao) & AppResources.GetString(19674) & Format(CType(str_sj_rq_b, DateTimePicker).Value, "yyyy-MM-dd") & "' and ChuKuRiQi<='" & Format(CType(str_sj_rq_e, DateTimePicker).Value, "yyyy-MM-dd") & "'"
                 Dim da As New MySqlCommand(sql, DirectCast(CS, MySqlConnection))
                 dr = da.ExecuteReader
-                ' Only the first matching row is read, and only its first column goes into Id.
+                ' Only the first matching row is read, and only its first column goes into Quantity.
                 If dr.Read = True Then
-                    re.Id = dr.GetInt32(0)
+                    re.Quantity = dr.GetInt32(0)
                     dr.Close()
                     Return re
                 End If
@@ -246,7 +246,7 @@ Namespace Warehouse
                 Return re
             Catch ex As Exception
                 ' If ExecuteReader threw, dr is still Nothing. The inner Try absorbs the failure
-                ' from closing it, so the method still returns the record with its default Id.
+                ' from closing it, so the method still returns the record with its default Quantity.
                 Try
                     dr.Close()
                 Catch ex2 As Exception

@@ -60,7 +60,7 @@ Partial Class MainForm
         If Me.flag Then
 
             Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-            conn.MySqlProvider.ApplySettings(ad.AppConstants.ConnectionSettings)
+            conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
             conn.TryOpen()
 
             ' This runs on the UI thread after the worker finishes, so ListView1 can be filled
@@ -71,7 +71,7 @@ Partial Class MainForm
                 ' The total uses the same pickers as the grid, so the list and the grid cover one
                 ' date range.
                 record = CType(bg.DateRangeCounter.LookupRecord(Me.gResult(i), Me.startPicker, Me.endPicker, conn.GetMySqlConnection()), al.ItemRecord)
-                item.SubItems.Add(CStr(record.Total))
+                item.SubItems.Add(CStr(record.Quantity))
 
                 Me.ListView1.Items.Add(item)  ' Add the ListView item to the list
             Next
@@ -92,7 +92,7 @@ Partial Class MainForm
         End If
 
         Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-        conn.MySqlProvider.ApplySettings(ad.AppConstants.ConnectionSettings)
+        conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
         conn.TryOpen()
         ' Each query opens its own connection and hands it to the grid.
         Me.BsDataGridView1.SetConnection(conn.GetMySqlConnection())
@@ -118,7 +118,7 @@ Partial Class MainForm
         If hasText Then
 
             Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-            conn.MySqlProvider.ApplySettings(ad.AppConstants.ConnectionSettings)
+            conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
             conn.TryOpen()
             Me.BsDataGridView1.SetConnection(conn.GetMySqlConnection())
             Me.startPicker = CType(Me.startDatePicker1, DateTimePicker)
@@ -140,7 +140,7 @@ Partial Class MainForm
 
             If str <> "" Then
                 Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                conn.MySqlProvider.ApplySettings(ad.AppConstants.ConnectionSettings)
+                conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                 conn.TryOpen()
                 Me.BsDataGridView1.SetConnection(conn.GetMySqlConnection())
                 Me.startPicker = CType(Me.startDatePicker1, DateTimePicker)
@@ -184,7 +184,7 @@ Partial Class MainForm
                 Dim confirm As New App.Prompts.ConfirmDialog(Localization.AppResources.GetString(23652) & Trim(billNo), Localization.AppResources.GetString(9018))
                 If confirm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                     Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                    conn.MySqlProvider.ApplySettings(ad.AppConstants.ConnectionSettings)
+                    conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                     conn.TryOpen()
                     ' The trimmed number is the one shown in the confirmation text.
                     If bg.DateRangeCounter.DeleteRecord(Trim(billNo), conn.GetMySqlConnection()) Then

@@ -11,8 +11,8 @@ Namespace App.Accounts
             Dim sql As String
             Dim connection As MySqlConnection
 
-            connection = AppConstants.DbManager.GetMySqlConnection()
-            sql = "select * from gt where ghrq>=" & Format(DirectCast(startPicker, DateTimePicker).Value, "'yyyy-MM-dd'") & " and ghrq<=" & Format(DirectCast(endPicker, DateTimePicker).Value, "'yyyy-MM-dd'") & ";"
+            connection = AppConstants.DbConnection.GetMySqlConnection()
+            sql = "select * from gt where ghrq>=" & Format(DirectCast(startPicker, DateTimePicker).Value, "\'yyyy-MM-dd\'") & " and ghrq<=" & Format(DirectCast(endPicker, DateTimePicker).Value, "\'yyyy-MM-dd\'") & ";"
             tableName = "gt"
 
             result = FillTableByQuery(sql, tableName, connection)
@@ -55,7 +55,7 @@ Namespace App.Accounts
             Dim command As MySqlCommand
             Dim reader As MySqlDataReader
 
-            connection = AppConstants.DbManager.GetMySqlConnection()
+            connection = AppConstants.DbConnection.GetMySqlConnection()
             sql = "" & DirectCast(condition, String) & ";"
             command = New MySqlCommand(sql, connection)
             reader = command.ExecuteReader()
@@ -76,7 +76,7 @@ Namespace App.Accounts
             Dim reader As MySqlDataReader
 
             account = New UserAccount
-            connection = AppConstants.DbManager.GetMySqlConnection()
+            connection = AppConstants.DbConnection.GetMySqlConnection()
             sql = "select * From yhsq where zhanghao=?zhanghao;"
 
             command = New MySqlCommand(sql, connection)
@@ -111,7 +111,7 @@ Namespace App.Accounts
                 New MySqlParameter("?youxiang", MySqlDbType.VarChar),
                 New MySqlParameter("?shibiema", MySqlDbType.VarChar)
             }
-            connection = AppConstants.DbManager.GetMySqlConnection()
+            connection = AppConstants.DbConnection.GetMySqlConnection()
             command = New MySqlCommand(sql, connection)
             If parameters IsNot Nothing Then
                 command.Parameters.AddRange(parameters)
@@ -136,7 +136,7 @@ Namespace App.Accounts
                 New MySqlParameter("?youxiang", MySqlDbType.VarChar),
                 New MySqlParameter("?shibiema", MySqlDbType.VarChar)
             }
-            connection = AppConstants.DbManager.GetMySqlConnection()
+            connection = AppConstants.DbConnection.GetMySqlConnection()
             command = New MySqlCommand(sql, connection)
             If parameters IsNot Nothing Then
                 command.Parameters.AddRange(parameters)
@@ -154,7 +154,7 @@ Namespace App.Accounts
             Dim command As MySqlCommand
 
             sql = "" & DirectCast(condition, String) & ";"
-            connection = AppConstants.DbManager.GetMySqlConnection()
+            connection = AppConstants.DbConnection.GetMySqlConnection()
             command = New MySqlCommand(sql, connection)
 
             Return command.ExecuteNonQuery() > 0
@@ -199,7 +199,7 @@ Namespace App.Accounts
                 End If
             Next
 
-            sql = "" & columns & "" & Format(DirectCast(startPicker, DateTimePicker).Value, "'yyyy-MM-dd'") & " and ghrq<=" & Format(DirectCast(endPicker, DateTimePicker).Value, "'yyyy-MM-dd'") & ";"
+            sql = "" & columns & "" & Format(DirectCast(startPicker, DateTimePicker).Value, "\'yyyy-MM-dd\'") & " and ghrq<=" & Format(DirectCast(endPicker, DateTimePicker).Value, "\'yyyy-MM-dd\'") & ";"
             tableName = "gt"
 
             result = FillTableByQuery(sql, tableName, connection)

@@ -31,15 +31,15 @@ Partial Friend Class SettingsForm
         End If
         TextBox1.Text = textBox1Setting
         TextBox2.Text = textBox2Setting
-        ' This runs before ShowValues and the OptionSetting checks, which read ad.AppConstants.
-        ad.AppConstants.ResetDataSource()
+        ' This runs before ShowValues and the EntryMode and VerifyItemFlag checks, which read Messages.AppConstants.
+        Messages.AppConstants.ResetDataSource()
         ShowValues()
-        If ad.AppConstants.OptionSetting1 = Localization.AppResources.GetString(3548) Then
+        If Messages.AppConstants.EntryMode = Localization.AppResources.GetString(3548) Then
             CheckBox3.Checked = True
         Else
             CheckBox3.Checked = False
         End If
-        If ad.AppConstants.OptionSetting2 = Localization.AppResources.GetString(3548) Then
+        If Messages.AppConstants.VerifyItemFlag = Localization.AppResources.GetString(3548) Then
             CheckBox4.Checked = True
         Else
             CheckBox4.Checked = False
@@ -90,14 +90,14 @@ Partial Friend Class SettingsForm
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' ValidateEntry runs only when online. ValidateCredentials runs in both cases.
-        If ad.AppConstants.IsOnline Then
+        If Messages.AppConstants.IsOnline Then
             ak.LicenseChecker.ValidateEntry()
         End If
         ak.LicenseChecker.ValidateCredentials()
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        If ad.AppConstants.IsOnline Then
+        If Messages.AppConstants.IsOnline Then
             ak.LicenseChecker.ValidateEntry()
         End If
         ak.LicenseChecker.ValidateLicense()
@@ -107,21 +107,21 @@ Partial Friend Class SettingsForm
     ''' Button5 and Button6 do the same thing. Offline, neither does anything.
     ''' </summary>
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        If ad.AppConstants.IsOnline Then
+        If Messages.AppConstants.IsOnline Then
             ak.LicenseChecker.ValidateNetwork()
         End If
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        If ad.AppConstants.IsOnline Then
+        If Messages.AppConstants.IsOnline Then
             ak.LicenseChecker.ValidateNetwork()
         End If
     End Sub
 
     Private Sub ShowValues()
-        TextBox3.Text = CStr(ad.AppConstants.NumericSetting1)
-        TextBox5.Text = CStr(ad.AppConstants.NumericSetting2)
-        TextBox6.Text = ad.AppConstants.TextSetting
+        TextBox3.Text = CStr(Messages.AppConstants.OperatorCodeLength)
+        TextBox5.Text = CStr(Messages.AppConstants.LocationCodeLength)
+        TextBox6.Text = Messages.AppConstants.TextSetting
     End Sub
 
     Private Sub SaveValues()
@@ -134,9 +134,9 @@ Partial Friend Class SettingsForm
         ' converts the Object that IIf returns.
         Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(6542), CStr(IIf(CheckBox3.Checked, Localization.AppResources.GetString(3548), Localization.AppResources.GetString(3946))))
         Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(6578), CStr(IIf(CheckBox4.Checked, Localization.AppResources.GetString(3548), Localization.AppResources.GetString(3946))))
-        ' This follows the writes, so later reads of ad.AppConstants come after the new values are
+        ' This follows the writes, so later reads of Messages.AppConstants come after the new values are
         ' in the file.
-        ad.AppConstants.ResetDataSource()
+        Messages.AppConstants.ResetDataSource()
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click

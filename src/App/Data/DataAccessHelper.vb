@@ -3,7 +3,7 @@ Imports MySql.Data.MySqlClient
 Namespace App.Data
     ''' <summary>
     ''' Static helpers over the dingdan_main table. Methods without a connection argument use the
-    ''' shared one from Messages.AppConstants.dbconn. The others run on the connection the caller
+    ''' shared one from Messages.AppConstants.DbConnection. The others run on the connection the caller
     ''' passes in, which must be a MySqlConnection.
     ''' </summary>
     Class DataAccessHelper
@@ -13,7 +13,7 @@ Namespace App.Data
         ''' <param name="TimeStart">时间段——起始</param>
         ''' <param name="TimeEnd">时间段——终止</param>
         Public Shared Function LoadTableBetweenDates(ByVal TimeStart, ByVal TimeEnd) As DataTable
-            Dim myConnection As MySqlConnection = Messages.AppConstants.dbconn.GetMySqlConnection()
+            Dim myConnection As MySqlConnection = Messages.AppConstants.DbConnection.GetMySqlConnection()
             ' Both bounds are inclusive and are compared to the second, e.g. 2024-01-01 00:00:00
             ' through 2024-01-31 23:59:59.
             Dim selSQL As String = "select * from `dingdan_main` " & _
@@ -53,7 +53,7 @@ Namespace App.Data
         ''' </summary>
         ''' <param name="ZhangHao">账号</param>
         Public Shared Function ExistsRecord(ByVal ZhangHao) As Boolean
-            Dim myConnection As MySqlConnection = Messages.AppConstants.dbconn.GetMySqlConnection()
+            Dim myConnection As MySqlConnection = Messages.AppConstants.DbConnection.GetMySqlConnection()
             Dim selSQL As String = "select * from dingdan_main where dingdanzhuangtai = @zhuangtai"
             Dim com As New MySqlCommand(selSQL, myConnection)
             com.Parameters.AddWithValue("@zhuangtai", ZhangHao)
@@ -75,7 +75,7 @@ Namespace App.Data
         ''' <param name="xuhao">行号</param>
         Public Shared Function ReadOrderRecord(ByVal xuhao) As az.OrderRecord
             Dim dingdan As New az.OrderRecord
-            Dim myConnection As MySqlConnection = Messages.AppConstants.dbconn.GetMySqlConnection()
+            Dim myConnection As MySqlConnection = Messages.AppConstants.DbConnection.GetMySqlConnection()
             Dim selSQL As String = "select * from `dingdan_main` " & _
                                 "where( xuhao =@xuhao)order by dingdanhao desc"  '及时读取
             Dim com As New MySqlCommand(selSQL, myConnection)
@@ -111,7 +111,7 @@ Namespace App.Data
                 New MySqlParameter("@tianjia", MySqlDbType.DateTime), New MySqlParameter("@hao", MySqlDbType.VarChar),
                 New MySqlParameter("@ms", MySqlDbType.VarChar), New MySqlParameter("@zh", MySqlDbType.VarChar),
                 New MySqlParameter("@zhuangtai", MySqlDbType.VarChar)}
-            Dim myConnection As MySqlConnection = Messages.AppConstants.dbconn.GetMySqlConnection()
+            Dim myConnection As MySqlConnection = Messages.AppConstants.DbConnection.GetMySqlConnection()
             Dim com As New MySqlCommand(SQL, myConnection)
             If parameters IsNot Nothing Then
                 ' Values are assigned after AddRange. This works because the command holds these
@@ -146,7 +146,7 @@ Namespace App.Data
                 New MySqlParameter("@tianjia", MySqlDbType.DateTime), New MySqlParameter("@hao", MySqlDbType.VarChar),
                 New MySqlParameter("@ms", MySqlDbType.VarChar), New MySqlParameter("@zh", MySqlDbType.VarChar),
                 New MySqlParameter("@zhuangtai", MySqlDbType.VarChar)}
-            Dim myConnection As MySqlConnection = Messages.AppConstants.dbconn.GetMySqlConnection()
+            Dim myConnection As MySqlConnection = Messages.AppConstants.DbConnection.GetMySqlConnection()
             Dim com As New MySqlCommand(SQL, myConnection)
             If parameters IsNot Nothing Then
                 com.Parameters.AddRange(parameters)
@@ -173,7 +173,7 @@ Namespace App.Data
         ''' <param name="xuhao">行号</param>
         Public Shared Function DeleteRecord(ByVal xuhao) As Boolean
             Dim SQL As String = "delete from dingdan_main where xuhao=@xuhao"
-            Dim myConnection As MySqlConnection = Messages.AppConstants.dbconn.GetMySqlConnection()
+            Dim myConnection As MySqlConnection = Messages.AppConstants.DbConnection.GetMySqlConnection()
             Dim com As New MySqlCommand(SQL, myConnection)
             com.Parameters.AddWithValue("@xuhao", xuhao)
             Dim i As Integer = com.ExecuteNonQuery

@@ -95,6 +95,9 @@ Namespace App.Data2
             AppServices.AppBootstrap.rdt()
         End Sub
 
+        Friend Shared Sub InitializeInstance(ByVal instance As DatabaseHelper)
+        End Sub
+
         Friend Shared Function GetStartupPath() As Object
             Return Application.StartupPath
         End Function
@@ -104,7 +107,7 @@ Namespace App.Data2
         End Function
 
         Friend Shared Function ReadSetting(ByVal fileName As Object, ByVal section As Object, ByVal key As Object, ByVal defaultValue As Object) As Object
-            Return Native.Ini.IniFileAccess.dke(fileName, section, key, defaultValue)
+            Return Native.Ini.IniFileAccess.ReadValue(fileName, section, key, defaultValue)
         End Function
 
         Friend Shared Function GetConnectionString() As Object
@@ -156,7 +159,7 @@ Namespace App.Data2
         End Function
 
         Friend Shared Function GetResource(ByVal value As Object, ByVal key As Object) As Object
-            Return ad.AppConstants.dnd(value, key)
+            Return Messages.AppConstants.dnd(value, key)
         End Function
 
         Friend Shared Function ConcatenateAll(ByVal parts As Object) As Object

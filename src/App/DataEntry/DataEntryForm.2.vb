@@ -40,7 +40,7 @@ Namespace App.DataEntry
 
         Private Sub TryLoadRecord()
             Try
-                SetPrinterName(GetPagePrinterSettings(GetDefaultPageSettings(GetPrinterSettings(GetMenuStripHost(Me)))), Messages.AppConstants.BarcodeTypeNames.dqa)
+                SetPrinterName(GetPagePrinterSettings(GetDefaultPageSettings(GetPrinterSettings(GetMenuStripHost(Me)))), Messages.AppConstants.BarcodeTypeNames.PrinterName)
                 StartPrint(GetMenuStripHost(Me))
             Catch ex As Exception
                 Dim dialog As New Dialogs.AboutDialog(Localization.AppResources.rbj(23698), Localization.AppResources.rbj(3734))
@@ -57,7 +57,7 @@ Namespace App.DataEntry
             ' Template elements are read from index 1 up to the upper bound, so element 0 is never
             ' drawn. A bound of 0 or less counts as an empty template and shows a message instead
             ' of printing.
-            upper = GetArrayUpperBound(_importData.dpj, 1)
+            upper = GetArrayUpperBound(_importData.Records, 1)
             If upper > 0 Then
                 Dim barcodeType As BarcodeLib.TYPE = BarcodeLib.TYPE.UNSPECIFIED
                 Dim textFormat As New StringFormat()
@@ -66,10 +66,10 @@ Namespace App.DataEntry
                 ' Text is centred both ways inside each element's rectangle.
                 SetStringAlignment(textFormat, StringAlignment.Center)
                 SetLineAlignment(textFormat, StringAlignment.Center)
-                Dim pageBitmap As New Bitmap(_importData.dpi.Width, _importData.dpi.Height)
+                Dim pageBitmap As New Bitmap(_importData.PageSize.Width, _importData.PageSize.Height)
                 ' Paints the template-sized area white before any element is drawn, so later
                 ' elements sit on a white background.
-                FillRectangleArea(GetPageGraphics(e), GetWhiteBrush(), New Rectangle(0, 0, _importData.dpi.Width, _importData.dpi.Height))
+                FillRectangleArea(GetPageGraphics(e), GetWhiteBrush(), New Rectangle(0, 0, _importData.PageSize.Width, _importData.PageSize.Height))
                 ' Every barcode element on the label is encoded as Code 128, whatever the template
                 ' says.
                 barcodeType = BarcodeLib.TYPE.CODE128
@@ -77,22 +77,22 @@ Namespace App.DataEntry
                 ' separate text element.
                 SetBarcodeIncludeLabel(_barcodeGenerator, False)
                 For i As Long = 1 To upper
-                    Select Case _importData.dpj(i).dpn
+                    Select Case _importData.Records(i).Kind
                         Case Localization.AppResources.rbj(23722)
                             Dim linePen As New Pen(GetBlackColor())
-                            DrawLineSegment(GetPageGraphics(e), linePen, _importData.dpj(i).dps, _importData.dpj(i).dpt)
+                            DrawLineSegment(GetPageGraphics(e), linePen, _importData.Records(i).StartPoint, _importData.Records(i).EndPoint)
                         Case Localization.AppResources.rbj(23730)
-                            Dim labelRect As New Rectangle(_importData.dpj(i).dpk, _importData.dpj(i).dpl)
-                            DrawTextBlock(GetPageGraphics(e), _importData.dpj(i).dpp, _importData.dpj(i).dpm, textBrush, ToRectangleF(labelRect), textFormat)
+                            Dim labelRect As New Rectangle(_importData.Records(i).Location, _importData.Records(i).Size)
+                            DrawTextBlock(GetPageGraphics(e), _importData.Records(i).Text, _importData.Records(i).Font, textBrush, ToRectangleF(labelRect), textFormat)
                         Case Localization.AppResources.rbj(23742)
                             Dim barcodeText As String = ""
-                            barcodeText = FormatFieldValue(CType(_currentRecord, bf.DataRecord), _importData.dpj(i).dpo)
+                            barcodeText = FormatFieldValue(CType(_currentRecord, bf.DataRecord), _importData.Records(i).FieldName)
                             ' An empty value, including an unknown field name, leaves the element
                             ' blank instead of encoding an empty barcode.
                             If barcodeText <> "" Then
                                 ' The barcode is rendered at the element's own width and height
                                 ' and placed at its stored position.
-                                DrawImageAt(GetPageGraphics(e), EncodeBarcode(_barcodeGenerator, barcodeType, TrimString(barcodeText), GetBlackColor(), GetWhiteColor(), _importData.dpj(i).dpl.Width, _importData.dpj(i).dpl.Height), _importData.dpj(i).dpk)
+                                DrawImageAt(GetPageGraphics(e), EncodeBarcode(_barcodeGenerator, barcodeType, TrimString(barcodeText), GetBlackColor(), GetWhiteColor(), _importData.Records(i).Size.Width, _importData.Records(i).Size.Height), _importData.Records(i).Location)
                             End If
                         Case Localization.AppResources.rbj(23754)
                         ' Elements of this kind are matched on purpose and draw nothing.
@@ -101,18 +101,18 @@ Namespace App.DataEntry
                             ' This field prints the time at the moment of printing rather than
                             ' going through FormatFieldValue, whose branch for the same name
                             ' formats a stored constant.
-                            If _importData.dpj(i).dpo <> Localization.AppResources.rbj(23778) Then
-                                fieldText = FormatFieldValue(CType(_currentRecord, bf.DataRecord), _importData.dpj(i).dpo)
+                            If _importData.Records(i).FieldName <> Localization.AppResources.rbj(23778) Then
+                                fieldText = FormatFieldValue(CType(_currentRecord, bf.DataRecord), _importData.Records(i).FieldName)
                             Else
                                 fieldText = FormatValue(GetCurrentTime(), Localization.AppResources.rbj(3630))
                             End If
                             If fieldText <> "" Then
-                                Dim textRect As New Rectangle(_importData.dpj(i).dpk, _importData.dpj(i).dpl)
-                                DrawTextBlock(GetPageGraphics(e), fieldText, _importData.dpj(i).dpm, textBrush, ToRectangleF(textRect), textFormat)
+                                Dim textRect As New Rectangle(_importData.Records(i).Location, _importData.Records(i).Size)
+                                DrawTextBlock(GetPageGraphics(e), fieldText, _importData.Records(i).Font, textBrush, ToRectangleF(textRect), textFormat)
                             End If
                         Case Localization.AppResources.rbj(11696)
-                            If _importData.dpj(i).dpu IsNot Nothing Then
-                                DrawImageInRect(GetPageGraphics(e), _importData.dpj(i).dpu, New Rectangle(_importData.dpj(i).dpk, _importData.dpj(i).dpl))
+                            If _importData.Records(i).Picture IsNot Nothing Then
+                                DrawImageInRect(GetPageGraphics(e), _importData.Records(i).Picture, New Rectangle(_importData.Records(i).Location, _importData.Records(i).Size))
                             End If
                     End Select
                 Next
@@ -141,17 +141,17 @@ Namespace App.DataEntry
                 Case Localization.AppResources.rbj(4370)
                     result = ToDisplayString(GetIssueDescription(record))
                 Case Localization.AppResources.rbj(23778)
-                    result = ToDisplayString(FormatValue(Messages.AppConstants.dmf, Localization.AppResources.rbj(3630)))
+                    result = ToDisplayString(FormatValue(Messages.AppConstants.ServerTime, Localization.AppResources.rbj(3630)))
                 Case Localization.AppResources.rbj(23808)
-                    result = Messages.AppConstants.BarcodeTypeNames.dpv
+                    result = Messages.AppConstants.BarcodeTypeNames.Name1
                 Case Localization.AppResources.rbj(23820)
-                    result = Messages.AppConstants.BarcodeTypeNames.dpw
+                    result = Messages.AppConstants.BarcodeTypeNames.Name2
                 Case Localization.AppResources.rbj(23830)
-                    result = Messages.AppConstants.BarcodeTypeNames.dpx
+                    result = Messages.AppConstants.BarcodeTypeNames.Name3
                 Case Localization.AppResources.rbj(23842)
-                    result = Messages.AppConstants.BarcodeTypeNames.dpy
+                    result = Messages.AppConstants.BarcodeTypeNames.Name4
                 Case Localization.AppResources.rbj(23854)
-                    result = Messages.AppConstants.BarcodeTypeNames.dpz
+                    result = Messages.AppConstants.BarcodeTypeNames.Name5
                 ' Unknown field names give an empty string, which DrawLabel treats as "draw
                 ' nothing".
                 Case Else

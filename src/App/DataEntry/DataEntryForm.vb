@@ -15,7 +15,7 @@ Namespace App.DataEntry
 
         Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
             ' MainForm.IsBusy is released whenever this form closes.
-            My.Forms.MainForm.IsBusy = False
+            d.AppContext.AppContextInstance.BSForm.IsBusy = False
         End Sub
 
         Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As EventArgs)
@@ -95,18 +95,18 @@ Namespace App.DataEntry
                 If Len(Trim(GetThirdTextBox(Me).Text)) > 8 Then
                     If Trim(GetThirdTextBox(Me).Text) <> "" And Trim(GetFirstComboBox(Me).Text) <> "" Then
                         Dim connection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                        ApplyRecordEntry(connection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                        ApplyRecordEntry(connection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                         If CanSaveRecord(connection) Then
                             Dim entryDate As DateTime = Nothing
                             Dim code As String = GetThirdTextBox(Me).Text
                             ' The box is cleared before the save so the next scan starts empty.
                             ' The scanned value is kept in code.
                             GetThirdTextBox(Me).Text = ""
-                            ' With the first check box unchecked, every entry gets DefaultDate.
+                            ' With the first check box unchecked, every entry gets ServerTime.
                             ' The picker value is used only when it is checked. Either way the
                             ' date is formatted and parsed back with CDate.
                             If Not GetFirstCheckBox(Me).Checked Then
-                                entryDate = CDate(Format(Messages.AppConstants.DefaultDate, Localization.AppResources.GetString(3630)))
+                                entryDate = CDate(Format(Messages.AppConstants.ServerTime, Localization.AppResources.GetString(3630)))
                             Else
                                 entryDate = CDate(Format(GetDatePicker(Me).Value, Localization.AppResources.GetString(3630)))
                             End If
@@ -177,7 +177,7 @@ Namespace App.DataEntry
                     ' returns, so the operator and item lookups are skipped.
                     If GetThirdTextBox(Me).TextLength = 2 Then
                         If GetThirdTextBox(Me).Text = Localization.AppResources.GetString(23644) Then
-                            RefreshState(My.Forms.MainForm)
+                            RefreshState(d.AppContext.AppContextInstance.BSForm)
                             GetThirdTextBox(Me).Text = ""
                             Return
                         End If
@@ -186,7 +186,7 @@ Namespace App.DataEntry
                     ' equal, one scan would run both lookups.
                     If GetThirdTextBox(Me).TextLength = Messages.AppConstants.OperatorCodeLength Then
                         Dim operatorConnection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                        ApplyRecordEntry(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                        ApplyRecordEntry(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                         If CanSaveRecord(operatorConnection) Then
                             Dim operatorRecord As New ec.OperatorRecord()
                             operatorRecord = CType(LookupDisplayValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(operatorConnection)), ec.OperatorRecord)
@@ -199,9 +199,9 @@ Namespace App.DataEntry
                         End If
                         HasPendingChanges(operatorConnection)
                     End If
-                    If GetThirdTextBox(Me).TextLength = Messages.AppConstants.ItemCodeLength Then
+                    If GetThirdTextBox(Me).TextLength = Messages.AppConstants.LocationCodeLength Then
                         Dim itemConnection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                        ApplyRecordEntry(itemConnection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                        ApplyRecordEntry(itemConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                         If CanSaveRecord(itemConnection) Then
                             Dim itemRecord As New dy.ItemRecord()
                             itemRecord = CType(ResolveLookupValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(itemConnection)), dy.ItemRecord)

@@ -93,7 +93,7 @@ Partial Class BarcodeForm
         upper = 0
         ' Only items 1 through upper are drawn. A template whose upper bound is 0 or less prints
         ' nothing and shows the message dialog instead.
-        upper = UBound(_barcodeData.Items, 1)
+        upper = UBound(_barcodeData.Records, 1)
         If upper > 0 Then
             barcodeType = BarcodeLib.TYPE.UNSPECIFIED
             textFormat = New System.Drawing.StringFormat()
@@ -110,43 +110,43 @@ Partial Class BarcodeForm
             ' separate text item in the template.
             _barcodeControl.IncludeLabel = False
             For index = 1 To upper
-                kind = _barcodeData.Items(index).Kind
+                kind = _barcodeData.Records(index).Kind
                 ' Kind is compared with these resource strings in turn. A kind that matches none
                 ' of them is skipped without notice, and the next branch's kind deliberately draws
                 ' nothing.
                 If kind = Localization.AppResources.GetString(23722) Then
                     linePen = New System.Drawing.Pen(Color.Black)
-                    e.Graphics.DrawLine(linePen, _barcodeData.Items(index).StartPoint, _barcodeData.Items(index).EndPoint)
+                    e.Graphics.DrawLine(linePen, _barcodeData.Records(index).StartPoint, _barcodeData.Records(index).EndPoint)
                 ElseIf kind = Localization.AppResources.GetString(23730) Then
-                    textRect = New Rectangle(_barcodeData.Items(index).Location, _barcodeData.Items(index).Size)
-                    e.Graphics.DrawString(_barcodeData.Items(index).Text, _barcodeData.Items(index).Font, textBrush, textRect, textFormat)
+                    textRect = New Rectangle(_barcodeData.Records(index).Location, _barcodeData.Records(index).Size)
+                    e.Graphics.DrawString(_barcodeData.Records(index).Text, _barcodeData.Records(index).Font, textBrush, textRect, textFormat)
                 ElseIf kind = Localization.AppResources.GetString(23742) Then
                     barcodeText = ""
-                    barcodeText = ResolveFieldValue(CType(_currentRecord2, OutboundData.OutboundRecord), _barcodeData.Items(index).FieldName)
+                    barcodeText = ResolveFieldValue(CType(_currentRecord2, OutboundData.OutboundRecord), _barcodeData.Records(index).FieldName)
                     ' An empty value draws no barcode at all. The value is trimmed first, and the
                     ' image is sized to the item's width and height from the template.
                     If barcodeText <> "" Then
-                        e.Graphics.DrawImage(_barcodeControl.Encode(barcodeType, Trim(barcodeText), Color.Black, Color.White, _barcodeData.Items(index).Size.Width, _barcodeData.Items(index).Size.Height), _barcodeData.Items(index).Location)
+                        e.Graphics.DrawImage(_barcodeControl.Encode(barcodeType, Trim(barcodeText), Color.Black, Color.White, _barcodeData.Records(index).Size.Width, _barcodeData.Records(index).Size.Height), _barcodeData.Records(index).Location)
                     End If
                 ElseIf kind = Localization.AppResources.GetString(23754) Then
                 ElseIf kind = Localization.AppResources.GetString(23766) Then
                     fieldText = ""
-                    ' Unlike ResolveFieldValue, which maps this same field name to WorkDate, a
+                    ' Unlike ResolveFieldValue, which maps this same field name to ServerTime, a
                     ' text item with this name prints the current clock time.
-                    If _barcodeData.Items(index).FieldName <> Localization.AppResources.GetString(23778) Then
-                        fieldText = ResolveFieldValue(CType(_currentRecord2, OutboundData.OutboundRecord), _barcodeData.Items(index).FieldName)
+                    If _barcodeData.Records(index).FieldName <> Localization.AppResources.GetString(23778) Then
+                        fieldText = ResolveFieldValue(CType(_currentRecord2, OutboundData.OutboundRecord), _barcodeData.Records(index).FieldName)
                     Else
                         fieldText = Format(Now, Localization.AppResources.GetString(3630))
                     End If
                     ' An empty value leaves the item's area blank.
                     If fieldText <> "" Then
-                        fieldRect = New Rectangle(_barcodeData.Items(index).Location, _barcodeData.Items(index).Size)
-                        e.Graphics.DrawString(fieldText, _barcodeData.Items(index).Font, textBrush, fieldRect, textFormat)
+                        fieldRect = New Rectangle(_barcodeData.Records(index).Location, _barcodeData.Records(index).Size)
+                        e.Graphics.DrawString(fieldText, _barcodeData.Records(index).Font, textBrush, fieldRect, textFormat)
                     End If
                 ElseIf kind = Localization.AppResources.GetString(11696) Then
                     ' Picture items without an image are skipped, so no empty frame is drawn.
-                    If _barcodeData.Items(index).Picture IsNot Nothing Then
-                        e.Graphics.DrawImage(_barcodeData.Items(index).Picture, New Rectangle(_barcodeData.Items(index).Location, _barcodeData.Items(index).Size))
+                    If _barcodeData.Records(index).Picture IsNot Nothing Then
+                        e.Graphics.DrawImage(_barcodeData.Records(index).Picture, New Rectangle(_barcodeData.Records(index).Location, _barcodeData.Records(index).Size))
                     End If
                 End If
             Next
@@ -179,17 +179,17 @@ Partial Class BarcodeForm
         ElseIf fieldName = Localization.AppResources.GetString(4370) Then
             result = GetIssueDescription(record).ToString()
         ElseIf fieldName = Localization.AppResources.GetString(23778) Then
-            result = Format(Messages.AppConstants.WorkDate, Localization.AppResources.GetString(3630)).ToString()
+            result = Format(Messages.AppConstants.ServerTime, Localization.AppResources.GetString(3630)).ToString()
         ElseIf fieldName = Localization.AppResources.GetString(23808) Then
-            result = Messages.AppConstants.BarcodeTypeNames.Custom1
+            result = Messages.AppConstants.BarcodeTypeNames.Name1
         ElseIf fieldName = Localization.AppResources.GetString(23820) Then
-            result = Messages.AppConstants.BarcodeTypeNames.Custom2
+            result = Messages.AppConstants.BarcodeTypeNames.Name2
         ElseIf fieldName = Localization.AppResources.GetString(23830) Then
-            result = Messages.AppConstants.BarcodeTypeNames.Custom3
+            result = Messages.AppConstants.BarcodeTypeNames.Name3
         ElseIf fieldName = Localization.AppResources.GetString(23842) Then
-            result = Messages.AppConstants.BarcodeTypeNames.Custom4
+            result = Messages.AppConstants.BarcodeTypeNames.Name4
         ElseIf fieldName = Localization.AppResources.GetString(23854) Then
-            result = Messages.AppConstants.BarcodeTypeNames.Custom5
+            result = Messages.AppConstants.BarcodeTypeNames.Name5
         Else
             result = ""
         End If

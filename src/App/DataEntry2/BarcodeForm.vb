@@ -51,19 +51,19 @@ Partial Friend Class BarcodeForm
     Private Sub LoadBarcodeData()
         Dim total As Long
         ' The array is reset to a single slot so it exists even when the import file is missing.
-        ReDim _barcodeData.Items(0)
+        ReDim _barcodeData.Records(0)
         If TestGyValue(ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(23962))) Then
             LoadImportData(_importData)
             PutImportData(_importData, ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(23962)))
-            ' Count comes from the import size while the array is sized from the total. The two
+            ' PageSize comes from the import size while the array is sized from the total. The two
             ' are read separately.
-            _barcodeData.Count = GetImportSize(_importData)
+            _barcodeData.PageSize = GetImportSize(_importData)
             total = GetImportTotal(_importData)
-            ' Items are filled from index 1 to total, so slot 0 is never used. CInt raises
+            ' Records are filled from index 1 to total, so slot 0 is never used. CInt raises
             ' OverflowException if total exceeds Int32.MaxValue.
-            ReDim _barcodeData.Items(CInt(total))
+            ReDim _barcodeData.Records(CInt(total))
             For i As Long = 1 To total
-                DirectCast(_importData, MDImportData).GetOneData(_barcodeData.Items(CInt(i)).Field1, _barcodeData.Items(CInt(i)).Field2, _barcodeData.Items(CInt(i)).Field3, _barcodeData.Items(CInt(i)).Field4, _barcodeData.Items(CInt(i)).Field5, _barcodeData.Items(CInt(i)).Field6, _barcodeData.Items(CInt(i)).Field7, _barcodeData.Items(CInt(i)).Field8, _barcodeData.Items(CInt(i)).Field9, _barcodeData.Items(CInt(i)).Field10, i)
+                DirectCast(_importData, MDImportData).GetOneData(_barcodeData.Records(CInt(i)).收件人姓名, _barcodeData.Records(CInt(i)).收件人所在地, _barcodeData.Records(CInt(i)).收件人单位, _barcodeData.Records(CInt(i)).收件人所在地址, _barcodeData.Records(CInt(i)).运单号, _barcodeData.Records(CInt(i)).揽件日期, _barcodeData.Records(CInt(i)).寄件人所在地址, _barcodeData.Records(CInt(i)).寄件人单位, _barcodeData.Records(CInt(i)).寄件人联系人, _barcodeData.Records(CInt(i)).寄件人电话, i)
             Next
         End If
     End Sub
@@ -116,7 +116,7 @@ Partial Friend Class BarcodeForm
                 ' operator is told and nothing is written.
                 If CompareStrings(TrimText(GetTextBoxText(GetTextBoxThree(Me))), "", False) <> 0 And CompareStrings(TrimText(GetComboText(GetComboBox(Me))), "", False) <> 0 Then
                     connection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                    ApplyRecord(connection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                    ApplyRecord(connection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                     If IsLzReady(connection) Then
                         vdate = Nothing
                         m_vStr = CStr(GetTextBoxText(GetTextBoxThree(Me)))
@@ -127,7 +127,7 @@ Partial Friend Class BarcodeForm
                             ' With checkbox one unchecked, the global work date is used and the
                             ' picker is ignored. The Activated handler keeps the picker disabled
                             ' in that state.
-                            vdate = ToDateValue(FormatValue(Messages.AppConstants.WorkDate, Localization.AppResources.GetString(3630)))
+                            vdate = ToDateValue(FormatValue(Messages.AppConstants.ServerTime, Localization.AppResources.GetString(3630)))
                         Else
                             vdate = ToDateValue(FormatValue(GetPickerValue(GetDateTimePicker(Me)), Localization.AppResources.GetString(3630)))
                         End If
@@ -214,7 +214,7 @@ Partial Friend Class BarcodeForm
                 ' equal, both lookups would run on the same input.
                 If GetTextBoxLength(GetTextBoxThree(Me)) = Messages.AppConstants.OperatorCodeLength Then
                     operatorConnection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                    ApplyRecord(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                    ApplyRecord(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                     If IsLzReady(operatorConnection) Then
                         operatorItem = New ec.OperatorRecord()
                         operatorItem = DirectCast(QueryMlOvr(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(operatorConnection)), ec.OperatorRecord)
@@ -229,7 +229,7 @@ Partial Friend Class BarcodeForm
                 End If
                 If GetTextBoxLength(GetTextBoxThree(Me)) = Messages.AppConstants.LocationCodeLength Then
                     locationConnection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                    ApplyRecord(locationConnection.MySqlProvider, Messages.AppConstants.ConnectionString)
+                    ApplyRecord(locationConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                     If IsLzReady(locationConnection) Then
                         locationItem = New dy.ItemRecord()
                         locationItem = DirectCast(QueryMhOqa(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(locationConnection)), dy.ItemRecord)

@@ -30,8 +30,8 @@ Namespace App.Forms
         ''' RunWorkerCompleted on the UI thread.
         ''' </summary>
         Private Sub AccountWorker_DoWork(sender As Object, e As DoWorkEventArgs)
-            Dim connection As New ConnectionManager(DataFactory.ItemKind.MySql)
-            SubmitWorkItem(connection.MySqlProvider, AppConstants.AccountQuery)
+            Dim connection As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
+            SubmitWorkItem(connection.MySqlProvider, AppConstants.ConnectionSettings)
             Dim hasRows As Boolean = CursorHasNext(connection)
             ' _dataSource is replaced only when the query returns a row. Otherwise the completion
             ' handler shows the value from the previous load.
@@ -91,8 +91,8 @@ Namespace App.Forms
             SetSpinnerRunning(GetSecondarySpinner(Me), True)
             ' The panel and spinner are painted before the form blocks on the database work below.
             RefreshControl(Me)
-            Dim connection As New ConnectionManager(DataFactory.ItemKind.MySql)
-            SubmitWorkItem(connection.MySqlProvider, AppConstants.AccountQuery)
+            Dim connection As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
+            SubmitWorkItem(connection.MySqlProvider, AppConstants.ConnectionSettings)
             Dim hasRows As Boolean = CursorHasNext(connection)
             If hasRows Then
                 _dataSource = LookupValue(AppConstants.CurrentAccount, ReadCursorValue(connection))
@@ -151,8 +151,8 @@ Namespace App.Forms
         ''' </summary>
         Private Function CreateOrderNumber() As String
             Dim result As String
-            Dim connection As New ConnectionManager(DataFactory.ItemKind.MySql)
-            SubmitWorkItem(connection.MySqlProvider, AppConstants.OrderQuery)
+            Dim connection As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
+            SubmitWorkItem(connection.MySqlProvider, AppConstants.ConnectionSettings)
             Dim hasRows As Boolean = CursorHasNext(connection)
             If hasRows Then
                 Dim rnd As New Random()
@@ -188,8 +188,8 @@ Namespace App.Forms
             SetControlVisible(GetProductPanel(Me), True)
             SetSpinnerRunning(GetSecondarySpinner(Me), True)
             RefreshControl(Me)
-            Dim connection As New ConnectionManager(DataFactory.ItemKind.MySql)
-            SubmitWorkItem(connection.MySqlProvider, AppConstants.AccountQuery)
+            Dim connection As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
+            SubmitWorkItem(connection.MySqlProvider, AppConstants.ConnectionSettings)
             Dim hasRows As Boolean = CursorHasNext(connection)
             If hasRows Then
                 _dataSource = LookupValue(AppConstants.CurrentAccount, ReadCursorValue(connection))
@@ -237,8 +237,8 @@ Namespace App.Forms
             SetControlVisible(GetProductPanel(Me), True)
             SetSpinnerRunning(GetSecondarySpinner(Me), True)
             RefreshControl(Me)
-            Dim connection As New ConnectionManager(DataFactory.ItemKind.MySql)
-            SubmitWorkItem(connection.MySqlProvider, AppConstants.AccountQuery)
+            Dim connection As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
+            SubmitWorkItem(connection.MySqlProvider, AppConstants.ConnectionSettings)
             Dim hasRows As Boolean = CursorHasNext(connection)
             If hasRows Then
                 _dataSource = LookupValue(AppConstants.CurrentAccount, ReadCursorValue(connection))

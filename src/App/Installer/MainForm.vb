@@ -76,7 +76,7 @@ Friend Class MainForm
     Private Sub dbbak_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         DbIfo._files = New FileEntry(0) {}
-        DBCONN.MySqlProvider.BindItemData(AppConstants.DefaultSettings)
+        DBCONN.MySqlProvider.conect(AppConstants.DefaultSettings)
         BackgroundWorker3.WorkerReportsProgress = True
         BackgroundWorker3.WorkerSupportsCancellation = True
         If Not BackgroundWorker3.IsBusy Then

@@ -22,11 +22,11 @@ Partial Class MainForm
     Private Sub OnWorkerDoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         ' Runs on a worker thread. The three fields are filled only when the query succeeds, and
         ' the completion handler reads them only in that case.
-        _isConnected = QueryLatestDate(ad.AppConstants.LatestDate, _connection)
+        _isConnected = QueryLatestDate(Messages.AppConstants.ServerTime, _connection)
         If _isConnected Then
-            CheckDateMatch(ad.AppConstants.ConfigKey, ad.AppConstants.LatestDate, _connection)
-            _settingsStore = SelectValue(ad.AppConstants.ConfigKey, _connection)
-            _dataStore = InvokeValueOperator(ad.AppConstants.ConfigKey, _connection)
+            CheckDateMatch(Messages.AppConstants.CurrentAccount, Messages.AppConstants.ServerTime, _connection)
+            _settingsStore = SelectValue(Messages.AppConstants.CurrentAccount, _connection)
+            _dataStore = InvokeValueOperator(Messages.AppConstants.CurrentAccount, _connection)
         End If
     End Sub
 
@@ -44,7 +44,7 @@ Partial Class MainForm
 
         ' A machine code that does not match disables the control, shows the notice and ends the
         ' process.
-        If GetMachineCode(_settingsStore) <> ad.AppConstants.RegisteredCode Then
+        If GetMachineCode(_settingsStore) <> Messages.AppConstants.RegisteredCode Then
             GetDesignerStatus(Me).Enabled = False
             Dim licenceDialog As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(3706), Localization.AppResources.GetString(3734))
             licenceDialog.ShowDialog()
@@ -58,7 +58,7 @@ Partial Class MainForm
             ' The date goes through a format string and back, so only the parts that format keeps
             ' are compared. CDate parses with the current culture.
             expiryDate = CDate(Format(CDate(GetExpiryDate(_dataStore)), Localization.AppResources.GetString(3630)))
-            If ad.AppConstants.LatestDate > expiryDate Then
+            If Messages.AppConstants.ServerTime > expiryDate Then
                 _isBusy = True
                 If _isEnabled Then
                     Dim expiredDialog As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(3742), Localization.AppResources.GetString(3734))
@@ -142,7 +142,7 @@ Partial Class MainForm
                 System.Threading.Thread.Sleep(100)
                 data = CStr(GetDesignerTimer(Me).ReadExisting())
                 GetDesignerTimer(Me).DiscardInBuffer()
-                ad.AppConstants.Value = ParseMessage(data)
+                Messages.AppConstants.Value = ParseMessage(data)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -166,7 +166,7 @@ Partial Class MainForm
                         ' Val reads only the leading number: a part starting "12.50" gives 12.5,
                         ' returned as "12.5". A part starting with a letter gives 0.
                         value = Val(parts(index))
-                        ad.AppConstants.Value = value.ToString()
+                        Messages.AppConstants.Value = value.ToString()
                         value = Val(parts(index))
                         Return value.ToString()
                     End If

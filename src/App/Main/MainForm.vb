@@ -89,7 +89,7 @@ Namespace App.Main
             SetTimerEnabled(GetDesignerState(Me), True)
             ' This shows whatever ServerTime holds before the background query replaces it.
             SetToolStripItemText(GetStatusLabel1(Me), ConcatStrings(Localization.AppResources.GetString(3534), Messages.AppConstants.ServerTime.ToString()))
-            AppendRecord(CType(_connection, DataAccess.ConnectionManager).MySqlProvider, Messages.AppConstants.DatabaseConfig)
+            AppendRecord(CType(_connection, DataAccess.ConnectionManager).MySqlProvider, Messages.AppConstants.ConnectionSettings)
             SetTimerEnabled(GetDesignerState(Me), True)
             SetWorkerReportsProgress(GetDesignerLabel(Me), True)
             SetWorkerSupportsCancellation(GetDesignerLabel(Me), True)
@@ -177,7 +177,7 @@ Namespace App.Main
                     ' ServerTime changes only when the query reads a row. Otherwise it keeps the
                     ' value shown at load.
                     QueryLatestDate(Messages.AppConstants.ServerTime, CType(ReadCurrentValue(_connection), MySql.Data.MySqlClient.MySqlConnection))
-                    _dataStore = InvokeValueOperator(Messages.AppConstants.AccountLoader, ReadCurrentValue(_connection))
+                    _dataStore = InvokeValueOperator(Messages.AppConstants.CurrentAccount, ReadCurrentValue(_connection))
                 End If
             Catch ex As Exception
             End Try

@@ -18,7 +18,7 @@ Partial Class RecordForm
 
     Private Sub 快递_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '非提问关闭不再提问
-        My.Forms.MainForm.IsActive = False
+        d.AppContext.AppContextInstance.BSForm.IsActive = False
 
     End Sub
     Sub New()
@@ -53,8 +53,8 @@ Partial Class RecordForm
         Me.ListView1.Items.Clear()
 
         If IsCounting Then
-            Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.Str_Read)
-            conn.MySqlProvider.ApplySettings(ad.AppConstants.Settings)
+            Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+            conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
             conn.TryOpen()
 
             ' DataSource must be assigned before this runs; UBound fails on an unassigned array.
@@ -105,8 +105,8 @@ Partial Class RecordForm
             BackgroundWorker1.RunWorkerAsync()
         End If
 
-        Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.Str_Read)
-        conn.MySqlProvider.ApplySettings(ad.AppConstants.Settings)
+        Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+        conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
         conn.TryOpen()
         BsDataGridView1.SetConnection(conn.GetMySqlConnection())
         StartPicker = CType(StrtMtmskbx, DateTimePicker)
@@ -120,8 +120,8 @@ Partial Class RecordForm
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
         ' Blank or whitespace-only text leaves the grid as it is.
         If ToolStripTextBox1.Text.Trim <> "" Then
-            Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.Str_Read)
-            conn.MySqlProvider.ApplySettings(ad.AppConstants.Settings)
+            Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+            conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
             conn.TryOpen()
             BsDataGridView1.SetConnection(conn.GetMySqlConnection())
             StartPicker = CType(StrtMtmskbx, DateTimePicker)
@@ -141,8 +141,8 @@ Partial Class RecordForm
             BscondionString = ListView1.SelectedItems.Item(0).SubItems.Item(0).Text
 
             If BscondionString <> "" Then
-                Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.Str_Read)
-                conn.MySqlProvider.ApplySettings(ad.AppConstants.Settings)
+                Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+                conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                 conn.TryOpen()
                 BsDataGridView1.SetConnection(conn.GetMySqlConnection())
                 StartPicker = CType(StrtMtmskbx, DateTimePicker)
@@ -181,8 +181,8 @@ Partial Class RecordForm
                 Dim confirm As New Global.App.Prompts.ConfirmDialog("" & Trim(orderNo), "")
                 ' Nothing is deleted unless the user confirms with OK.
                 If confirm.ShowDialog() = DialogResult.OK Then
-                    Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.Str_Read)
-                    conn.MySqlProvider.ApplySettings(ad.AppConstants.Settings)
+                    Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+                    conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                     conn.TryOpen()
                     If bg.DateRangeCounter.DeleteRecord(Trim(orderNo), conn.GetMySqlConnection()) Then
                         ' The row is taken out of the grid only after DeleteRecord returns True,

@@ -38,8 +38,11 @@ Namespace App.Settings
             AppServices.AppBootstrap.rdt()
         End Sub
 
+        Friend Shared Sub InitializeInstance(ByVal instance As SettingsLoader)
+        End Sub
+
         Friend Shared Function GetResourceValue(ByVal key As Object, ByVal section As Object) As Object
-            Return ad.AppConstants.dnd(key, section)
+            Return Messages.AppConstants.dnd(key, section)
         End Function
 
         Friend Shared Function GetLength(ByVal value As Object) As Integer

@@ -7,17 +7,17 @@ Friend Class SetupDialog
         Me.rkq = System.Windows.Forms.FormBorderStyle.FixedSingle
         ' Section "cygl" and these key names must match WriteInputLog; a missing key leaves the
         ' box empty.
-        Me.TextBox1.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "jjr", "")
-        Me.TextBox2.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "sjr", "")
-        Me.TextBox3.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "phone", "")
-        Me.TextBox5.Text = Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "yundanhao", "")
-        ' The weight value is read through dnd and written through dnc, both with resource 32184;
+        Me.TextBox1.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "jjr", "")
+        Me.TextBox2.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "sjr", "")
+        Me.TextBox3.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "phone", "")
+        Me.TextBox5.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "yundanhao", "")
+        ' The weight value is read through dnd and written through ConcatenateValues, both with resource 32184;
         ' change the two calls together or saved values will not load back.
-        Me.TextBox4.Text = ad.AppConstants.dnd(Native.Ini.IniFileAccess.dke(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "weight", ""), Localization.AppResources.rbj(32184))
+        Me.TextBox4.Text = Messages.AppConstants.dnd(Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "weight", ""), Localization.AppResources.rbj(32184))
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Ok = CType(ad.AppConstants.dmi, DataAccess.ConnectionManager).TryOpen()
+        Ok = CType(Messages.AppConstants.dmi, DataAccess.ConnectionManager).TryOpen()
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
@@ -37,11 +37,11 @@ Friend Class SetupDialog
 
     Public Sub WriteInputLog()
         Try
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "jjr", Trim(Me.TextBox1.Text))
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "sjr", Trim(Me.TextBox2.Text))
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "phone", Trim(Me.TextBox3.Text))
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "yundanhao", Trim(Me.TextBox5.Text))
-            Native.Ini.IniFileAccess.dkf(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "weight", ad.AppConstants.dnc(Trim(Me.TextBox4.Text), Localization.AppResources.rbj(32184)))
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "jjr", Trim(Me.TextBox1.Text))
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "sjr", Trim(Me.TextBox2.Text))
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "phone", Trim(Me.TextBox3.Text))
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "yundanhao", Trim(Me.TextBox5.Text))
+            Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "weight", Messages.AppConstants.ConcatenateValues(Trim(Me.TextBox4.Text), Localization.AppResources.rbj(32184)))
         Catch ex As Exception
         End Try
     End Sub
@@ -52,11 +52,11 @@ Friend Class SetupDialog
             ' handler report failure.
             Ok = False
             Try
-                CType(ad.AppConstants.dmi, DataAccess.ConnectionManager).IsOpen()
+                CType(Messages.AppConstants.dmi, DataAccess.ConnectionManager).IsOpen()
             Catch ex As Exception
             End Try
-            ' The data layer gets the weight as typed; only the INI copy goes through dnc.
-            CType(CType(ad.AppConstants.dmi, DataAccess.ConnectionManager).SqlProvider, dw.ReportSender).ojf(Trim(Me.TextBox1.Text), Trim(Me.TextBox2.Text), Trim(Me.TextBox3.Text), Trim(Me.TextBox4.Text), Trim(Me.TextBox5.Text))
+            ' The data layer gets the weight as typed; only the INI copy goes through ConcatenateValues.
+            CType(CType(Messages.AppConstants.dmi, DataAccess.ConnectionManager).SqlProvider, dw.ReportSender).conect(Trim(Me.TextBox1.Text), Trim(Me.TextBox2.Text), Trim(Me.TextBox3.Text), Trim(Me.TextBox4.Text), Trim(Me.TextBox5.Text))
             BackgroundWorker1.WorkerReportsProgress = True
             BackgroundWorker1.WorkerSupportsCancellation = True
             ' RunWorkerAsync throws while the worker is busy, so repeat clicks during a test start
@@ -71,7 +71,7 @@ Friend Class SetupDialog
 
     Private Sub CommandLink2_Click(sender As Object, e As EventArgs) Handles CommandLink2.Click
         If validator1.Validate() = True Then
-            CType(CType(ad.AppConstants.dmi, DataAccess.ConnectionManager).SqlProvider, dw.ReportSender).ojf(Trim(Me.TextBox1.Text), Trim(Me.TextBox2.Text), Trim(Me.TextBox3.Text), Trim(Me.TextBox4.Text), Trim(Me.TextBox5.Text))
+            CType(CType(Messages.AppConstants.dmi, DataAccess.ConnectionManager).SqlProvider, dw.ReportSender).conect(Trim(Me.TextBox1.Text), Trim(Me.TextBox2.Text), Trim(Me.TextBox3.Text), Trim(Me.TextBox4.Text), Trim(Me.TextBox5.Text))
             ' This path saves without testing the connection.
             WriteInputLog()
             Dim kjfk As New Global.Dialogs.AboutDialog(Localization.AppResources.rbj(32236), "提示信息")

@@ -24,6 +24,9 @@ Namespace Security.Encryption
             AppServices.AppBootstrap.rdt()
         End Sub
 
+        Friend Shared Sub dlb(ByVal instance As StringCipher)
+        End Sub
+
 #Region "定制解密和加密函数"
 
         ''' <summary>

@@ -1,0 +1,8 @@
+Namespace al
+    ''' <summary>
+    ''' The count of one bill number's records in a date range.
+    ''' </summary>
+    Friend Class ItemRecord
+        Public Property Quantity As Integer
+    End Class
+End Namespace
