@@ -25,7 +25,6 @@ Partial Class AboutDialog
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(AboutDialog))
-        Me.PngButton1 = New Global.dh.PngImageButton()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
@@ -35,22 +34,6 @@ Partial Class AboutDialog
         Me.CommandLink1 = New Global.dp.CommandLinkButton()
         Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
         Me.SuspendLayout()
-        '
-        'PngButton1
-        '
-        Me.PngButton1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.PngButton1.BackColor = System.Drawing.Color.Transparent
-        Me.PngButton1.BackgroundImage = Global.Resources.ImageAssets.GetBitmap50()
-        Me.PngButton1.ClickImage = Global.Resources.ImageAssets.GetBitmap52()
-        Me.PngButton1.ClickText = ""
-        Me.PngButton1.HoverImage = Global.Resources.ImageAssets.GetBitmap51()
-        Me.PngButton1.HoverOpacity = 255
-        Me.PngButton1.IdleBackColor = System.Drawing.Color.White
-        Me.PngButton1.IdleImage = Global.Resources.ImageAssets.GetBitmap50()
-        Me.PngButton1.Location = New System.Drawing.Point(452, 0)
-        Me.PngButton1.Name = "PngButton1"
-        Me.PngButton1.Size = New System.Drawing.Size(43, 23)
-        Me.PngButton1.TabIndex = 2
         '
         'Label2
         '
@@ -172,7 +155,6 @@ Partial Class AboutDialog
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents PngButton1 As Global.dh.PngImageButton
     Friend WithEvents CommandLink1 As Global.dp.CommandLinkButton
     Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
 End Class

@@ -3,6 +3,7 @@ Imports DataAccess
 Imports Dialogs
 Imports Messages
 Imports Localization
+Imports az
 
 Namespace App.Forms
     Partial Friend Class MainForm
@@ -13,7 +14,7 @@ Namespace App.Forms
         ''' renew handlers later look up the payment form and its fields by id in this same
         ''' document.
         ''' </summary>
-        Private Sub LoadAccountInfo(sender As Object, e As EventArgs)
+        Private Sub LoadAccountInfo(sender As Object, e As EventArgs) Handles MyBase.Load
             WriteToHtmlDocument(GetWebBrowserDocument(GetContentBrowser(Me)), GetSharedState())
             SetWorkerReportsProgress(GetFormInstance(Me), True)
             SetWorkerSupportsCancellation(GetFormInstance(Me), True)
@@ -29,7 +30,7 @@ Namespace App.Forms
         ''' This runs on the worker thread and only sets _dataSource. All display happens in
         ''' RunWorkerCompleted on the UI thread.
         ''' </summary>
-        Private Sub AccountWorker_DoWork(sender As Object, e As DoWorkEventArgs)
+        Private Sub AccountWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles _loadWorker.DoWork
             Dim connection As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
             SubmitWorkItem(connection.MySqlProvider, AppConstants.ConnectionSettings)
             Dim hasRows As Boolean = CursorHasNext(connection)
@@ -41,7 +42,7 @@ Namespace App.Forms
             CursorIsEmpty(connection)
         End Sub
 
-        Private Sub AccountWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+        Private Sub AccountWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles _loadWorker.RunWorkerCompleted
             ' An empty account name means there is no account to show, so a notice is shown
             ' instead of the dates.
             Dim hasAccount As Boolean = CompareStrings(GetAccountName(_dataSource), "", False) <> 0
@@ -69,7 +70,7 @@ Namespace App.Forms
             SetSpinnerRunning(GetPrimarySpinner(Me), False)
         End Sub
 
-        Private Sub RefreshLink_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+        Private Sub RefreshLink_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles _linkLabel.LinkClicked
             SetWorkerReportsProgress(GetFormInstance(Me), True)
             SetWorkerSupportsCancellation(GetFormInstance(Me), True)
             Dim notBusy As Boolean = Not IsWorkerBusy(GetFormInstance(Me))
@@ -86,7 +87,7 @@ Namespace App.Forms
         ''' Renews for one month. The account is re-read on the UI thread, so the limit check uses
         ''' the current expiry, not the value shown on screen.
         ''' </summary>
-        Private Sub RenewOneMonth_Click(sender As Object, e As EventArgs)
+        Private Sub RenewOneMonth_Click(sender As Object, e As EventArgs) Handles _bookShop9.StateChanged
             SetControlVisible(GetProductPanel(Me), True)
             SetSpinnerRunning(GetSecondarySpinner(Me), True)
             ' The panel and spinner are painted before the form blocks on the database work below.
@@ -164,6 +165,7 @@ Namespace App.Forms
                 ' random suffix.
                 Dim orderNumber As String = DirectCast(ConcatThreeStrings(prefix, datePart, suffix.ToString()), String)
                 Dim record As New OrderRecord()
+                record.TianJiaRiQi = AppConstants.ServerTime
                 SetOrderNumber(record, orderNumber)
                 SetRecordTitle(record, AppConstants.ProductTitle)
                 SetAccountName(record, AppConstants.CurrentAccount)
@@ -184,7 +186,7 @@ Namespace App.Forms
         ''' <summary>
         ''' Same flow as the one-month renewal, with 62 days (2 × 31) for the limit check.
         ''' </summary>
-        Private Sub RenewTwoMonths_Click(sender As Object, e As EventArgs)
+        Private Sub RenewTwoMonths_Click(sender As Object, e As EventArgs) Handles _bookShop10.StateChanged
             SetControlVisible(GetProductPanel(Me), True)
             SetSpinnerRunning(GetSecondarySpinner(Me), True)
             RefreshControl(Me)
@@ -233,7 +235,7 @@ Namespace App.Forms
         ''' <summary>
         ''' Same flow as the one-month renewal, with 93 days (3 × 31) for the limit check.
         ''' </summary>
-        Private Sub RenewThreeMonths_Click(sender As Object, e As EventArgs)
+        Private Sub RenewThreeMonths_Click(sender As Object, e As EventArgs) Handles _bookShop11.StateChanged
             SetControlVisible(GetProductPanel(Me), True)
             SetSpinnerRunning(GetSecondarySpinner(Me), True)
             RefreshControl(Me)
@@ -278,5 +280,177 @@ Namespace App.Forms
             SetSpinnerRunning(GetSecondarySpinner(Me), False)
             RefreshControl(Me)
         End Sub
+
+        Private Shared Function GetContentBrowser(ByVal form As MainForm) As WebBrowser
+            Return form._webBrowser
+        End Function
+
+        Private Shared Function GetFormInstance(ByVal form As MainForm) As BackgroundWorker
+            Return form._loadWorker
+        End Function
+
+        Private Shared Function GetPrimarySpinner(ByVal form As MainForm) As cs.ItemPicker
+            Return form._firstLoadingCircle
+        End Function
+
+        Private Shared Function GetSecondarySpinner(ByVal form As MainForm) As cs.ItemPicker
+            Return form._secondLoadingCircle
+        End Function
+
+        Private Shared Function GetProductPanel(ByVal form As MainForm) As Control
+            Return form._customPanel
+        End Function
+
+        Private Shared Function GetSubtitleLabel(ByVal form As MainForm) As Label
+            Return form._firstLabel
+        End Function
+
+        Private Shared Function GetFooterLabel(ByVal form As MainForm) As Label
+            Return form._eighthLabel
+        End Function
+
+        Private Shared Function GetWebBrowserDocument(ByVal browser As WebBrowser) As HtmlDocument
+            Return browser.Document
+        End Function
+
+        Private Shared Sub WriteToHtmlDocument(ByVal document As HtmlDocument, ByVal text As String)
+            document.Write(text)
+        End Sub
+
+        Private Shared Function GetSharedState() As String
+            Return String.Empty
+        End Function
+
+        Private Shared Function GetHtmlElementById(ByVal document As HtmlDocument, ByVal id As String) As HtmlElement
+            Return document.GetElementById(id)
+        End Function
+
+        Private Shared Function GetHtmlForms(ByVal document As HtmlDocument) As HtmlElementCollection
+            Return document.Forms
+        End Function
+
+        Private Shared Function GetHtmlElementByKey(ByVal elements As HtmlElementCollection, ByVal key As String) As HtmlElement
+            Return elements(key)
+        End Function
+
+        Private Shared Sub SetHtmlElementText(ByVal element As HtmlElement, ByVal text As String)
+            element.InnerText = text
+        End Sub
+
+        Private Shared Sub InvokeHtmlMember(ByVal element As HtmlElement, ByVal name As String)
+            element.InvokeMember(name)
+        End Sub
+
+        Private Shared Sub SetWorkerReportsProgress(ByVal worker As BackgroundWorker, ByVal value As Boolean)
+            worker.WorkerReportsProgress = value
+        End Sub
+
+        Private Shared Sub SetWorkerSupportsCancellation(ByVal worker As BackgroundWorker, ByVal value As Boolean)
+            worker.WorkerSupportsCancellation = value
+        End Sub
+
+        Private Shared Function IsWorkerBusy(ByVal worker As BackgroundWorker) As Boolean
+            Return worker.IsBusy
+        End Function
+
+        Private Shared Sub StartWorkerAsync(ByVal worker As BackgroundWorker)
+            worker.RunWorkerAsync()
+        End Sub
+
+        Private Shared Sub SubmitWorkItem(ByVal provider As dv.DataBinder, ByVal settings As App.Settings.SettingsLoader)
+            provider.conect(settings)
+        End Sub
+
+        Private Shared Function CursorHasNext(ByVal connection As ConnectionManager) As Boolean
+            Return connection.TryOpen()
+        End Function
+
+        Private Shared Function ReadCursorValue(ByVal connection As ConnectionManager) As MySql.Data.MySqlClient.MySqlConnection
+            Return connection.GetMySqlConnection()
+        End Function
+
+        Private Shared Function CursorIsEmpty(ByVal connection As ConnectionManager) As Boolean
+            Return connection.IsOpen()
+        End Function
+
+        Private Shared Function LookupValue(ByVal key As String, ByVal connection As MySql.Data.MySqlClient.MySqlConnection) As aw.AccountEntry
+            Return Global.AccountStore.MySqlDataAccess.MapAccountFromReader(key, connection)
+        End Function
+
+        Private Shared Function GetArrivalDate(ByVal entry As aw.AccountEntry) As String
+            Return entry.DaoQiRiQi
+        End Function
+
+        Private Shared Function GetAccountName(ByVal entry As aw.AccountEntry) As String
+            Return entry.ZhangHao
+        End Function
+
+        Private Shared Sub SetOrderNumber(ByVal record As OrderRecord, ByVal value As String)
+            record.DingDanHao = value
+        End Sub
+
+        Private Shared Sub SetRecordTitle(ByVal record As OrderRecord, ByVal value As String)
+            record.BiaoMing = value
+        End Sub
+
+        Private Shared Sub SetAccountName(ByVal record As OrderRecord, ByVal value As String)
+            record.ZhangHao = value
+        End Sub
+
+        Private Shared Sub SetOrderStatus(ByVal record As OrderRecord, ByVal value As String)
+            record.DingDanZhuangTai = value
+        End Sub
+
+        Private Shared Function IsEqualValue(ByVal record As OrderRecord, ByVal connection As MySql.Data.MySqlClient.MySqlConnection) As Boolean
+            Return Global.App.Data.DataAccessHelper.InsertObject(record, connection)
+        End Function
+
+        Private Shared Sub SetControlVisible(ByVal control As Control, ByVal value As Boolean)
+            control.Visible = value
+        End Sub
+
+        Private Shared Sub SetSpinnerRunning(ByVal spinner As cs.ItemPicker, ByVal value As Boolean)
+            spinner.rlc = value
+        End Sub
+
+        Private Shared Sub SetLabelText(ByVal label As Label, ByVal text As String)
+            label.Text = text
+        End Sub
+
+        Private Shared Sub RefreshControl(ByVal control As Control)
+            control.Refresh()
+        End Sub
+
+        Private Shared Function ShowFormDialog(ByVal form As Form) As DialogResult
+            Return form.ShowDialog()
+        End Function
+
+        Private Shared Function ParseDateTime(ByVal value As String) As Date
+            Return CDate(value)
+        End Function
+
+        Private Shared Function FormatValue(ByVal value As Object, ByVal style As String) As String
+            Return Format(value, style)
+        End Function
+
+        Private Shared Function ToDateValue(ByVal value As String) As Date
+            Return CDate(value)
+        End Function
+
+        Private Shared Function CompareDates(ByVal first As Date, ByVal second As Date) As Integer
+            Return Date.Compare(first, second)
+        End Function
+
+        Private Shared Function CompareStrings(ByVal first As String, ByVal second As String, ByVal textCompare As Boolean) As Integer
+            Return Microsoft.VisualBasic.CompilerServices.Operators.CompareString(first, second, textCompare)
+        End Function
+
+        Private Shared Function NextRandom(ByVal random As Random, ByVal minValue As Integer, ByVal maxValue As Integer) As Integer
+            Return random.Next(minValue, maxValue)
+        End Function
+
+        Private Shared Function ConcatThreeStrings(ByVal first As Object, ByVal second As Object, ByVal third As Object) As String
+            Return String.Concat(first, second, third)
+        End Function
     End Class
 End Namespace

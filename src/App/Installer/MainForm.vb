@@ -26,7 +26,7 @@ Friend Class MainForm
 
     Declare Function ReleaseCapture Lib "user32" Alias "ReleaseCapture" () As Boolean
     Declare Function SendMessage Lib "user32" Alias "SendMessage" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    Private Sub Form_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub Form_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left And Me.WindowState <> FormWindowState.Maximized Then
             MoveForm()
         End If
