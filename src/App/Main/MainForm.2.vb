@@ -3,12 +3,8 @@ Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
     Public ItemView As Object
-    Private _isBusy As Boolean
-    Private _isEnabled As Boolean
-    Private _settingsStore As Object
-    Private _isConnected As Boolean
 
-    Private Sub OnFormClosed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnFormClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
         Try
             GetDesignerTag(Me).WorkerReportsProgress = True
             GetDesignerTag(Me).WorkerSupportsCancellation = True
@@ -19,18 +15,18 @@ Partial Class MainForm
         End Try
     End Sub
 
-    Private Sub OnWorkerDoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub OnWorkerDoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
         ' Runs on a worker thread. The three fields are filled only when the query succeeds, and
         ' the completion handler reads them only in that case.
-        _isConnected = QueryLatestDate(Messages.AppConstants.ServerTime, _connection)
+        _isConnected = QueryLatestDate(Messages.AppConstants.ServerTime, ReadCurrentValue(_connection))
         If _isConnected Then
-            CheckDateMatch(Messages.AppConstants.CurrentAccount, Messages.AppConstants.ServerTime, _connection)
-            _settingsStore = SelectValue(Messages.AppConstants.CurrentAccount, _connection)
-            _dataStore = InvokeValueOperator(Messages.AppConstants.CurrentAccount, _connection)
+            Global.at.DateValidator.CheckDateMatch(Messages.AppConstants.CurrentAccount, Messages.AppConstants.ServerTime, ReadCurrentValue(_connection))
+            _settingsStore = Global.at.DateValidator.fan(Messages.AppConstants.CurrentAccount, ReadCurrentValue(_connection))
+            _dataStore = InvokeValueOperator(Messages.AppConstants.CurrentAccount, ReadCurrentValue(_connection))
         End If
     End Sub
 
-    Private Sub OnWorkerCompleted2(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnWorkerCompleted2(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
         If Not _isConnected Then
             GetStatusLabel2(Me).Text = Localization.AppResources.GetString(3672)
             GetDesignerLabel(Me).WorkerReportsProgress = True
@@ -122,7 +118,7 @@ Partial Class MainForm
         End If
     End Sub
 
-    Public Sub OnDataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs)
+    Public Sub OnDataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         If _isPortOpen Then
             ' This handler runs on the serial port's thread, so the read is marshalled to the UI
             ' thread. Clearing the flag lets only one reading through until OnConnectionLost sets
@@ -179,31 +175,31 @@ Partial Class MainForm
         End Try
     End Function
 
-    Private Sub OnConnectionLost(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnConnectionLost(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         _isPortOpen = True
     End Sub
 
-    Private Sub OnOpenDialogOne(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnOpenDialogOne(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 关于ToolStripMenuItem.Click
         Dim dialog As New App.Dialogs.AboutDialog()
         dialog.ShowDialog()
     End Sub
 
-    Private Sub OnOpenDialogTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnOpenDialogTwo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 购买续费ToolStripMenuItem.Click
         Dim form As New App.Forms.MainForm()
         form.ShowDialog()
     End Sub
 
-    Private Sub OnOpenDialogThree(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim dialog As New dx.ProgressDialog()
+    Private Sub OnOpenDialogThree(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 修改密码ToolStripMenuItem.Click
+        Dim dialog As New Registration.ProgressDialog()
         dialog.ShowDialog()
     End Sub
 
-    Private Sub OnOpenDialogFour(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnOpenDialogFour(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 本店信息ToolStripMenuItem.Click
         Dim form As New MainApp.MainForm()
         form.ShowDialog()
     End Sub
 
-    Private Sub OnPrint(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnPrint(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 打印模板ToolStripMenuItem.Click
         ' A new template is built when none exists yet or its form was disposed. Otherwise the
         ' existing view is shown again.
         If ItemCache Is Nothing Then
@@ -221,28 +217,28 @@ Partial Class MainForm
         End If
     End Sub
 
-    Private Sub OnSelectModeOne(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim setup As New Installer.SetupForm(1)
+    Private Sub OnSelectModeOne(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 业务员ToolStripMenuItem.Click
+        Dim setup As New Global.Installer.SetupForm(1)
         setup.ShowDialog()
     End Sub
 
-    Private Sub OnSelectModeTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim setup As New Installer.SetupForm(2)
+    Private Sub OnSelectModeTwo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 仓位ToolStripMenuItem.Click
+        Dim setup As New Global.Installer.SetupForm(2)
         setup.ShowDialog()
     End Sub
 
-    Private Sub OnSelectModeThree(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim setup As New Installer.SetupForm(3)
+    Private Sub OnSelectModeThree(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 问题描述ToolStripMenuItem.Click
+        Dim setup As New Global.Installer.SetupForm(3)
         setup.ShowDialog()
     End Sub
 
-    Private Sub OnShowSettingsDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnShowSettingsDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
         ReleaseObject(Localization.AppResources.GetString(3548))
         Dim login As New LoginApp.LoginForm()
         login.ShowDialog()
     End Sub
 
-    Private Sub OnPreview(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnPreview(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 入库扫描ToolStripMenuItem.Click
         If Not IsBusy Then
             ' OnPreview, OnApplyChanges and OnRefresh share IsBusy, Channel and FilterState.
             ' Whichever runs first creates the single data-entry form, and the others only show it
@@ -275,7 +271,7 @@ Partial Class MainForm
         BindWindow(GetRjdValue(GetTabControl(Me)), FilterState)
     End Sub
 
-    Private Sub OnKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F1 Then
             OnApplyChanges()
             ' Handled stops further processing of F1 and F2 once they are acted on here.
@@ -287,7 +283,7 @@ Partial Class MainForm
         End If
     End Sub
 
-    Private Sub OnRefresh(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRefresh(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BsImgButton1.Activated
         If Not IsBusy Then
             Channel = New App.DataEntry.DataEntryForm()
             FilterState = BindForm(GetRjdValue(GetTabControl(Me)), Channel)

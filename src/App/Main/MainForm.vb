@@ -17,55 +17,10 @@ Namespace App.Main
         Private _hasConnection As Boolean = False, _isConnected As Boolean = False
         Private _connection As Object = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql), _components As Object
 
-        Friend WithEvents _mainMenuStrip As MenuStrip
-        Friend WithEvents _toolStrip As ToolStrip
-        Friend WithEvents _statusStrip As StatusStrip
-        Friend WithEvents _naviBar As BS.NavigationBar.NaviBar
-        Friend WithEvents _splitPanel As App.Splitters.DottedSplitter
-        Friend WithEvents _tabStrip As Controls3.OrderSession
-        Friend WithEvents _refreshTimer As System.Windows.Forms.Timer
-        Friend WithEvents _statusLabel As System.Windows.Forms.ToolStripStatusLabel
-        Friend WithEvents _naviBand As BS.NavigationBar.NaviBand
-        Friend WithEvents _systemMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _parameterMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _scaleMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _helpMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _firstToolButton As System.Windows.Forms.ToolStripButton
-        Friend WithEvents _toolSeparator As System.Windows.Forms.ToolStripSeparator
-        Friend WithEvents _secondToolButton As System.Windows.Forms.ToolStripButton
-        Friend WithEvents _buttonPanel As System.Windows.Forms.FlowLayoutPanel
-        Friend WithEvents _imageButton1 As Widgets3.ImageButton
-        Friend WithEvents _imageButton2 As Widgets3.ImageButton
-        Friend WithEvents _versionStatusLabel As System.Windows.Forms.ToolStripStatusLabel
-        Friend WithEvents _loadWorker As System.ComponentModel.BackgroundWorker
-        Friend WithEvents _autoSaveTimer As System.Windows.Forms.Timer
-        Friend WithEvents _syncWorker As System.ComponentModel.BackgroundWorker
-        Friend WithEvents _scalePort As System.IO.Ports.SerialPort
-        Friend WithEvents _statusTimer As System.Windows.Forms.Timer
-        Friend WithEvents _clockTimer As System.Windows.Forms.Timer
-        Friend WithEvents _aboutMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _buyRenewMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _changePasswordMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _salesmanMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _warehouseMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _issueMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _storeInfoMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _printTemplateMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _scanOpMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _operationLogMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _inboundScanMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _outboundScanMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _inboundLogMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _outboundLogMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _flowMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents _inventoryRecordMenuItem As ToolStripMenuItem
-        Friend WithEvents _toolTip As ToolTip
-        Friend WithEvents _updateMenuItem As ToolStripMenuItem
-
         Public Sub New()
 
             ' 此调用是设计器所必需的。
-            BuildLayout()
+            InitializeComponent()
 
         End Sub
 
@@ -115,7 +70,7 @@ Namespace App.Main
             End If
         End Sub
 
-        Private Sub DrawTabArrow(ByVal sender As Object, ByVal e As Controls3.OrderSession.SessionItem)
+        Private Sub DrawTabArrow(ByVal sender As Object, ByVal e As Controls3.OrderSession.SessionItem) Handles TabControl1.PaintTab
             ' Moves points 1 and 2 of the tab arrow to either side of the x value from
             ' GetRjqValue. For x = 50 they become (48,2) and (52,0); other points keep their
             ' values.
@@ -123,19 +78,19 @@ Namespace App.Main
             CType(GetRjrValue(e), System.Drawing.Point())(2) = New System.Drawing.Point(GetRjqValue(e) + 2, 0)
         End Sub
 
-        Private Sub UpdateClock(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub UpdateClock(ByVal sender As Object, ByVal e As EventArgs) Handles Timer3.Tick
             ' The clock is kept locally after the one database query. Each tick adds exactly one
             ' second, whatever time has really passed.
             Messages.AppConstants.ServerTime = Messages.AppConstants.ServerTime.AddSeconds(1)
             SetToolStripItemText(GetStatusLabel1(Me), ConcatStrings(Localization.AppResources.GetString(3534), Messages.AppConstants.ServerTime.ToString()))
         End Sub
 
-        Private Sub ShowReportForm(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub ShowReportForm(ByVal sender As Object, ByVal e As EventArgs) Handles 参数设置ToolStripMenuItem.Click
             Dim settingsDialog As New App.Configuration.SettingsForm()
             ShowFormDialog(settingsDialog)
         End Sub
 
-        Private Sub ShowRecordForm(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub ShowRecordForm(ByVal sender As Object, ByVal e As EventArgs) Handles 电子秤ToolStripMenuItem.Click
             Dim monitorDialog As SerialTerminal.SerialMonitorForm
             OpenPort()
             monitorDialog = New SerialTerminal.SerialMonitorForm()
@@ -170,7 +125,7 @@ Namespace App.Main
         ''' _hasConnection, ServerTime and _dataStore for OnWorkerCompleted. Every exception is
         ''' swallowed, so a failure shows only as _hasConnection not being True.
         ''' </summary>
-        Private Sub LoadDataInBackground(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+        Private Sub LoadDataInBackground(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
             Try
                 _hasConnection = HasMoreRecords(_connection)
                 If _hasConnection Then
@@ -183,7 +138,7 @@ Namespace App.Main
             End Try
         End Sub
 
-        Private Sub OnWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        Private Sub OnWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
             If _hasConnection Then
                 SetToolStripItemText(GetStatusLabel2(Me), Localization.AppResources.GetString(3602))
                 SetTimerEnabled(GetDesignerStatus(Me), True)
@@ -221,5 +176,192 @@ Namespace App.Main
                 End If
             End If
         End Sub
+#Region "Accessors and wrappers"
+        Private Shared Function GetDesignerLabel(ByVal form As MainForm) As System.ComponentModel.BackgroundWorker
+            Return form.BackgroundWorker1
+        End Function
+
+        Private Shared Function GetDesignerTag(ByVal form As MainForm) As System.ComponentModel.BackgroundWorker
+            Return form.BackgroundWorker2
+        End Function
+
+        Private Shared Function GetDesignerTimer(ByVal form As MainForm) As System.IO.Ports.SerialPort
+            Return form.SerialPort1
+        End Function
+
+        ''' <summary>The clock timer.</summary>
+        Private Shared Function GetDesignerState(ByVal form As MainForm) As System.Windows.Forms.Timer
+            Return form.Timer3
+        End Function
+
+        ''' <summary>The watchdog timer.</summary>
+        Private Shared Function GetDesignerStatus(ByVal form As MainForm) As System.Windows.Forms.Timer
+            Return form.Timer5
+        End Function
+
+        ''' <summary>The timer that lets the next scale reading through.</summary>
+        Private Shared Function GetDesignerPanel(ByVal form As MainForm) As System.Windows.Forms.Timer
+            Return form.Timer1
+        End Function
+
+        Private Shared Function GetStatusLabel1(ByVal form As MainForm) As ToolStripStatusLabel
+            Return form.ToolStripStatusLabel1
+        End Function
+
+        Private Shared Function GetStatusLabel2(ByVal form As MainForm) As ToolStripStatusLabel
+            Return form.ToolStripStatusLabel2
+        End Function
+
+        Private Shared Function GetTabControl(ByVal form As MainForm) As Controls3.OrderSession
+            Return form.TabControl1
+        End Function
+
+        Private Shared Function GetRjdValue(ByVal tabs As Controls3.OrderSession) As Controls3.OrderSession.PageCollection
+            Return tabs.rjd
+        End Function
+
+        Private Shared Function GetRjqValue(ByVal e As Controls3.OrderSession.SessionItem) As Integer
+            Return e.rjq
+        End Function
+
+        Private Shared Function GetRjrValue(ByVal e As Controls3.OrderSession.SessionItem) As System.Drawing.Point()
+            Return e.rjr
+        End Function
+
+        ''' <summary>Adds a form as a new tab and returns its page.</summary>
+        Private Shared Function BindForm(ByVal pages As Controls3.OrderSession.PageCollection, ByVal form As Form) As k.PrintJob
+            Return pages.bfd(form)
+        End Function
+
+        ''' <summary>Selects an existing tab.</summary>
+        Private Shared Sub BindWindow(ByVal pages As Controls3.OrderSession.PageCollection, ByVal page As k.PrintJob)
+            pages.bff(page)
+        End Sub
+
+        Private Shared Sub SetTimerEnabled(ByVal timer As System.Windows.Forms.Timer, ByVal value As Boolean)
+            timer.Enabled = value
+        End Sub
+
+        Private Shared Sub SetTimerInterval(ByVal timer As System.Windows.Forms.Timer, ByVal value As Integer)
+            timer.Interval = value
+        End Sub
+
+        Private Shared Sub SetToolStripItemText(ByVal item As ToolStripItem, ByVal text As String)
+            item.Text = text
+        End Sub
+
+        Private Shared Function ConcatStrings(ByVal first As String, ByVal second As String) As String
+            Return first & second
+        End Function
+
+        Private Shared Sub SetWorkerReportsProgress(ByVal worker As System.ComponentModel.BackgroundWorker, ByVal value As Boolean)
+            worker.WorkerReportsProgress = value
+        End Sub
+
+        Private Shared Sub SetWorkerSupportsCancellation(ByVal worker As System.ComponentModel.BackgroundWorker, ByVal value As Boolean)
+            worker.WorkerSupportsCancellation = value
+        End Sub
+
+        Private Shared Function IsWorkerBusy(ByVal worker As System.ComponentModel.BackgroundWorker) As Boolean
+            Return worker.IsBusy
+        End Function
+
+        Private Shared Sub RunWorker(ByVal worker As System.ComponentModel.BackgroundWorker)
+            worker.RunWorkerAsync()
+        End Sub
+
+        Private Shared Function ShowFormDialog(ByVal form As Form) As DialogResult
+            Return form.ShowDialog()
+        End Function
+
+        ''' <summary>The comparison of the = operator on strings: 0 when equal, Nothing counting as "".</summary>
+        Private Shared Function CompareStringsWithCase(ByVal first As String, ByVal second As String, ByVal textCompare As Boolean) As Integer
+            Return Microsoft.VisualBasic.CompilerServices.Operators.CompareString(first, second, textCompare)
+        End Function
+
+        Private Shared Function CompareDateTimes(ByVal first As Date, ByVal second As Date) As Integer
+            Return Date.Compare(first, second)
+        End Function
+
+        Private Shared Sub OpenSerialPort(ByVal port As System.IO.Ports.SerialPort)
+            port.Open()
+        End Sub
+
+        Private Shared Function ExecuteMySqlReader(ByVal command As MySql.Data.MySqlClient.MySqlCommand) As MySql.Data.MySqlClient.MySqlDataReader
+            Return command.ExecuteReader()
+        End Function
+
+        Private Shared Function ReadMySqlRow(ByVal reader As MySql.Data.MySqlClient.MySqlDataReader) As Boolean
+            Return reader.Read()
+        End Function
+
+        Private Shared Function GetMySqlDateTime(ByVal reader As MySql.Data.MySqlClient.MySqlDataReader, ByVal index As Integer) As Date
+            Return reader.GetDateTime(index)
+        End Function
+
+        Private Shared Sub CloseMySqlReader(ByVal reader As MySql.Data.MySqlClient.MySqlDataReader)
+            reader.Close()
+        End Sub
+
+        Private Shared Function ToDateValue(ByVal value As String) As Date
+            Return CDate(value)
+        End Function
+
+        Private Shared Function ToDateTimeString(ByVal value As String) As Date
+            Return Convert.ToDateTime(value)
+        End Function
+
+        Private Shared Function FormatValue(ByVal value As Object, ByVal style As String) As String
+            Return Format(value, style)
+        End Function
+
+        ''' <summary>Opens the connection.</summary>
+        Private Shared Function HasMoreRecords(ByVal connection As Object) As Boolean
+            Return CType(connection, DataAccess.ConnectionManager).TryOpen()
+        End Function
+
+        Private Shared Function ReadCurrentValue(ByVal connection As Object) As MySql.Data.MySqlClient.MySqlConnection
+            Return CType(connection, DataAccess.ConnectionManager).GetMySqlConnection()
+        End Function
+
+        ''' <summary>Hands the connection settings to the MySQL provider.</summary>
+        Private Shared Sub AppendRecord(ByVal provider As Object, ByVal settings As App.Settings.SettingsLoader)
+            CType(provider, dv.DataBinder).conect(settings)
+        End Sub
+
+        ''' <summary>Reads the row of the given (encrypted) account.</summary>
+        Private Shared Function InvokeValueOperator(ByVal account As Object, ByVal connection As Object) As aw.AccountEntry
+            Return AccountStore.MySqlDataAccess.MapAccountFromReader(account, connection)
+        End Function
+
+        Private Shared Function GetExpiryDate(ByVal account As Object) As String
+            Return CType(account, aw.AccountEntry).DaoQiRiQi
+        End Function
+
+        Private Shared Function GetMachineCode(ByVal activation As Object) As String
+            Return CType(activation, Licensing.ActivationInfo).DianNaoShiBieMa
+        End Function
+
+        ''' <summary>Reads one INI value.</summary>
+        Private Shared Function BuildQuery(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+            Return Native.Ini.IniFileAccess.ReadValue(fileName, section, key, defaultValue)
+        End Function
+
+        Private Shared Sub ReleaseObject(ByVal message As String)
+            Messages.AppConstants.dnp(message)
+        End Sub
+
+        Private Shared Sub EndApplication()
+            End
+        End Sub
+
+        Private Shared Sub DisposeObject(ByVal value As Object)
+            CType(value, IDisposable).Dispose()
+        End Sub
+
+        Private Sub DisposeForm(ByVal form As MainForm, ByVal disposing As Boolean)
+            MyBase.Dispose(disposing)
+        End Sub
+#End Region
     End Class
 End Namespace
