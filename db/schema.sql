@@ -63,3 +63,16 @@ CREATE TABLE IF NOT EXISTS Record (
   ItemName VARCHAR(255) NOT NULL DEFAULT '',
   RecordTime DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP
 ) DEFAULT CHARSET=utf8mb4;
+
+-- activation rows of at.DateValidator (Licensing.ActivationInfo): per account the machine code
+-- and the server time of its last login, and the app id and date; dates kept as text like the
+-- record's fields
+CREATE TABLE IF NOT EXISTS jihuo (
+  fex INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  zhanghao VARCHAR(128) NOT NULL DEFAULT '',
+  dnmac VARCHAR(128) NOT NULL DEFAULT '',
+  dnriqi VARCHAR(32) NOT NULL DEFAULT '',
+  appid VARCHAR(128) NOT NULL DEFAULT '',
+  appriqi VARCHAR(32) NOT NULL DEFAULT '',
+  UNIQUE KEY ux_jihuo_zhanghao (zhanghao)
+) DEFAULT CHARSET=utf8mb4;

@@ -13,7 +13,7 @@ Namespace MainForms
         Private _reserved2 As Object
         Private _reserved3 As Object
         Private _hardwarePtr As IntPtr
-        Private _connection As Global.DataAccess.ConnectionManager
+        Private _connection As New Global.DataAccess.ConnectionManager(Global.dt.DataFactory.ItemKind.MySql)
         Public Shared _serialNumber As String = ""
 
         Private Declare Ansi Function HearID32 Lib "QueryInformation32.dll" () As IntPtr
@@ -302,7 +302,7 @@ Namespace MainForms
                     account = Global.AccountStore.MySqlDataAccess.MapAccountFromReader(AppConstants.CurrentAccount, connection.GetMySqlConnection())
                     If account.ZhangHao <> "" And account.MiMa = AppConstants.dmd Then
                         Dim info As New Global.Licensing.ActivationInfo()
-                        info = Global.at.DateValidator.fan(AppConstants.CurrentAccount, connection.GetMySqlConnection())
+                        info = Global.at.DateValidator.SelectValue(AppConstants.CurrentAccount, connection.GetMySqlConnection())
                         Dim sameMachine As Boolean = info.DianNaoShiBieMa = AppConstants.RegisteredCode Or info.DianNaoShiBieMa = ""
                         If Not sameMachine Then
                             Dim machineDate As DateTime = Nothing

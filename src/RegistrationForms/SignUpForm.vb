@@ -46,7 +46,7 @@ Partial Class SignUpForm
 					Else
 						Try
 							Dim userKey As String = CStr(aj.DataAccess2.edx(MyTextBox1.Text))
-							userKey = userKey.Replace("", "")
+							userKey = userKey.Replace(Localization.AppResources.rbj(10184), "")
 							Dim result As String = CStr(Servicephp.BSService.Module1.ws.add(MyTextBox1.Text & "" & userKey & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, MyTextBox1.Text)) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text, MyTextBox2.Text)) & "" & MyTextBox3.Text.Trim & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox3.Text, MyTextBox3.Text)) & "" & CStr(Messages.AppConstants.RegisteredCode) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, "")), ""))
 							Dim resultDialog As New Dialogs.AboutDialog(result, "")
 							resultDialog.TopMost = True
