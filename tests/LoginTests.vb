@@ -1,0 +1,149 @@
+Imports System.Reflection
+
+Public Class LoginTests
+    Private Const Account As String = "D-login-2991"
+
+    ''' <summary>
+    ''' Pumps the test thread's messages (worker completions, timers, modal dialogs) until done.
+    ''' </summary>
+    Private Shared Sub PumpUntil(ByVal done As Func(Of Boolean))
+        Dim deadline As Date = Date.Now.AddSeconds(20)
+        Do Until done() OrElse Date.Now > deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Answers the first open dialog of type T with the action, from a timer that runs inside its
+    ''' modal loop.
+    ''' </summary>
+    Private Shared Function AnswerWhenShown(Of T As Form)(ByVal action As Action(Of T)) As Timer
+        Dim clicker As New Timer With {.Interval = 50}
+        AddHandler clicker.Tick, Sub()
+                                     For Each open As Form In Application.OpenForms
+                                         If TypeOf open Is T AndAlso open.Visible Then
+                                             clicker.Stop()
+                                             action(DirectCast(open, T))
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+        clicker.Start()
+        Return clicker
+    End Function
+
+    ''' <summary>
+    ''' Does what the window's Load does to its pre-login connection, with the local settings.
+    ''' </summary>
+    Private Shared Sub PointAtLocalDatabase(ByVal form As MainForms.ActivationForm)
+        Dim field As FieldInfo = GetType(MainForms.ActivationForm).GetField("_connection", BindingFlags.NonPublic Or BindingFlags.Instance)
+        DirectCast(field.GetValue(form), DataAccess.ConnectionManager).MySqlProvider.conect(TestDatabase.LocalSettings())
+    End Sub
+
+    <Fact>
+    Public Sub ActivationRowIsInsertedFoundAndUpdatedAndHoldsOffASecondMachineFor30Seconds()
+        TestDatabase.Scalar("delete from jihuo where zhanghao=@p0", Account)
+        Using conn = TestDatabase.OpenConnection()
+            Try
+                Assert.False(at.DateValidator.fam(Account, conn))
+                Assert.Equal("", at.DateValidator.SelectValue(Account, conn).DianNaoShiBieMa)
+
+                Dim record As New Licensing.ActivationInfo()
+                record.ZhangHao = Account
+                record.DianNaoShiBieMa = "machine A"
+                record.DianNaoRiQi = "2991-03-04 05:06:07"
+                at.DateValidator.fao(record, conn)
+                Assert.True(at.DateValidator.fam(Account, conn))
+                Dim info = at.DateValidator.SelectValue(Account, conn)
+                Assert.Equal("machine A", info.DianNaoShiBieMa)
+                Assert.Equal(#3/4/2991 5:06:07 AM#, CDate(info.DianNaoRiQi))
+
+                Dim login As Date = #3/4/2991 6:00:00 AM#
+                at.DateValidator.far(Account, "machine B", login, conn)
+                at.DateValidator.CheckDateMatch(Account, login.AddSeconds(5), conn)
+                info = at.DateValidator.SelectValue(Account, conn)
+                Assert.Equal("machine B", info.DianNaoShiBieMa)
+                Dim machineDate As Date = CDate(info.DianNaoRiQi)
+                Assert.Equal(login.AddSeconds(5), machineDate)
+
+                ' The login window's rule (ActivationForm.vb:306-310) on this row: machine A is
+                ' refused within 30 s of machine B's last server time, and let in after.
+                Assert.NotEqual("machine A", info.DianNaoShiBieMa)
+                Assert.True(machineDate.AddSeconds(30.0) >= login.AddSeconds(20))
+                Assert.False(machineDate.AddSeconds(30.0) >= login.AddSeconds(36))
+            Finally
+                TestDatabase.Scalar("delete from jihuo where zhanghao=@p0", Account)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Timer1StoresANewMachineIdAndReadsItBackThenShowsTheLogin()
+        Dim file As String = Application.StartupPath & "\Settings.ini"
+        Dim existed As Boolean = IO.File.Exists(file)
+        Dim before As String = Messages.AppConstants.dni()
+        Dim onTick As MethodInfo = GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Using form As New MainForms.ActivationForm()
+            Try
+                PointAtLocalDatabase(form)
+                Messages.AppConstants.dnj("")
+                Messages.AppConstants.RegisteredCode = ""
+                onTick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
+                Dim stored As String = Messages.AppConstants.dni()
+                Assert.NotEqual("", stored)
+                Assert.Equal(stored, Messages.AppConstants.RegisteredCode)
+                PumpUntil(Function() form.LinkLabel1.Enabled)
+                Assert.True(form.LinkLabel1.Enabled)
+
+                Messages.AppConstants.RegisteredCode = ""
+                onTick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
+                Assert.Equal(stored, Messages.AppConstants.RegisteredCode)
+                PumpUntil(Function() Not form.BackgroundWorker1.IsBusy)
+            Finally
+                Messages.AppConstants.dnj(before)
+                If Not existed Then IO.File.Delete(file)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FailedDatabaseCheckAsksToRetryAndTheRetryGoesOn()
+        Using form As New MainForms.ActivationForm()
+            Dim prompts As Integer = 0
+            Using clicker = AnswerWhenShown(Of App.Prompts.ConfirmDialog)(Sub(prompt)
+                                                                              prompts += 1
+                                                                              PointAtLocalDatabase(form)
+                                                                              prompt.CommandLink1.PerformClick()
+                                                                          End Sub)
+                form.BackgroundWorker1.RunWorkerAsync()
+                PumpUntil(Function() form.LinkLabel1.Enabled)
+            End Using
+            Assert.Equal(1, prompts)
+            Assert.True(form.LinkLabel1.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SignUpRefusesAWrongCaptchaAndDrawsANewOne()
+        Using form As New RegistrationForms.SignUpForm()
+            form.Show()
+            Dim first As String = CStr(RegistrationForms.SignUpForm.CaptchaText)
+            Assert.Equal(4, first.Length)
+            form.MyTextBox1.Text = "dsignup"
+            form.MyTextBox2.Text = "d@example.invalid"
+            form.MyTextBox3.Text = "secret"
+            form.MyTextBox4.Text = "secret"
+            form.MyTextBox5.Text = "0000"
+            Dim message As String = Nothing
+            Using clicker = AnswerWhenShown(Of Dialogs.AboutDialog)(Sub(dialog)
+                                                                        message = dialog.Label1.Text
+                                                                        dialog.Close()
+                                                                    End Sub)
+                form.CommandLink1.PerformClick()
+            End Using
+            Assert.Equal("验证码错误.. ", message)
+            Assert.NotEqual(first, CStr(RegistrationForms.SignUpForm.CaptchaText))
+        End Using
+    End Sub
+End Class
