@@ -116,10 +116,9 @@ Namespace GridExport
             Dim sheetRow As Long
             Dim stream As MemoryStream
 
-            ' `/` is floating-point division and CLng rounds to the nearest whole number, so this
-            ' is a rounded quotient rather than a floor. The loop below runs fileCount + 1 times.
-            ' For 150001 rows, 150000 / 60000 = 2.5 rounds to 2, giving files 0, 1 and 2.
-            fileCount = CLng((source.Rows.Count - 1) / 60000)
+            ' The loop below runs fileCount + 1 times, one file per started block of 60000 rows.
+            ' For 150001 rows, 150000 \ 60000 = 2 gives files 0, 1 and 2.
+            fileCount = (source.Rows.Count - 1) \ 60000
             rowTotal = source.Rows.Count
             For fileIndex As Long = 0 To fileCount
                 workbook = New HSSFWorkbook()

@@ -83,6 +83,19 @@ Partial Class RecordListForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Reads the bill numbers of the picked range into QueryPara; RunWorkerCompleted counts them.
+    ''' </summary>
+    Private Sub BackgroundWorker1_DoWork_WorkNow(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+        Dim conn As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
+        conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
+        conn.TryOpen()
+        Dim BillNumbers() As String = Nothing
+        CreateDate = DatabaseGateway.ReadFirstColumn(BillNumbers, StartTime1, EndTime1, conn.GetMySqlConnection())
+        QueryPara = BillNumbers
+        conn.IsOpen()
+    End Sub
+
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         BackgroundWorker1.WorkerReportsProgress = True
         BackgroundWorker1.WorkerSupportsCancellation = True

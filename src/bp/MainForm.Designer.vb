@@ -140,7 +140,7 @@ Partial Class MainForm
         '
         'ColumnHeader3
         '
-        Me.ColumnHeader3.Text = "日期"
+        Me.ColumnHeader3.Text = "数量"
         Me.ColumnHeader3.Width = 57
         '
         'MtSplitter2

@@ -19,13 +19,13 @@ Partial Class MainForm
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         startDatePicker1.Format = DateTimePickerFormat.Custom
         CallByName(Me.startDatePicker1, Localization.AppResources.GetString(29232), CallType.Let, Localization.AppResources.GetString(23026))
-        Me.startDatePicker1.CustomFormat = 155
+        Me.startDatePicker1.Width = 155
         ' Inserting at 1 and then 3 puts the start picker right after ToolStripLabel1 and the end
         ' picker right after ToolStripLabel2, ahead of the query button.
         ToolStrip1.Items.Insert(1, New ToolStripControlHost(CType(Me.startDatePicker1, Control)))
         endDatePicker2.Format = DateTimePickerFormat.Custom
         CallByName(Me.endDatePicker2, Localization.AppResources.GetString(29232), CallType.Let, Localization.AppResources.GetString(23026))
-        endDatePicker2.CustomFormat = 155
+        endDatePicker2.Width = 155
         ToolStrip1.Items.Insert(3, New ToolStripControlHost(CType(Me.endDatePicker2, Control)))
         AddHandler Me.BackgroundWorker1.DoWork, AddressOf BackgroundWorker1_DoWork
     End Sub
@@ -45,12 +45,25 @@ Partial Class MainForm
         ' references kept here are what the query handlers read.
         Me.startPicker = CType(Me.startDatePicker1, DateTimePicker)
         Me.endPicker = CType(Me.endDatePicker2, DateTimePicker)
-        ' Grid settings are applied on load, before any button can call LoadData.
+        ' Grid settings are applied on load, before any button can call RefreshData.
         Me.BsDataGridView1.SelectClause = Localization.AppResources.GetString(29046)
         Me.BsDataGridView1.DisplayColumns = Localization.AppResources.GetString(29152)
         Me.BsDataGridView1.PrimaryKey = Localization.AppResources.GetString(10228)
 
     End Sub
+    ''' <summary>
+    ''' Reads the bill numbers of the picked range for the side list; RunWorkerCompleted counts them.
+    ''' </summary>
+    Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+        Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+        conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
+        conn.TryOpen()
+        Dim billNumbers() As String = Nothing
+        Me.flag = bg.DateRangeCounter.ReadFirstColumn(billNumbers, Me.startPicker, Me.endPicker, conn.GetMySqlConnection())
+        Me.gResult = billNumbers
+        conn.IsOpen()
+    End Sub
+
     Private Sub RemoveOutList_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
         ' The list is cleared even when flag is False, so a failed run leaves it empty instead of
@@ -99,7 +112,7 @@ Partial Class MainForm
         Me.startPicker = CType(Me.startDatePicker1, DateTimePicker)
         Me.endPicker = CType(Me.endDatePicker2, DateTimePicker)
         Me.BsDataGridView1.QueryCondition = Localization.AppResources.GetString(29260) & Format(Me.startPicker.Value, Localization.AppResources.GetString(3630)) & Localization.AppResources.GetString(10692) & Format(Me.endPicker.Value, Localization.AppResources.GetString(3630)) & Localization.AppResources.GetString(12922)
-        Me.BsDataGridView1.LoadData()
+        Me.BsDataGridView1.RefreshData()
 
     End Sub
 
@@ -125,7 +138,7 @@ Partial Class MainForm
             Me.endPicker = CType(Me.endDatePicker2, DateTimePicker)
             ' The term is trimmed and escaped before it is joined into the condition text.
             Me.BsDataGridView1.QueryCondition = Localization.AppResources.GetString(29348) & MySql.Data.MySqlClient.MySqlHelper.EscapeString(Me.ToolStripTextBox1.Text.Trim()) & Localization.AppResources.GetString(12922)
-            Me.BsDataGridView1.LoadData()
+            Me.BsDataGridView1.RefreshData()
 
         End If
 
@@ -148,7 +161,7 @@ Partial Class MainForm
                 ' The bill number comes from the list's first column and is limited to the current
                 ' picker range.
                 Me.BsDataGridView1.QueryCondition = Localization.AppResources.GetString(29318) & MySql.Data.MySqlClient.MySqlHelper.EscapeString(str) & Localization.AppResources.GetString(21228) & Format(Me.startPicker.Value, Localization.AppResources.GetString(3630)) & Localization.AppResources.GetString(10692) & Format(Me.endPicker.Value, Localization.AppResources.GetString(3630)) & Localization.AppResources.GetString(12922)
-                Me.BsDataGridView1.LoadData()
+                Me.BsDataGridView1.RefreshData()
             End If
 
         End If

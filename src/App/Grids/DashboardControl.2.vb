@@ -35,6 +35,10 @@ Partial Friend Class DashboardControl
     Private _currentIndex As Integer = 30
     Private _bottomGradientHeight As Integer = 40
     Private _cachedItems As Object = ""
+    ''' <summary>
+    ''' The default display font's name, the one the grid's own cell styles use.
+    ''' </summary>
+    Private Const m7 As String = "微软雅黑"
     Private _displayFont As Object = New Font(m7, 9)
     Private _displayFontColor As Color = Color.FromArgb(0, 0, 0)
     ''' <summary>
@@ -292,7 +296,7 @@ Partial Friend Class DashboardControl
     ''' Draws the top bar as a horizontal gradient from TopLeftColor to TopRightColor, outlined in
     ''' TopLineColor.
     ''' </summary>
-    Private Sub PaintBars(ByVal sender As Object, ByVal e As PaintEventArgs)
+    Private Sub PaintBars(ByVal sender As Object, ByVal e As PaintEventArgs) Handles TopBar.Paint
         Dim mygra As Graphics
         Dim pen As Pen
         Dim rect As Rectangle

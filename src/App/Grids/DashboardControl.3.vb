@@ -11,7 +11,7 @@ Namespace App.Grids
         Private _connection As MySqlConnection
         Public Event DataLoaded As HandlerChain
 
-        Private Sub PaintGradientBackground(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        Private Sub PaintGradientBackground(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles BottomBar.Paint
             Dim temp As Graphics = e.Graphics
             Dim forwardPen As New Pen(_borderColor, 1.0F)
             Dim backgroupRect As New Rectangle(0, -1, Me.Width - 1, Me.Height)
@@ -113,12 +113,12 @@ Namespace App.Grids
             End Set
         End Property
 
-        Private Sub DoLoadWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+        Private Sub DoLoadWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BackgroundWorker2.DoWork
             _maxValue = CInt(PageSize)
             Me.Invoke(New EventHandler(AddressOf OnDataTableChanged), New Object() {FetchPage(_selectText, _columnsText, _captionText, _barStyle, _columnCount, _maxValue, _recordCount, _currentPage, _conditionText)})
         End Sub
 
-        Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
+        Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
             Dim pageText As String = _columnCount.ToString()
             Dim totalText As String = _recordCount.ToString()
             PageInfoLabel.Text = AppResources.GetString(38958) & pageText & AppResources.GetString(38976) & totalText
@@ -163,23 +163,23 @@ Namespace App.Grids
         End Sub
 
         Private Sub OnDataTableChanged(ByVal table As DataTable, ByVal e As EventArgs)
-            MainGrid.DataSource = table
+            DataGridView1.DataSource = table
         End Sub
 
-        Private Sub OnRowsAdded(ByVal sender As Object, ByVal e As DataGridViewRowsAddedEventArgs)
+        Private Sub OnRowsAdded(ByVal sender As Object, ByVal e As DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
             If _autoNumbering Then
-                For i As Integer = 0 To MainGrid.Rows.Count - 1
+                For i As Integer = 0 To DataGridView1.Rows.Count - 1
                     Dim rowNumber As Integer = i + 1
-                    MainGrid.Rows(i).HeaderCell.Value = rowNumber.ToString()
+                    DataGridView1.Rows(i).HeaderCell.Value = rowNumber.ToString()
                 Next
             End If
         End Sub
 
-        Private Sub OnRowsRemoved(ByVal sender As Object, ByVal e As DataGridViewRowsRemovedEventArgs)
+        Private Sub OnRowsRemoved(ByVal sender As Object, ByVal e As DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
             If _autoNumbering Then
-                For i As Integer = 0 To MainGrid.Rows.Count - 1
+                For i As Integer = 0 To DataGridView1.Rows.Count - 1
                     Dim rowNumber As Integer = i + 1
-                    MainGrid.Rows(i).HeaderCell.Value = rowNumber.ToString()
+                    DataGridView1.Rows(i).HeaderCell.Value = rowNumber.ToString()
                 Next
             End If
         End Sub
@@ -249,6 +249,68 @@ Namespace App.Grids
             Dim resultTable As New DataTable()
             adapter.Fill(resultTable)
             Return resultTable
+        End Function
+
+        ''' <summary>
+        ''' The host hands over an open connection before each query; OnLoadCompleted closes it.
+        ''' </summary>
+        Public Sub SetConnection(ByVal connection As MySqlConnection)
+            _connection = connection
+        End Sub
+
+        ''' <summary>
+        ''' Loads the current page in the background behind the spinner. The page buttons call it
+        ''' again on the connection the last load closed, so it is opened again first.
+        ''' </summary>
+        Public Sub RefreshData()
+            If _connection.State <> ConnectionState.Open Then _connection.Open()
+            Panel5.Visible = True
+            StartIndicator(ProgressIndicator1)
+            If Not BackgroundWorker2.IsBusy Then RunWorker(InvokeInitialization(Me))
+        End Sub
+
+        Friend Function GetWorker2() As BackgroundWorker
+            Return BackgroundWorker2
+        End Function
+
+        ''' <summary>
+        ''' One second after a load the spinner stops and its panel hides.
+        ''' </summary>
+        Private Sub OnRefreshTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles RefreshTimer.Tick
+            RefreshTimer.Enabled = False
+            StopIndicator(ProgressIndicator1)
+            Panel5.Visible = False
+        End Sub
+
+        Private Sub OnFirstPageClick(ByVal sender As Object, ByVal e As EventArgs) Handles FirstPageButton.Click
+            _columnCount = 1
+            RefreshData()
+        End Sub
+
+        Private Sub OnPreviousPageClick(ByVal sender As Object, ByVal e As EventArgs) Handles PreviousPageButton.Click, PreviousPageIcon.Click
+            _columnCount -= 1
+            RefreshData()
+        End Sub
+
+        Private Sub OnNextPageClick(ByVal sender As Object, ByVal e As EventArgs) Handles NextPageButton.Click, NextPageIcon.Click
+            _columnCount += 1
+            RefreshData()
+        End Sub
+
+        Private Sub OnLastPageClick(ByVal sender As Object, ByVal e As EventArgs) Handles LastPageButton.Click
+            _columnCount = _recordCount
+            RefreshData()
+        End Sub
+
+        ''' <summary>
+        ''' Makes the query that ends in "LIMIT n" skip its first startRow rows and keep the rest up
+        ''' to n: "LIMIT startRow, n - startRow". Text without a LIMIT is returned as it is.
+        ''' </summary>
+        Private Function ApplyOffset(ByVal sql As String, ByVal startRow As Integer) As String
+            Dim at As Integer = sql.ToUpperInvariant().LastIndexOf("LIMIT ")
+            If at < 0 Then Return sql
+            Dim rowCount As Integer = CInt(Val(sql.Substring(at + 6))) - startRow
+            Return sql.Substring(0, at) & "LIMIT " & startRow & ", " & rowCount
         End Function
 
     End Class

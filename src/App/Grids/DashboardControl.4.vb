@@ -95,5 +95,12 @@ Partial Friend Class DashboardControl
 
     Friend Delegate Sub HandlerChain()
 
+    ''' <summary>Sort order of the paged query by the primary key: Ascending sorts up, any other down.</summary>
+    Friend Enum BarStyle
+        Normal = 0
+        Ascending
+        Descending
+    End Enum
+
 End Class
 End Namespace

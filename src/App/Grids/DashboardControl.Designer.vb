@@ -18,31 +18,29 @@ Partial Class DashboardControl
     'Windows 窗体设计器所必需的
     Private _resourceHandle As System.ComponentModel.IContainer
 
-    Friend WithEvents _topPanel As System.Windows.Forms.Panel
-    Friend WithEvents _secondPanel As System.Windows.Forms.Panel
-    Friend WithEvents _thirdPanel As System.Windows.Forms.Panel
-    Friend WithEvents _dataGrid As System.Windows.Forms.DataGridView
-    Friend WithEvents _titleLabel As System.Windows.Forms.Label
-    Friend WithEvents _actionButton As System.Windows.Forms.Button
-    Friend WithEvents _imageList As System.Windows.Forms.ImageList
-    Friend WithEvents _fourthPanel As System.Windows.Forms.Panel
-    Friend WithEvents _subtitleLabel As System.Windows.Forms.Label
-    Friend WithEvents _sixthButton As System.Windows.Forms.Button
-    Friend WithEvents _sixthLabel As System.Windows.Forms.Label
-    Friend WithEvents _fifthButton As System.Windows.Forms.Button
-    Friend WithEvents _fifthLabel As System.Windows.Forms.Label
-    Friend WithEvents _fourthButton As System.Windows.Forms.Button
-    Friend WithEvents _fourthLabel As System.Windows.Forms.Label
-    Friend WithEvents _thirdButton As System.Windows.Forms.Button
-    Friend WithEvents _thirdLabel As System.Windows.Forms.Label
-    Friend WithEvents _secondButton As System.Windows.Forms.Button
-    Friend WithEvents _seventhLabel As System.Windows.Forms.Label
-    Friend WithEvents _firstWorker As System.ComponentModel.BackgroundWorker
-    Friend WithEvents _toolTip As System.Windows.Forms.ToolTip
-    Friend WithEvents _pollTimer As System.Windows.Forms.Timer
-    Friend WithEvents _progressIndicator As ProgressControls.ProgressIndicator
-    Friend WithEvents _fifthPanel As System.Windows.Forms.Panel
-    Friend WithEvents _secondWorker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents TopBar As System.Windows.Forms.Panel
+    Friend WithEvents DateList As System.Windows.Forms.Label
+    Friend WithEvents BottomBar As System.Windows.Forms.Panel
+    Friend WithEvents RecordCountLabel As System.Windows.Forms.Label
+    Friend WithEvents P_BOTTOMRIGHT As System.Windows.Forms.Panel
+    Friend WithEvents FirstPageButton As System.Windows.Forms.Button
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents l_status2 As System.Windows.Forms.Label
+    Friend WithEvents PreviousPageButton As System.Windows.Forms.Button
+    Friend WithEvents l_status4 As System.Windows.Forms.Label
+    Friend WithEvents PreviousPageIcon As System.Windows.Forms.Button
+    Friend WithEvents PageInfoLabel As System.Windows.Forms.Label
+    Friend WithEvents NextPageIcon As System.Windows.Forms.Button
+    Friend WithEvents l_status1 As System.Windows.Forms.Label
+    Friend WithEvents NextPageButton As System.Windows.Forms.Button
+    Friend WithEvents l_status3 As System.Windows.Forms.Label
+    Friend WithEvents LastPageButton As System.Windows.Forms.Button
+    Friend WithEvents p3 As System.Windows.Forms.Panel
+    Friend WithEvents ProgressIndicator1 As ProgressControls.ProgressIndicator
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents bw_batchtime As System.ComponentModel.BackgroundWorker
+    Friend WithEvents tooltip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents RefreshTimer As System.Windows.Forms.Timer
 
     Private _handlers As HandlerChain
 

@@ -10,113 +10,113 @@ Partial Friend Class DashboardControl
         Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Me.p1 = New System.Windows.Forms.Panel()
-        Me.l_title = New System.Windows.Forms.Label()
-        Me.p34 = New System.Windows.Forms.Panel()
-        Me.l_tip12 = New System.Windows.Forms.Label()
+        Me.TopBar = New System.Windows.Forms.Panel()
+        Me.DateList = New System.Windows.Forms.Label()
+        Me.BottomBar = New System.Windows.Forms.Panel()
+        Me.RecordCountLabel = New System.Windows.Forms.Label()
         Me.P_BOTTOMRIGHT = New System.Windows.Forms.Panel()
-        Me.bt4 = New System.Windows.Forms.Button()
+        Me.FirstPageButton = New System.Windows.Forms.Button()
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me._resourceHandle)
         Me.l_status2 = New System.Windows.Forms.Label()
-        Me.bt5 = New System.Windows.Forms.Button()
+        Me.PreviousPageButton = New System.Windows.Forms.Button()
         Me.l_status4 = New System.Windows.Forms.Label()
-        Me.bt3 = New System.Windows.Forms.Button()
-        Me.l_page = New System.Windows.Forms.Label()
-        Me.bt1 = New System.Windows.Forms.Button()
+        Me.PreviousPageIcon = New System.Windows.Forms.Button()
+        Me.PageInfoLabel = New System.Windows.Forms.Label()
+        Me.NextPageIcon = New System.Windows.Forms.Button()
         Me.l_status1 = New System.Windows.Forms.Label()
-        Me.bt2 = New System.Windows.Forms.Button()
+        Me.NextPageButton = New System.Windows.Forms.Button()
         Me.l_status3 = New System.Windows.Forms.Label()
-        Me.bt6 = New System.Windows.Forms.Button()
+        Me.LastPageButton = New System.Windows.Forms.Button()
         Me.p3 = New System.Windows.Forms.Panel()
-        Me.p_loading = New System.Windows.Forms.Panel()
+        Me.Panel5 = New System.Windows.Forms.Panel()
         Me.ProgressIndicator1 = New ProgressControls.ProgressIndicator()
-        Me.dgv = New System.Windows.Forms.DataGridView()
+        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
         Me.bw_batchtime = New System.ComponentModel.BackgroundWorker()
         Me.tooltip1 = New System.Windows.Forms.ToolTip(Me._resourceHandle)
-        Me.Timer1 = New System.Windows.Forms.Timer(Me._resourceHandle)
-        Me.bw_batchpaid = New System.ComponentModel.BackgroundWorker()
-        Me.p1.SuspendLayout()
-        Me.p34.SuspendLayout()
+        Me.RefreshTimer = New System.Windows.Forms.Timer(Me._resourceHandle)
+        Me.BackgroundWorker2 = New System.ComponentModel.BackgroundWorker()
+        Me.TopBar.SuspendLayout()
+        Me.BottomBar.SuspendLayout()
         Me.P_BOTTOMRIGHT.SuspendLayout()
         Me.p3.SuspendLayout()
-        Me.p_loading.SuspendLayout()
-        CType(Me.dgv, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel5.SuspendLayout()
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'p1
+        'TopBar
         '
-        Me.p1.Controls.Add(Me.l_title)
-        Me.p1.Dock = System.Windows.Forms.DockStyle.Top
-        Me.p1.Location = New System.Drawing.Point(0, 0)
-        Me.p1.Name = "p1"
-        Me.p1.Size = New System.Drawing.Size(568, 29)
-        Me.p1.TabIndex = 1
+        Me.TopBar.Controls.Add(Me.DateList)
+        Me.TopBar.Dock = System.Windows.Forms.DockStyle.Top
+        Me.TopBar.Location = New System.Drawing.Point(0, 0)
+        Me.TopBar.Name = "TopBar"
+        Me.TopBar.Size = New System.Drawing.Size(568, 29)
+        Me.TopBar.TabIndex = 1
         '
-        'l_title
+        'DateList
         '
-        Me.l_title.AutoSize = True
-        Me.l_title.BackColor = System.Drawing.Color.Transparent
-        Me.l_title.Dock = System.Windows.Forms.DockStyle.Left
-        Me.l_title.Location = New System.Drawing.Point(0, 0)
-        Me.l_title.Name = "l_title"
-        Me.l_title.Size = New System.Drawing.Size(242, 29)
-        Me.l_title.TabIndex = 0
-        Me.l_title.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.DateList.AutoSize = True
+        Me.DateList.BackColor = System.Drawing.Color.Transparent
+        Me.DateList.Dock = System.Windows.Forms.DockStyle.Left
+        Me.DateList.Location = New System.Drawing.Point(0, 0)
+        Me.DateList.Name = "DateList"
+        Me.DateList.Size = New System.Drawing.Size(242, 29)
+        Me.DateList.TabIndex = 0
+        Me.DateList.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'p34
+        'BottomBar
         '
-        Me.p34.Controls.Add(Me.l_tip12)
-        Me.p34.Controls.Add(Me.P_BOTTOMRIGHT)
-        Me.p34.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.p34.Location = New System.Drawing.Point(0, 283)
-        Me.p34.Name = "p34"
-        Me.p34.Size = New System.Drawing.Size(568, 40)
-        Me.p34.TabIndex = 0
+        Me.BottomBar.Controls.Add(Me.RecordCountLabel)
+        Me.BottomBar.Controls.Add(Me.P_BOTTOMRIGHT)
+        Me.BottomBar.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.BottomBar.Location = New System.Drawing.Point(0, 283)
+        Me.BottomBar.Name = "BottomBar"
+        Me.BottomBar.Size = New System.Drawing.Size(568, 40)
+        Me.BottomBar.TabIndex = 0
         '
-        'l_tip12
+        'RecordCountLabel
         '
-        Me.l_tip12.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.l_tip12.BackColor = System.Drawing.Color.Transparent
-        Me.l_tip12.Location = New System.Drawing.Point(3, 16)
-        Me.l_tip12.Name = "l_tip12"
-        Me.l_tip12.Size = New System.Drawing.Size(97, 20)
-        Me.l_tip12.TabIndex = 0
-        Me.l_tip12.Text = ""
-        Me.l_tip12.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.RecordCountLabel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.RecordCountLabel.BackColor = System.Drawing.Color.Transparent
+        Me.RecordCountLabel.Location = New System.Drawing.Point(3, 16)
+        Me.RecordCountLabel.Name = "RecordCountLabel"
+        Me.RecordCountLabel.Size = New System.Drawing.Size(97, 20)
+        Me.RecordCountLabel.TabIndex = 0
+        Me.RecordCountLabel.Text = ""
+        Me.RecordCountLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'P_BOTTOMRIGHT
         '
         Me.P_BOTTOMRIGHT.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.P_BOTTOMRIGHT.BackColor = System.Drawing.Color.Transparent
-        Me.P_BOTTOMRIGHT.Controls.Add(Me.bt4)
+        Me.P_BOTTOMRIGHT.Controls.Add(Me.FirstPageButton)
         Me.P_BOTTOMRIGHT.Controls.Add(Me.l_status2)
-        Me.P_BOTTOMRIGHT.Controls.Add(Me.bt5)
+        Me.P_BOTTOMRIGHT.Controls.Add(Me.PreviousPageButton)
         Me.P_BOTTOMRIGHT.Controls.Add(Me.l_status4)
-        Me.P_BOTTOMRIGHT.Controls.Add(Me.bt3)
-        Me.P_BOTTOMRIGHT.Controls.Add(Me.l_page)
-        Me.P_BOTTOMRIGHT.Controls.Add(Me.bt1)
+        Me.P_BOTTOMRIGHT.Controls.Add(Me.PreviousPageIcon)
+        Me.P_BOTTOMRIGHT.Controls.Add(Me.PageInfoLabel)
+        Me.P_BOTTOMRIGHT.Controls.Add(Me.NextPageIcon)
         Me.P_BOTTOMRIGHT.Controls.Add(Me.l_status1)
-        Me.P_BOTTOMRIGHT.Controls.Add(Me.bt2)
+        Me.P_BOTTOMRIGHT.Controls.Add(Me.NextPageButton)
         Me.P_BOTTOMRIGHT.Controls.Add(Me.l_status3)
-        Me.P_BOTTOMRIGHT.Controls.Add(Me.bt6)
+        Me.P_BOTTOMRIGHT.Controls.Add(Me.LastPageButton)
         Me.P_BOTTOMRIGHT.Location = New System.Drawing.Point(286, 16)
         Me.P_BOTTOMRIGHT.Name = "P_BOTTOMRIGHT"
         Me.P_BOTTOMRIGHT.Size = New System.Drawing.Size(278, 20)
         Me.P_BOTTOMRIGHT.TabIndex = 1
         '
-        'bt4
+        'FirstPageButton
         '
-        Me.bt4.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
-        Me.bt4.Dock = System.Windows.Forms.DockStyle.Right
-        Me.bt4.Enabled = False
-        Me.bt4.ImageKey = "icon0"
-        Me.bt4.ImageList = Me.ImageList1
-        Me.bt4.Location = New System.Drawing.Point(5, 0)
-        Me.bt4.Name = "bt4"
-        Me.bt4.Size = New System.Drawing.Size(25, 20)
-        Me.bt4.TabIndex = 1
-        Me.tooltip1.SetToolTip(Me.bt4, "待发")
-        Me.bt4.UseVisualStyleBackColor = False
+        Me.FirstPageButton.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
+        Me.FirstPageButton.Dock = System.Windows.Forms.DockStyle.Right
+        Me.FirstPageButton.Enabled = False
+        Me.FirstPageButton.ImageKey = "icon0"
+        Me.FirstPageButton.ImageList = Me.ImageList1
+        Me.FirstPageButton.Location = New System.Drawing.Point(5, 0)
+        Me.FirstPageButton.Name = "FirstPageButton"
+        Me.FirstPageButton.Size = New System.Drawing.Size(25, 20)
+        Me.FirstPageButton.TabIndex = 1
+        Me.tooltip1.SetToolTip(Me.FirstPageButton, "待发")
+        Me.FirstPageButton.UseVisualStyleBackColor = False
         '
         'ImageList1
         '
@@ -138,19 +138,19 @@ Partial Friend Class DashboardControl
         Me.l_status2.TabIndex = 9
         Me.l_status2.Text = "l_status2"
         '
-        'bt5
+        'PreviousPageButton
         '
-        Me.bt5.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
-        Me.bt5.Dock = System.Windows.Forms.DockStyle.Right
-        Me.bt5.Enabled = False
-        Me.bt5.ImageKey = "icon2"
-        Me.bt5.ImageList = Me.ImageList1
-        Me.bt5.Location = New System.Drawing.Point(32, 0)
-        Me.bt5.Name = "bt5"
-        Me.bt5.Size = New System.Drawing.Size(25, 20)
-        Me.bt5.TabIndex = 2
-        Me.tooltip1.SetToolTip(Me.bt5, "未签收")
-        Me.bt5.UseVisualStyleBackColor = False
+        Me.PreviousPageButton.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
+        Me.PreviousPageButton.Dock = System.Windows.Forms.DockStyle.Right
+        Me.PreviousPageButton.Enabled = False
+        Me.PreviousPageButton.ImageKey = "icon2"
+        Me.PreviousPageButton.ImageList = Me.ImageList1
+        Me.PreviousPageButton.Location = New System.Drawing.Point(32, 0)
+        Me.PreviousPageButton.Name = "PreviousPageButton"
+        Me.PreviousPageButton.Size = New System.Drawing.Size(25, 20)
+        Me.PreviousPageButton.TabIndex = 2
+        Me.tooltip1.SetToolTip(Me.PreviousPageButton, "未签收")
+        Me.PreviousPageButton.UseVisualStyleBackColor = False
         '
         'l_status4
         '
@@ -161,44 +161,44 @@ Partial Friend Class DashboardControl
         Me.l_status4.TabIndex = 7
         Me.l_status4.Text = "l_status4"
         '
-        'bt3
+        'PreviousPageIcon
         '
-        Me.bt3.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
-        Me.bt3.Dock = System.Windows.Forms.DockStyle.Right
-        Me.bt3.Enabled = False
-        Me.bt3.ImageKey = "icon1"
-        Me.bt3.ImageList = Me.ImageList1
-        Me.bt3.Location = New System.Drawing.Point(59, 0)
-        Me.bt3.Name = "bt3"
-        Me.bt3.Size = New System.Drawing.Size(25, 20)
-        Me.bt3.TabIndex = 3
-        Me.tooltip1.SetToolTip(Me.bt3, "未揽收")
-        Me.bt3.UseVisualStyleBackColor = False
+        Me.PreviousPageIcon.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
+        Me.PreviousPageIcon.Dock = System.Windows.Forms.DockStyle.Right
+        Me.PreviousPageIcon.Enabled = False
+        Me.PreviousPageIcon.ImageKey = "icon1"
+        Me.PreviousPageIcon.ImageList = Me.ImageList1
+        Me.PreviousPageIcon.Location = New System.Drawing.Point(59, 0)
+        Me.PreviousPageIcon.Name = "PreviousPageIcon"
+        Me.PreviousPageIcon.Size = New System.Drawing.Size(25, 20)
+        Me.PreviousPageIcon.TabIndex = 3
+        Me.tooltip1.SetToolTip(Me.PreviousPageIcon, "未揽收")
+        Me.PreviousPageIcon.UseVisualStyleBackColor = False
         '
-        'l_page
+        'PageInfoLabel
         '
-        Me.l_page.AutoSize = True
-        Me.l_page.Dock = System.Windows.Forms.DockStyle.Right
-        Me.l_page.Location = New System.Drawing.Point(84, 0)
-        Me.l_page.Name = "l_page"
-        Me.l_page.Size = New System.Drawing.Size(115, 20)
-        Me.l_page.TabIndex = 4
-        Me.l_page.Text = ""
-        Me.l_page.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.PageInfoLabel.AutoSize = True
+        Me.PageInfoLabel.Dock = System.Windows.Forms.DockStyle.Right
+        Me.PageInfoLabel.Location = New System.Drawing.Point(84, 0)
+        Me.PageInfoLabel.Name = "PageInfoLabel"
+        Me.PageInfoLabel.Size = New System.Drawing.Size(115, 20)
+        Me.PageInfoLabel.TabIndex = 4
+        Me.PageInfoLabel.Text = ""
+        Me.PageInfoLabel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
-        'bt1
+        'NextPageIcon
         '
-        Me.bt1.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
-        Me.bt1.Dock = System.Windows.Forms.DockStyle.Right
-        Me.bt1.Enabled = False
-        Me.bt1.ImageKey = "icon4"
-        Me.bt1.ImageList = Me.ImageList1
-        Me.bt1.Location = New System.Drawing.Point(199, 0)
-        Me.bt1.Name = "bt1"
-        Me.bt1.Size = New System.Drawing.Size(25, 20)
-        Me.bt1.TabIndex = 4
-        Me.tooltip1.SetToolTip(Me.bt1, "已签收")
-        Me.bt1.UseVisualStyleBackColor = False
+        Me.NextPageIcon.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
+        Me.NextPageIcon.Dock = System.Windows.Forms.DockStyle.Right
+        Me.NextPageIcon.Enabled = False
+        Me.NextPageIcon.ImageKey = "icon4"
+        Me.NextPageIcon.ImageList = Me.ImageList1
+        Me.NextPageIcon.Location = New System.Drawing.Point(199, 0)
+        Me.NextPageIcon.Name = "NextPageIcon"
+        Me.NextPageIcon.Size = New System.Drawing.Size(25, 20)
+        Me.NextPageIcon.TabIndex = 4
+        Me.tooltip1.SetToolTip(Me.NextPageIcon, "已签收")
+        Me.NextPageIcon.UseVisualStyleBackColor = False
         '
         'l_status1
         '
@@ -209,19 +209,19 @@ Partial Friend Class DashboardControl
         Me.l_status1.TabIndex = 3
         Me.l_status1.Text = "l_status1"
         '
-        'bt2
+        'NextPageButton
         '
-        Me.bt2.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
-        Me.bt2.Dock = System.Windows.Forms.DockStyle.Right
-        Me.bt2.Enabled = False
-        Me.bt2.ImageKey = "icon5"
-        Me.bt2.ImageList = Me.ImageList1
-        Me.bt2.Location = New System.Drawing.Point(226, 0)
-        Me.bt2.Name = "bt2"
-        Me.bt2.Size = New System.Drawing.Size(25, 20)
-        Me.bt2.TabIndex = 5
-        Me.tooltip1.SetToolTip(Me.bt2, "全部")
-        Me.bt2.UseVisualStyleBackColor = False
+        Me.NextPageButton.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
+        Me.NextPageButton.Dock = System.Windows.Forms.DockStyle.Right
+        Me.NextPageButton.Enabled = False
+        Me.NextPageButton.ImageKey = "icon5"
+        Me.NextPageButton.ImageList = Me.ImageList1
+        Me.NextPageButton.Location = New System.Drawing.Point(226, 0)
+        Me.NextPageButton.Name = "NextPageButton"
+        Me.NextPageButton.Size = New System.Drawing.Size(25, 20)
+        Me.NextPageButton.TabIndex = 5
+        Me.tooltip1.SetToolTip(Me.NextPageButton, "全部")
+        Me.NextPageButton.UseVisualStyleBackColor = False
         '
         'l_status3
         '
@@ -232,38 +232,38 @@ Partial Friend Class DashboardControl
         Me.l_status3.TabIndex = 1
         Me.l_status3.Text = "l_status3"
         '
-        'bt6
+        'LastPageButton
         '
-        Me.bt6.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
-        Me.bt6.Dock = System.Windows.Forms.DockStyle.Right
-        Me.bt6.Enabled = False
-        Me.bt6.ImageKey = "icon3"
-        Me.bt6.ImageList = Me.ImageList1
-        Me.bt6.Location = New System.Drawing.Point(253, 0)
-        Me.bt6.Name = "bt6"
-        Me.bt6.Size = New System.Drawing.Size(25, 20)
-        Me.bt6.TabIndex = 6
-        Me.tooltip1.SetToolTip(Me.bt6, "回去")
-        Me.bt6.UseVisualStyleBackColor = False
+        Me.LastPageButton.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
+        Me.LastPageButton.Dock = System.Windows.Forms.DockStyle.Right
+        Me.LastPageButton.Enabled = False
+        Me.LastPageButton.ImageKey = "icon3"
+        Me.LastPageButton.ImageList = Me.ImageList1
+        Me.LastPageButton.Location = New System.Drawing.Point(253, 0)
+        Me.LastPageButton.Name = "LastPageButton"
+        Me.LastPageButton.Size = New System.Drawing.Size(25, 20)
+        Me.LastPageButton.TabIndex = 6
+        Me.tooltip1.SetToolTip(Me.LastPageButton, "回去")
+        Me.LastPageButton.UseVisualStyleBackColor = False
         '
         'p3
         '
-        Me.p3.Controls.Add(Me.p_loading)
-        Me.p3.Controls.Add(Me.dgv)
+        Me.p3.Controls.Add(Me.Panel5)
+        Me.p3.Controls.Add(Me.DataGridView1)
         Me.p3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.p3.Location = New System.Drawing.Point(0, 29)
         Me.p3.Name = "p3"
         Me.p3.Size = New System.Drawing.Size(568, 254)
         Me.p3.TabIndex = 3
         '
-        'p_loading
+        'Panel5
         '
-        Me.p_loading.Controls.Add(Me.ProgressIndicator1)
-        Me.p_loading.Location = New System.Drawing.Point(176, 77)
-        Me.p_loading.Name = "p_loading"
-        Me.p_loading.Size = New System.Drawing.Size(222, 85)
-        Me.p_loading.TabIndex = 8
-        Me.p_loading.Visible = False
+        Me.Panel5.Controls.Add(Me.ProgressIndicator1)
+        Me.Panel5.Location = New System.Drawing.Point(176, 77)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(222, 85)
+        Me.Panel5.TabIndex = 8
+        Me.Panel5.Visible = False
         '
         'ProgressIndicator1
         '
@@ -282,18 +282,18 @@ Partial Friend Class DashboardControl
         Me.ProgressIndicator1.Text = ""
         Me.ProgressIndicator1.TextDisplay = ProgressControls.TextDisplayModes.Text
         '
-        'dgv
+        'DataGridView1
         '
-        Me.dgv.AllowUserToAddRows = False
-        Me.dgv.AllowUserToDeleteRows = False
+        Me.DataGridView1.AllowUserToAddRows = False
+        Me.DataGridView1.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(255, Byte), Integer))
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(178, Byte), Integer), CType(CType(113, Byte), Integer))
-        Me.dgv.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
-        Me.dgv.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
-        Me.dgv.BackgroundColor = System.Drawing.Color.White
-        Me.dgv.BorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.dgv.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.SingleVertical
-        Me.dgv.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        Me.DataGridView1.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.DataGridView1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.DataGridView1.BackgroundColor = System.Drawing.Color.White
+        Me.DataGridView1.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.DataGridView1.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.SingleVertical
+        Me.DataGridView1.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(255, Byte), Integer))
         DataGridViewCellStyle2.Font = New System.Drawing.Font("微软雅黑", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
@@ -301,9 +301,9 @@ Partial Friend Class DashboardControl
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(178, Byte), Integer), CType(CType(113, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.dgv.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
-        Me.dgv.ColumnHeadersHeight = 30
-        Me.dgv.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        Me.DataGridView1.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
+        Me.DataGridView1.ColumnHeadersHeight = 30
+        Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle3.Font = New System.Drawing.Font("微软雅黑", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
@@ -311,14 +311,14 @@ Partial Friend Class DashboardControl
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(178, Byte), Integer), CType(CType(113, Byte), Integer))
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
-        Me.dgv.DefaultCellStyle = DataGridViewCellStyle3
-        Me.dgv.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.dgv.EnableHeadersVisualStyles = False
-        Me.dgv.GridColor = System.Drawing.Color.FromArgb(CType(CType(145, Byte), Integer), CType(CType(205, Byte), Integer), CType(CType(235, Byte), Integer))
-        Me.dgv.Location = New System.Drawing.Point(0, 0)
-        Me.dgv.Name = "dgv"
-        Me.dgv.ReadOnly = True
-        Me.dgv.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        Me.DataGridView1.DefaultCellStyle = DataGridViewCellStyle3
+        Me.DataGridView1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DataGridView1.EnableHeadersVisualStyles = False
+        Me.DataGridView1.GridColor = System.Drawing.Color.FromArgb(CType(CType(145, Byte), Integer), CType(CType(205, Byte), Integer), CType(CType(235, Byte), Integer))
+        Me.DataGridView1.Location = New System.Drawing.Point(0, 0)
+        Me.DataGridView1.Name = "DataGridView1"
+        Me.DataGridView1.ReadOnly = True
+        Me.DataGridView1.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
         DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle4.BackColor = System.Drawing.Color.FromArgb(CType(CType(235, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(255, Byte), Integer))
         DataGridViewCellStyle4.Font = New System.Drawing.Font("微软雅黑", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
@@ -326,33 +326,33 @@ Partial Friend Class DashboardControl
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(178, Byte), Integer), CType(CType(113, Byte), Integer))
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.dgv.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
-        Me.dgv.RowHeadersWidth = 60
-        Me.dgv.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
-        Me.dgv.RowTemplate.Height = 23
-        Me.dgv.Size = New System.Drawing.Size(568, 254)
-        Me.dgv.TabIndex = 7
+        Me.DataGridView1.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
+        Me.DataGridView1.RowHeadersWidth = 60
+        Me.DataGridView1.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        Me.DataGridView1.RowTemplate.Height = 23
+        Me.DataGridView1.Size = New System.Drawing.Size(568, 254)
+        Me.DataGridView1.TabIndex = 7
         '
-        'Timer1
+        'RefreshTimer
         '
-        Me.Timer1.Interval = 1000
+        Me.RefreshTimer.Interval = 1000
         '
         'DashboardControl
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.p3)
-        Me.Controls.Add(Me.p34)
-        Me.Controls.Add(Me.p1)
+        Me.Controls.Add(Me.BottomBar)
+        Me.Controls.Add(Me.TopBar)
         Me.DoubleBuffered = True
         Me.Name = "DashboardControl"
         Me.Size = New System.Drawing.Size(568, 323)
-        Me.p1.ResumeLayout(False)
-        Me.p34.ResumeLayout(False)
+        Me.TopBar.ResumeLayout(False)
+        Me.BottomBar.ResumeLayout(False)
         Me.P_BOTTOMRIGHT.ResumeLayout(False)
         Me.p3.ResumeLayout(False)
-        Me.p_loading.ResumeLayout(False)
-        CType(Me.dgv, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel5.ResumeLayout(False)
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub

@@ -73,6 +73,16 @@ Partial Class RecordForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Reads the waybill numbers of the picked range into DataSource; RunWorkerCompleted counts them.
+    ''' </summary>
+    Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+        Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+        conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
+        conn.TryOpen()
+        IsCounting = bg.DateRangeCounter.ReadFirstColumn(DataSource, StartPicker, EndPicker, conn.GetMySqlConnection())
+        conn.IsOpen()
+    End Sub
 
     Private Sub 快递_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         '设置默认开始截止时间
