@@ -115,7 +115,7 @@ Namespace App.Grids
 
         Private Sub DoLoadWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BackgroundWorker2.DoWork
             _maxValue = CInt(PageSize)
-            Me.Invoke(New EventHandler(AddressOf OnDataTableChanged), New Object() {FetchPage(_selectText, _columnsText, _captionText, _barStyle, _columnCount, _maxValue, _recordCount, _currentPage, _conditionText)})
+            Me.Invoke(New EventHandler(AddressOf OnDataTableChanged), New Object() {FetchPage(_selectText, _columnsText, _captionText, _barStyle, _columnCount, _maxValue, _recordCount, _currentPage, _conditionText), EventArgs.Empty})
         End Sub
 
         Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
