@@ -266,7 +266,7 @@ Namespace App.Grids
             If _connection.State <> ConnectionState.Open Then _connection.Open()
             Panel5.Visible = True
             StartIndicator(ProgressIndicator1)
-            If Not BackgroundWorker2.IsBusy Then RunWorker(InvokeInitialization(Me))
+            RunWorker(InvokeInitialization(Me))
         End Sub
 
         Friend Function GetWorker2() As BackgroundWorker
