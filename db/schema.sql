@@ -76,3 +76,17 @@ CREATE TABLE IF NOT EXISTS jihuo (
   appriqi VARCHAR(32) NOT NULL DEFAULT '',
   UNIQUE KEY ux_jihuo_zhanghao (zhanghao)
 ) DEFAULT CHARSET=utf8mb4;
+
+-- inbound scans (bf.DataRecordGateway), one row a waybill
+CREATE TABLE IF NOT EXISTS TB_RuKu (
+  ID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  RuKuRiQi DATETIME NULL,
+  DanHao VARCHAR(64) NOT NULL DEFAULT '',
+  ZhongLiang DECIMAL(18,2) NOT NULL DEFAULT 0,
+  CangWei VARCHAR(64) NOT NULL DEFAULT '',
+  YeWuYuanXingMing VARCHAR(64) NOT NULL DEFAULT '',
+  YeWuYuanGongHao VARCHAR(64) NOT NULL DEFAULT '',
+  WenTiShuoMing VARCHAR(255) NOT NULL DEFAULT '',
+  KEY ix_ruku_danhao (DanHao),
+  KEY ix_ruku_riqi (RuKuRiQi)
+) DEFAULT CHARSET=utf8mb4;
