@@ -21,7 +21,7 @@ Partial Class MainForm
         _isConnected = QueryLatestDate(Messages.AppConstants.ServerTime, ReadCurrentValue(_connection))
         If _isConnected Then
             Global.at.DateValidator.CheckDateMatch(Messages.AppConstants.CurrentAccount, Messages.AppConstants.ServerTime, ReadCurrentValue(_connection))
-            _settingsStore = Global.at.DateValidator.fan(Messages.AppConstants.CurrentAccount, ReadCurrentValue(_connection))
+            _settingsStore = Global.at.DateValidator.SelectValue(Messages.AppConstants.CurrentAccount, ReadCurrentValue(_connection))
             _dataStore = InvokeValueOperator(Messages.AppConstants.CurrentAccount, ReadCurrentValue(_connection))
         End If
     End Sub
