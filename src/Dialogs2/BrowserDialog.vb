@@ -1,4 +1,5 @@
 Imports Localization
+Imports MySql.Data.MySqlClient
 
 Namespace Dialogs2
 Partial Friend Class BrowserDialog
@@ -35,6 +36,31 @@ Partial Friend Class BrowserDialog
     Private Sub BackgroundWorker1_RunWorkerCompleted1(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
         GetCommendResault()
         EndAsyncIndication()
+    End Sub
+
+    ''' <summary>
+    ''' One table of TB_KuaiJian rows per bill number of MyArray, in the report's eight columns. The
+    ''' report starts at 1, so the tables go from element 1 on. A failed query leaves that bill's
+    ''' table empty, as DatabaseGateway.FillDataTableFromQuery does.
+    ''' </summary>
+    Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+        Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+        conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
+        conn.TryOpen()
+        Dim tables(MyArray.Length) As Object
+        For i As Integer = 0 To MyArray.Length - 1
+            Dim table As New DataTable()
+            Dim cmd As New MySqlCommand("SELECT SiXuHao,ChuKuRiQi,DanHao,ZhongLiang,CangWei,YeWuYuanXingMing,YeWuYuanGongHao,WenTiShuoMing FROM TB_KuaiJian WHERE DanHao=@DanHao", conn.GetMySqlConnection())
+            cmd.Parameters.AddWithValue("@DanHao", MyArray(i))
+            Try
+                Dim adapter As New MySqlDataAdapter(cmd)
+                adapter.Fill(table)
+            Catch ex As Exception
+            End Try
+            tables(i + 1) = table
+        Next
+        myreadyarray = tables
+        conn.IsOpen()
     End Sub
 
     Private Sub GetCommendResault()
@@ -78,7 +104,7 @@ Partial Friend Class BrowserDialog
                 ' and the section is still closed below.
                 For j As Integer = 0 To CType(myreadyarray(i), DataTable).Rows.Count - 1
                     msg &= AppResources.rbj(24614)
-                    msg = msg + AppResources.rbj(24626) + CType(myreadyarray(i), DataTable).Rows(j)(0) + AppResources.rbj(24638)
+                    msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(0).ToString() & AppResources.rbj(24638)
                     msg = msg + AppResources.rbj(24626) + CType(myreadyarray(i), DataTable).Rows(j)(1) + AppResources.rbj(24638)
                     msg = msg + AppResources.rbj(24626) + CType(myreadyarray(i), DataTable).Rows(j)(2) + AppResources.rbj(24638)
                     msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(3).ToString() & AppResources.rbj(24638)
@@ -331,9 +357,8 @@ Partial Friend Class BrowserDialog
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim inputText As String = ""
         inputText = FilterStr(MyTextBox1.Text)
-        ' Only CR splits lines, so with CRLF input every line after the first keeps a leading LF.
         ' Split always returns at least one element, so empty text still passes the check below.
-        MyArray = inputText.Split(New Char() {ControlChars.Cr})
+        MyArray = inputText.Split(New String() {ControlChars.CrLf, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.None)
         Try
             Dim exist As Boolean = MyArray.Length > 0
             If exist Then

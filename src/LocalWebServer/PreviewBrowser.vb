@@ -189,7 +189,7 @@ Namespace LocalWebServer
 
                     ' The leading "/" is removed because Path.Combine would discard rootPath when
                     ' given a rooted second part.
-                    Dim filePath As String = System.IO.Path.Combine(rootPath, req.Url.AbsolutePath.Substring(1))
+                    Dim filePath As String = System.IO.Path.Combine(rootPath, Uri.UnescapeDataString(req.Url.AbsolutePath.Substring(1)))
                     Debug.WriteLine(AppResources.rbj(47840) & filePath)
 
                     ' A path that resolves outside the folder, for example through "..", gets the
