@@ -63,3 +63,10 @@ CREATE TABLE IF NOT EXISTS Record (
   ItemName VARCHAR(255) NOT NULL DEFAULT '',
   RecordTime DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP
 ) DEFAULT CHARSET=utf8mb4;
+
+-- problem descriptions (EditorForms/ProblemEditor through eb.mj); the description is the key
+CREATE TABLE IF NOT EXISTS sys_data_wenti (
+  xuhao INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  wentishuoming VARCHAR(255) NOT NULL DEFAULT '',
+  UNIQUE KEY ux_wenti_wentishuoming (wentishuoming)
+) DEFAULT CHARSET=utf8mb4;

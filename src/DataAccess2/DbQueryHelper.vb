@@ -160,7 +160,7 @@ Class DbQueryHelper
         Dim SqlConn As MySql.Data.MySqlClient.MySqlConnection
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
 
-        Sql = "Update sys_data_zhaopin set xuhao =@XuHao, weizhi =@WeiZhi where bianhao =@BianHao;"
+        Sql = "Update sys_data_zhaopin set weizhi =@WeiZhi where bianhao =@BianHao;"
 
         UpdateparamInfo = New MySql.Data.MySqlClient.MySqlParameter() {
         New MySql.Data.MySqlClient.MySqlParameter("@XuHao", MySql.Data.MySqlClient.MySqlDbType.VarChar),

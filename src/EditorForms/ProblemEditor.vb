@@ -340,7 +340,7 @@ Partial Class ProblemEditor
 
         Dim rowNumber As Integer
 
-        For i As Integer = 0 To Me.DataGridView1.Rows.Count - 2
+        For i As Integer = 0 To Me.DataGridView1.Rows.Count - 1
             rowNumber = i + 1
             Me.DataGridView1.Rows(i).HeaderCell.Value = rowNumber.ToString()
         Next
@@ -351,7 +351,7 @@ Partial Class ProblemEditor
 
         Dim rowNumber As Integer
 
-        For i As Integer = 0 To Me.DataGridView1.Rows.Count - 2
+        For i As Integer = 0 To Me.DataGridView1.Rows.Count - 1
             rowNumber = i + 1
             Me.DataGridView1.Rows(i).HeaderCell.Value = rowNumber.ToString()
         Next
@@ -360,7 +360,7 @@ Partial Class ProblemEditor
 
     Private Sub DataGridView1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.SelectionChanged
         Try
-            If Me.DataGridView1.SelectedRows(0).Index = Me.DataGridView1.Rows.Count - 1 Then
+            If Me.DataGridView1.SelectedRows(0).IsNewRow Then
                 Me.DataGridView1.ClearSelection()
             End If
         Catch ex As Exception

@@ -2,7 +2,7 @@ Namespace RecordEditor
 Class RecordEditorForm
     ''' <summary>
     ''' Typed as Object but always holds a dy.ItemRecord, which the update path casts back. Cancel
-    ''' restores it, and its WeiZhi keys the row that an edit replaces.
+    ''' restores it, and its BianHao keys the row that an edit replaces.
     ''' </summary>
     Dim currentItem As Object = New dy.ItemRecord
     Private Sub RecordEditorForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -105,7 +105,7 @@ Class RecordEditorForm
                 ds.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                 Dim scon As Boolean = ds.TryOpen()
                 If scon Then
-                    Dim result As Boolean = DataAccess2.DbQueryHelper.CommandHasRows(lisenr.WeiZhi, ds.GetMySqlConnection())
+                    Dim result As Boolean = DataAccess2.DbQueryHelper.CommandHasRows(lisenr.BianHao, ds.GetMySqlConnection())
                     If result Then
                         BackgroundWorker1.WorkerReportsProgress = True
                         BackgroundWorker1.WorkerSupportsCancellation = True
@@ -152,8 +152,8 @@ Class RecordEditorForm
                     Dim tipn = New Dialogs.AboutDialog("", "")
                     tipn.ShowDialog()
                 Else
-                    ' On add, an existing WeiZhi is rejected before any insert is tried.
-                    Dim exist As Boolean = DataAccess2.DbQueryHelper.ExistsInDatabase(lisenr.WeiZhi, ds.GetMySqlConnection())
+                    ' On add, an existing BianHao is rejected before any insert is tried.
+                    Dim exist As Boolean = DataAccess2.DbQueryHelper.ExistsInDatabase(lisenr.BianHao, ds.GetMySqlConnection())
                     If exist Then
                         Dim tipn = New Dialogs.AboutDialog("", "")
                         tipn.ShowDialog()
@@ -183,9 +183,9 @@ Class RecordEditorForm
             Else
                 Dim lisenr As dy.ItemRecord = New dy.ItemRecord
                 lisenr = ReadRecord()
-                ' The update is keyed by the WeiZhi loaded before editing, not the one now in the
-                ' text box, so the location itself can be renamed.
-                Dim result As Boolean = DataAccess2.DbQueryHelper.PopulateParametersFromTable(lisenr, CType(currentItem, dy.ItemRecord).WeiZhi, ds.GetMySqlConnection())
+                ' The update is keyed by the BianHao loaded before editing, not the one now in the
+                ' text box, so the code itself can be changed.
+                Dim result As Boolean = DataAccess2.DbQueryHelper.PopulateParametersFromTable(lisenr, CType(currentItem, dy.ItemRecord).BianHao, ds.GetMySqlConnection())
                 If result Then
                     BackgroundWorker1.WorkerReportsProgress = True
                     BackgroundWorker1.WorkerSupportsCancellation = True
@@ -214,23 +214,22 @@ Class RecordEditorForm
     End Sub
     Private Sub DataGridView1_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
         Dim j As Integer
-        ' Headers are renumbered from 1 after every add or remove because positions shift. The
-        ' loop stops before the final row, the same row that SelectionChanged refuses to select.
-        For j = 0 To DataGridView1.Rows.Count - 2
+        ' Headers are renumbered from 1 after every add or remove because positions shift.
+        For j = 0 To DataGridView1.Rows.Count - 1
             DataGridView1.Rows(j).HeaderCell.Value = (j + 1).ToString
         Next
     End Sub
     Private Sub DataGridView1_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles DataGridView1.RowsRemoved
         Dim j As Integer
-        For j = 0 To DataGridView1.Rows.Count - 2
+        For j = 0 To DataGridView1.Rows.Count - 1
             DataGridView1.Rows(j).HeaderCell.Value = (j + 1).ToString
         Next
     End Sub
     Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged
         Try
             ' SelectedRows(0) throws when nothing is selected. The Catch turns that into a no-op.
-            ' Selecting the final row clears the selection.
-            Dim b As Boolean = DataGridView1.SelectedRows(0).Index = (DataGridView1.Rows.Count - 1)
+            ' Selecting the new-row placeholder clears the selection.
+            Dim b As Boolean = DataGridView1.SelectedRows(0).IsNewRow
             If b Then
                 DataGridView1.ClearSelection()
             End If
@@ -250,8 +249,8 @@ Class RecordEditorForm
                 rowIndex = DataGridView1.CurrentCell.RowIndex
                 Dim dg As dy.ItemRecord = New dy.ItemRecord()
                 Dim b As String = ""
-                ' Column 0 holds the value used to look the full record up again.
-                b = CStr(DataGridView1.Rows.Item(CInt(rowIndex)).Cells.Item(0).Value)
+                ' Column 1 holds the code (bianhao) used to look the full record up again.
+                b = CStr(DataGridView1.Rows.Item(CInt(rowIndex)).Cells.Item(1).Value)
                 dg = DataAccess2.DbQueryHelper.MapRowToItem(b, ds.GetMySqlConnection())
                 ' currentItem is replaced even when the lookup finds nothing, while the text boxes
                 ' and buttons change only on a hit.
