@@ -31,7 +31,7 @@ Partial Class ProblemEditor
     End Sub
 
     ''' <summary>
-    ''' This has the EventHandler shape so Control.Invoke can run it. Invoke passes its single
+    ''' This has the EventHandler shape so Control.Invoke can run it. Invoke passes its first
     ''' argument as the first parameter, so the table arrives as tbl.
     ''' </summary>
     Private Sub PopulateDataGridView_DataSource(ByVal tbl As DataTable, ByVal e As EventArgs)
@@ -51,7 +51,7 @@ Partial Class ProblemEditor
             ' DoWork runs on a worker thread, so binding the grid is marshalled to the UI thread
             ' through Invoke. Setting DataSource directly from here would raise a cross-thread
             ' exception.
-            Me.Invoke(New EventHandler(AddressOf Me.PopulateDataGridView_DataSource), New Object() {eb.mj.oss(ware2.GetMySqlConnection())})
+            Me.Invoke(New EventHandler(AddressOf Me.PopulateDataGridView_DataSource), New Object() {eb.mj.oss(ware2.GetMySqlConnection()), EventArgs.Empty})
         End If
 
         ware2.IsOpen()

@@ -23,10 +23,9 @@ Class RecordEditorForm
 
         Dim success As Boolean = ds.TryOpen()
         If success Then
-            ' DoWork runs off the UI thread, so the grid must be set through Invoke. With one
-            ' argument, the table arrives as the EventHandler's sender and ShowData's first
-            ' parameter receives it.
-            Invoke(New EventHandler(AddressOf ShowData), New Object() {DataAccess2.DbQueryHelper.BuildFilteredTable(ds.GetMySqlConnection())})
+            ' DoWork runs off the UI thread, so the grid must be set through Invoke. The table
+            ' arrives as the EventHandler's sender and ShowData's first parameter receives it.
+            Invoke(New EventHandler(AddressOf ShowData), New Object() {DataAccess2.DbQueryHelper.BuildFilteredTable(ds.GetMySqlConnection()), EventArgs.Empty})
         End If
 
         ds.IsOpen()

@@ -1,0 +1,129 @@
+Imports System.Reflection
+
+''' <summary>
+''' Issue I: the base-data editors driven through their own buttons against the local MariaDB.
+''' Message and confirmation dialogs are answered OK as they appear. Rows use unique keys and are
+''' removed through the editors themselves.
+''' </summary>
+Public Class BaseDataEditorTests
+    ''' <summary>
+    ''' Answers every message or confirmation dialog OK while it is alive.
+    ''' </summary>
+    Private NotInheritable Class DialogAnswerer
+        Implements IDisposable
+        Private ReadOnly timer As New Timer() With {.Interval = 50}
+
+        Sub New()
+            AddHandler timer.Tick, Sub()
+                                       For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                           If Not open.Visible Then Continue For
+                                           If TypeOf open Is Dialogs.AboutDialog Then CType(open, Dialogs.AboutDialog).CommandLink1.PerformClick()
+                                           If TypeOf open Is App.Prompts.ConfirmDialog Then CType(open, App.Prompts.ConfirmDialog).CommandLink1.PerformClick()
+                                       Next
+                                   End Sub
+            timer.Start()
+        End Sub
+
+        Sub Dispose() Implements IDisposable.Dispose
+            timer.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
+        Dim deadline As Date = Date.Now.AddSeconds(15)
+        While Not condition()
+            Assert.True(Date.Now < deadline, "timed out")
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' Waits for the grid to show a row whose cell in column holds value, then clicks that row.
+    ''' </summary>
+    Private Shared Sub ClickRow(ByVal grid As DataGridView, ByVal column As Integer, ByVal value As String)
+        Dim row As DataGridViewRow = Nothing
+        WaitFor(Function()
+                    row = grid.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) CStr(r.Cells(column).Value) = value)
+                    Return row IsNot Nothing
+                End Function)
+        grid.CurrentCell = row.Cells(0)
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+    End Sub
+
+    ''' <summary>
+    ''' The last row of the grid is numbered and stays selected when chosen. (Mono raises no
+    ''' RowsAdded when a grid is bound, so the event is raised here as binding does on .NET.)
+    ''' </summary>
+    Private Shared Sub AssertLastRowSelectable(ByVal grid As DataGridView)
+        GetType(DataGridView).GetMethod("OnRowsAdded", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, New Object() {New DataGridViewRowsAddedEventArgs(0, grid.Rows.Count)})
+        Dim last As DataGridViewRow = grid.Rows(grid.Rows.Count - 1)
+        Assert.Equal(grid.Rows.Count.ToString(), CStr(last.HeaderCell.Value))
+        grid.CurrentCell = last.Cells(0)
+        Assert.True(last.Selected)
+    End Sub
+
+    <Fact>
+    Public Sub ShelfPositionsAreAddedEditedAndDeletedThroughTheEditorButtons()
+        UseLocalDatabase()
+        Dim code As String = "I-" & Guid.NewGuid().ToString("N").Substring(0, 12)
+        Dim position As Func(Of Object) = Function() Scalar("select weizhi from sys_data_zhaopin where bianhao=@p0", code)
+        Using form As New RecordEditor.RecordEditorForm(), answers As New DialogAnswerer()
+            form.Show()
+            WaitFor(Function() form.DataGridView1.DataSource IsNot Nothing)
+
+            form.ToolStripButton1.PerformClick()
+            form.TextBox2.Text = "I-shelf-1"
+            form.TextBox3.Text = code
+            form.ToolStripButton5.PerformClick()
+            Assert.Equal("I-shelf-1", position())
+
+            ClickRow(form.DataGridView1, 1, code)
+            Assert.Equal("I-shelf-1", form.TextBox2.Text)
+            AssertLastRowSelectable(form.DataGridView1)
+            form.ToolStripButton2.PerformClick()
+            form.TextBox2.Text = "I-shelf-2"
+            form.ToolStripButton5.PerformClick()
+            Assert.Equal("I-shelf-2", position())
+
+            form.ToolStripButton3.PerformClick()
+            Assert.Null(position())
+            WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProblemDescriptionsAreAddedEditedAndDeletedThroughTheEditorButtons()
+        UseLocalDatabase()
+        Dim text As String = "I-problem-" & Guid.NewGuid().ToString("N").Substring(0, 12)
+        Dim count As Func(Of String, Object) = Function(t) Scalar("select count(*) from sys_data_wenti where wentishuoming=@p0", t)
+        Using form As New EditorForms.ProblemEditor(), answers As New DialogAnswerer()
+            form.Show()
+            WaitFor(Function() form.DataGridView1.DataSource IsNot Nothing)
+
+            form.ToolStripButton1.PerformClick()
+            form.TextBox2.Text = text
+            form.ToolStripButton5.PerformClick()
+            Assert.Equal(1L, count(text))
+            ' A second add of the same description is refused.
+            form.ToolStripButton1.PerformClick()
+            form.TextBox2.Text = text
+            form.ToolStripButton5.PerformClick()
+            Assert.Equal(1L, count(text))
+            form.ToolStripButton4.PerformClick()
+
+            ClickRow(form.DataGridView1, 0, text)
+            Assert.Equal(text, form.TextBox2.Text)
+            AssertLastRowSelectable(form.DataGridView1)
+            form.ToolStripButton2.PerformClick()
+            form.TextBox2.Text = text & "-2"
+            form.ToolStripButton5.PerformClick()
+            Assert.Equal(0L, count(text))
+            Assert.Equal(1L, count(text & "-2"))
+
+            form.ToolStripButton3.PerformClick()
+            Assert.Equal(0L, count(text & "-2"))
+            WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
+        End Using
+    End Sub
+End Class
