@@ -126,4 +126,25 @@ Public Class BaseDataEditorTests
             WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
         End Using
     End Sub
+    <Fact>
+    Public Sub SetupFormOpensTheAskedPageAndItsLinksSwitchPages()
+        UseLocalDatabase()
+        Using setup As New Installer.SetupForm(2)
+            setup.Show()
+            Assert.IsType(Of RecordEditor.RecordEditorForm)(setup._secondModel)
+            Assert.Same(setup._secondView, setup.TabControl1.SelectedPage)
+
+            setup.CommandLink1.PerformClick()
+            Assert.IsType(Of ee.SettingsModel)(setup._firstModel)
+            Assert.NotNull(CType(setup._firstModel, ee.SettingsModel).DataGridView1.DataSource)
+            Assert.Same(setup._firstView, setup.TabControl1.SelectedPage)
+            setup.CommandLink3.PerformClick()
+            Assert.IsType(Of EditorForms.ProblemEditor)(setup._thirdModel)
+            ' A second click selects the page made by the first.
+            setup.CommandLink2.PerformClick()
+            Assert.Same(setup._secondView, setup.TabControl1.SelectedPage)
+            Assert.Equal(3, setup.TabControl1.rjd.Count)
+            WaitFor(Function() Not CType(setup._secondModel, RecordEditor.RecordEditorForm).BackgroundWorker1.IsBusy AndAlso Not CType(setup._thirdModel, EditorForms.ProblemEditor).BackgroundWorker1.IsBusy)
+        End Using
+    End Sub
 End Class
