@@ -96,6 +96,7 @@ Partial Class SettingsModel
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Name = "SettingsModel"
+        Me.Text = "业务员"
         Me.ToolStrip1.ResumeLayout(False)
         Me.ToolStrip1.PerformLayout()
         Me.Panel1.ResumeLayout(False)
