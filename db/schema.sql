@@ -90,3 +90,10 @@ CREATE TABLE IF NOT EXISTS TB_RuKu (
   KEY ix_ruku_danhao (DanHao),
   KEY ix_ruku_riqi (RuKuRiQi)
 ) DEFAULT CHARSET=utf8mb4;
+
+-- problem descriptions (EditorForms/ProblemEditor through eb.mj); the description is the key
+CREATE TABLE IF NOT EXISTS sys_data_wenti (
+  xuhao INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  wentishuoming VARCHAR(255) NOT NULL DEFAULT '',
+  UNIQUE KEY ux_wenti_wentishuoming (wentishuoming)
+) DEFAULT CHARSET=utf8mb4;

@@ -31,7 +31,7 @@ Partial Class ProblemEditor
     End Sub
 
     ''' <summary>
-    ''' This has the EventHandler shape so Control.Invoke can run it. Invoke passes its single
+    ''' This has the EventHandler shape so Control.Invoke can run it. Invoke passes its first
     ''' argument as the first parameter, so the table arrives as tbl.
     ''' </summary>
     Private Sub PopulateDataGridView_DataSource(ByVal tbl As DataTable, ByVal e As EventArgs)
@@ -51,7 +51,7 @@ Partial Class ProblemEditor
             ' DoWork runs on a worker thread, so binding the grid is marshalled to the UI thread
             ' through Invoke. Setting DataSource directly from here would raise a cross-thread
             ' exception.
-            Me.Invoke(New EventHandler(AddressOf Me.PopulateDataGridView_DataSource), New Object() {eb.mj.oss(ware2.GetMySqlConnection())})
+            Me.Invoke(New EventHandler(AddressOf Me.PopulateDataGridView_DataSource), New Object() {eb.mj.oss(ware2.GetMySqlConnection()), EventArgs.Empty})
         End If
 
         ware2.IsOpen()
@@ -340,7 +340,7 @@ Partial Class ProblemEditor
 
         Dim rowNumber As Integer
 
-        For i As Integer = 0 To Me.DataGridView1.Rows.Count - 2
+        For i As Integer = 0 To Me.DataGridView1.Rows.Count - 1
             rowNumber = i + 1
             Me.DataGridView1.Rows(i).HeaderCell.Value = rowNumber.ToString()
         Next
@@ -351,7 +351,7 @@ Partial Class ProblemEditor
 
         Dim rowNumber As Integer
 
-        For i As Integer = 0 To Me.DataGridView1.Rows.Count - 2
+        For i As Integer = 0 To Me.DataGridView1.Rows.Count - 1
             rowNumber = i + 1
             Me.DataGridView1.Rows(i).HeaderCell.Value = rowNumber.ToString()
         Next
@@ -360,7 +360,7 @@ Partial Class ProblemEditor
 
     Private Sub DataGridView1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.SelectionChanged
         Try
-            If Me.DataGridView1.SelectedRows(0).Index = Me.DataGridView1.Rows.Count - 1 Then
+            If Me.DataGridView1.SelectedRows(0).IsNewRow Then
                 Me.DataGridView1.ClearSelection()
             End If
         Catch ex As Exception
