@@ -1,6 +1,8 @@
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
+Imports ch
+Imports ci
 
 Namespace Grid
 ''' <summary>

@@ -93,9 +93,10 @@ Namespace Overlay
 
         Private Sub SetClickThroughStyle()
             Dim exStyle As Integer = NativeWindowMethods.cxt(Me.Handle, -20)
-            ' Index -20 is the extended style. &H80020 keeps WS_EX_LAYERED (&H80000) and adds
-            ' WS_EX_TRANSPARENT (&H20), which lets mouse input fall through to the windows below.
-            Dim result As Integer = NativeWindowMethods.cxu(Me.Handle, -20, &H80020)
+            ' Index -20 is the extended style. The style read above is kept, with WS_EX_LAYERED
+            ' (&H80000) and WS_EX_TRANSPARENT (&H20), which lets mouse input fall through to the
+            ' windows below.
+            Dim result As Integer = NativeWindowMethods.cxu(Me.Handle, -20, exStyle Or &H80020)
         End Sub
 
         Public Sub RenderLayeredBitmap()
@@ -161,6 +162,9 @@ Namespace Overlay
             End Try
         End Sub
 
+        Private Shared Sub csb(ByVal form As OverlayForm)
+        End Sub
+
         Private Sub FrmShadow_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         End Sub
 
@@ -168,6 +172,9 @@ Namespace Overlay
 
             Public Sub New()
                 cui(Me)
+            End Sub
+
+            Private Shared Sub cui(ByVal helper As StyleHelper)
             End Sub
 
             Public Shared Sub AddLayeredStyles(ByVal frm As Object)

@@ -245,7 +245,11 @@ Partial Friend Class CustomTextBox : Inherits TextBox
     End Sub
     Private Sub CustomTextBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
         mblnSelectedFile = False
-        If Not mblnTips Then Return
+        If Not mblnTips Then
+            ' Without hints the box still records whether it holds input, for ComputeDisplayText.
+            mblnHasValidText = Len(Me.Text) > 0
+            Return
+        End If
         If mblnTipReady Then
             ' Any non-empty text counts as valid input here, whatever the DataType.
             If Len(Me.Text) > 0 Then

@@ -13,6 +13,9 @@ Partial Module ToolStripGradients
             RegisterInstance(Me)
         End Sub
 
+        Private Shared Sub RegisterInstance(ByVal instance As RenderColors)
+        End Sub
+
         ''' <summary>
         ''' Every Select function follows one rule. System and Professional return a fixed colour
         ''' and ignore the fallback. Any other mode, such as Custom or ManagerRenderMode, returns

@@ -14,7 +14,9 @@ Module ToolStripGradients
         ' zero makes the Bitmap constructor throw.
         sample = New Bitmap(1, bounds.Height)
         canvas = Graphics.FromImage(sample)
-        canvas.FillRectangle(brush, New Rectangle(0, 0, 1, bounds.Height))
+        ' The gradient starts at bounds.Y, so the canvas is shifted to sample it from there.
+        canvas.TranslateTransform(0, -bounds.Y)
+        canvas.FillRectangle(brush, New Rectangle(0, bounds.Y, 1, bounds.Height))
         ' The two stops at 0.335 make a hard break. For height 30, rows 0, 10 and 29 are sampled.
         ' The blend fades from row 0 to row 10, jumps to row 29, then fades back to row 10.
         blend = New ColorBlend(4)

@@ -148,8 +148,8 @@ Partial Friend Class DottedSplitter
                 ' The three 2x2 fills overlap, and each later fill paints over the earlier ones.
                 ' Reordering these calls changes how the dot looks.
                 FillRect(GetGraphics(e), oDarkBrush, nLeft, nTop, nPointSize, nPointSize)
-                FillRect(GetGraphics(e), oLightBrush, nLeft, nTop + 1, nPointSize, nPointSize)
-                FillRect(GetGraphics(e), GetGrayTextBrush(), nLeft, nTop - 1, nPointSize, nPointSize)
+                FillRect(GetGraphics(e), oLightBrush, nLeft + 1, nTop + 1, nPointSize, nPointSize)
+                FillRect(GetGraphics(e), GetGrayTextBrush(), nLeft + 1, nTop, nPointSize, nPointSize)
                 nTop = nTop + nPointStep
             Next
         ElseIf Me.Dock = DockStyle.Bottom OrElse Me.Dock = DockStyle.Top Then

@@ -46,7 +46,8 @@ Friend Class DataSourceResolver
 
         ColumnNames = New ArrayList
         Rows = New ArrayList
-        表格 = CType(数据, DataSet).Tables(CStr(特征))
+        ' A DataTable is its own table; a DataSet gives the table named by the data member.
+        表格 = If(TypeOf 数据 Is DataTable, CType(数据, DataTable), CType(数据, DataSet).Tables(CStr(特征)))
 
         For Each 列名 As DataColumn In 表格.Columns
             ColumnNames.Add(列名.ColumnName)
