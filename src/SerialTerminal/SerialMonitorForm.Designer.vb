@@ -105,12 +105,12 @@ Inherits System.Windows.Forms.Form
         '
         Me.ComboBox3.ContextMenuStrip = Me.ContextMenuStrip1
         Me.ComboBox3.FormattingEnabled = True
-        Me.ComboBox3.Items.AddRange(New Object() {"3946", "3548", "46512", "46518", "46524", "46530", "46536", "46542", "34212", "34218", "34224"})
+        Me.ComboBox3.Items.AddRange(New Object() {Localization.AppResources.GetString(3946), Localization.AppResources.GetString(3548), Localization.AppResources.GetString(46512), Localization.AppResources.GetString(46518), Localization.AppResources.GetString(46524), Localization.AppResources.GetString(46530), Localization.AppResources.GetString(46536), Localization.AppResources.GetString(46542), Localization.AppResources.GetString(34212), Localization.AppResources.GetString(34218), Localization.AppResources.GetString(34224)})
         Me.ComboBox3.Location = New System.Drawing.Point(105, 153)
         Me.ComboBox3.Name = "ComboBox3"
         Me.ComboBox3.Size = New System.Drawing.Size(121, 20)
         Me.ComboBox3.TabIndex = 123
-        Me.ComboBox3.Text = "3946"
+        Me.ComboBox3.Text = Localization.AppResources.GetString(3946)
         '
         'ContextMenuStrip1
         '
@@ -121,23 +121,23 @@ Inherits System.Windows.Forms.Form
         '
         Me.ComboBox2.ContextMenuStrip = Me.ContextMenuStrip1
         Me.ComboBox2.FormattingEnabled = True
-        Me.ComboBox2.Items.AddRange(New Object() {"3548", "46512", "46518", "46524", "46530", "46570"})
+        Me.ComboBox2.Items.AddRange(New Object() {Localization.AppResources.GetString(3548), Localization.AppResources.GetString(46512), Localization.AppResources.GetString(46518), Localization.AppResources.GetString(46524), Localization.AppResources.GetString(46530), Localization.AppResources.GetString(46570)})
         Me.ComboBox2.Location = New System.Drawing.Point(105, 121)
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.Size = New System.Drawing.Size(121, 20)
         Me.ComboBox2.TabIndex = 122
-        Me.ComboBox2.Text = "3548"
+        Me.ComboBox2.Text = Localization.AppResources.GetString(3548)
         '
         'ComboBox1
         '
         Me.ComboBox1.ContextMenuStrip = Me.ContextMenuStrip1
         Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Items.AddRange(New Object() {"46530", "46536", "46542", "34212"})
+        Me.ComboBox1.Items.AddRange(New Object() {Localization.AppResources.GetString(46530), Localization.AppResources.GetString(46536), Localization.AppResources.GetString(46542), Localization.AppResources.GetString(34212)})
         Me.ComboBox1.Location = New System.Drawing.Point(105, 89)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(121, 20)
         Me.ComboBox1.TabIndex = 121
-        Me.ComboBox1.Text = "34212"
+        Me.ComboBox1.Text = Localization.AppResources.GetString(34212)
         '
         'Label9
         '
@@ -221,12 +221,12 @@ Inherits System.Windows.Forms.Form
         '
         Me.baudratebox.ContextMenuStrip = Me.ContextMenuStrip1
         Me.baudratebox.FormattingEnabled = True
-        Me.baudratebox.Items.AddRange(New Object() {"46724", "46734", "46744", "46754", "46766", "46778", "46790", "46802", "46816", "46830", "46844", "46858"})
+        Me.baudratebox.Items.AddRange(New Object() {Localization.AppResources.GetString(46724), Localization.AppResources.GetString(46734), Localization.AppResources.GetString(46744), Localization.AppResources.GetString(46754), Localization.AppResources.GetString(46766), Localization.AppResources.GetString(46778), Localization.AppResources.GetString(46790), Localization.AppResources.GetString(46802), Localization.AppResources.GetString(46816), Localization.AppResources.GetString(46830), Localization.AppResources.GetString(46844), Localization.AppResources.GetString(46858)})
         Me.baudratebox.Location = New System.Drawing.Point(105, 58)
         Me.baudratebox.Name = "baudratebox"
         Me.baudratebox.Size = New System.Drawing.Size(121, 20)
         Me.baudratebox.TabIndex = 112
-        Me.baudratebox.Text = "46754"
+        Me.baudratebox.Text = Localization.AppResources.GetString(46754)
         '
         'portnamebox
         '

@@ -48,29 +48,44 @@ Partial Class SerialMonitorForm
 
     Private Sub LoadSettings()
         '数据获取
-        If IniFileAccess.ReadValue(Application.StartupPath & "3770", "3796", "3822", "") = "3548" Then
+        If IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3822), "") = Localization.AppResources.GetString(3548) Then
             RadioButton1.Checked = True
         Else
             RadioButton2.Checked = True
         End If
-        portnamebox.Text = IniFileAccess.ReadValue(Application.StartupPath & "3770", "3796", "3836", "")
-        baudratebox.Text = IniFileAccess.ReadValue(Application.StartupPath & "3770", "3796", "3856", "")
-        ComboBox1.Text = IniFileAccess.ReadValue(Application.StartupPath & "3770", "3796", "3872", "")
-        ComboBox2.Text = IniFileAccess.ReadValue(Application.StartupPath & "3770", "3796", "3892", "")
-        ComboBox3.Text = IniFileAccess.ReadValue(Application.StartupPath & "3770", "3796", "3916", "")
+        portnamebox.Text = IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3836), "")
+        baudratebox.Text = IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3856), "")
+        ComboBox1.Text = IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3872), "")
+        ComboBox2.Text = IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3892), "")
+        ComboBox3.Text = IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3916), "")
+    End Sub
+
+    ''' <summary>
+    ''' Applies the shown port settings to SerialPort1 as the main window does; stop bits and parity
+    ''' are the numeric values of their enums. Empty or bad values leave the rest unapplied.
+    ''' </summary>
+    Private Sub ConfigurePort()
+        Try
+            SerialPort1.BaudRate = CInt(Val(baudratebox.Text))
+            SerialPort1.PortName = portnamebox.Text
+            SerialPort1.DataBits = CInt(ComboBox1.Text)
+            SerialPort1.StopBits = CType(CInt(ComboBox2.Text), StopBits)
+            SerialPort1.Parity = CType(CInt(ComboBox3.Text), Parity)
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub SaveSettings()
         If RadioButton1.Checked Then
-            IniFileAccess.WriteValue(Application.StartupPath & "3770", "3796", "3822", "3548")
+            IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3822), Localization.AppResources.GetString(3548))
         Else
-            IniFileAccess.WriteValue(Application.StartupPath & "3770", "3796", "3822", "3946")
+            IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3822), Localization.AppResources.GetString(3946))
         End If
-        IniFileAccess.WriteValue(Application.StartupPath & "3770", "3796", "3836", portnamebox.Text)
-        IniFileAccess.WriteValue(Application.StartupPath & "3770", "3796", "3856", baudratebox.Text)
-        IniFileAccess.WriteValue(Application.StartupPath & "3770", "3796", "3872", ComboBox1.Text)
-        IniFileAccess.WriteValue(Application.StartupPath & "3770", "3796", "3892", ComboBox2.Text)
-        IniFileAccess.WriteValue(Application.StartupPath & "3770", "3796", "3916", ComboBox3.Text)
+        IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3836), portnamebox.Text)
+        IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3856), baudratebox.Text)
+        IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3872), ComboBox1.Text)
+        IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3892), ComboBox2.Text)
+        IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3916), ComboBox3.Text)
     End Sub
 
     Private Sub Button2_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Button2.Click
@@ -79,13 +94,12 @@ Partial Class SerialMonitorForm
 
     ''' <summary>
     ''' Runs on a worker thread, so the read is marshalled to the UI thread with Invoke. It reads
-    ''' only while xunhuan is armed. Disarming and stopping Timer1 here means only the first burst
-    ''' after arming is shown.
+    ''' only while xunhuan is armed. Disarming here and stopping Timer1 in the read means only the
+    ''' first burst after arming is shown.
     ''' </summary>
     Public Sub OnDataReceived(sender As Object, e As SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         If xunhuan Then
             Me.Invoke(New EventHandler(AddressOf ReadData))
-            Timer1.Enabled = False
             xunhuan = False
         End If
         ' Runs whether or not armed, so data that arrives while nobody is waiting is dropped
@@ -95,6 +109,7 @@ Partial Class SerialMonitorForm
 
     Private Sub ReadData(e As Object, o As EventArgs)
         Dim line As String
+        Timer1.Enabled = False
         Try
             If SerialPort1.BytesToRead > 0 Then
                 '判断是否读到数据
@@ -118,7 +133,7 @@ Partial Class SerialMonitorForm
             data = StrReverse(data)
             st = data.Split(New Char() {"="c})
             For i As Long = 0 To st.Length - 1
-                If InStr(st(i), "IQ.DMX.") > 0 Then
+                If InStr(st(i), Localization.AppResources.GetString(3940)) > 0 Then
                     ' A segment is accepted only if it holds the marker and is exactly seven
                     ' characters long. Anything else falls through to the fallback return.
                     If st(i).Length = 7 Then
@@ -129,9 +144,9 @@ Partial Class SerialMonitorForm
                     End If
                 End If
             Next
-            Return "3946"
+            Return Localization.AppResources.GetString(3946)
         Catch ex As Exception
-            Return "3946"
+            Return Localization.AppResources.GetString(3946)
         End Try
     End Function
 
@@ -140,7 +155,7 @@ Partial Class SerialMonitorForm
         ' cancelled and the timeout text is shown.
         Timer1.Enabled = False
         xunhuan = False
-        receivebytes.Text = "46940"
+        receivebytes.Text = Localization.AppResources.GetString(46940)
     End Sub
 
     Private Sub Button3_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Button3.Click
