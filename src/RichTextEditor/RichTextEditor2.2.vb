@@ -8,7 +8,7 @@ Namespace RichTextEditor
         Private _maxFontSize As Single
         Private _filePath As Object
 
-        Private Sub OnFontSizeLeave(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnFontSizeLeave(ByVal sender As Object, ByVal e As EventArgs) Handles FontSizeComboBox.Leave
             Dim applied As Boolean = TrySetFontSize(_applyOnLeave)
             ' A rejected size sends focus back to the combo so it can be corrected.
             If Not applied Then
@@ -18,7 +18,7 @@ Namespace RichTextEditor
             End If
         End Sub
 
-        Private Sub OnFontSizeChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnFontSizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FontSizeComboBox.SelectedIndexChanged
             Dim applied As Boolean = TrySetFontSize(_applyOnChange)
             ' Moves the caret to the end so that typing continues after the last character.
             GetFontSizeComboBox(Me).SelectionStart = Len(GetFontSizeComboBox(Me).Text)
@@ -29,7 +29,7 @@ Namespace RichTextEditor
         ''' typed text and caret are saved and restored so that applying the size does not disturb
         ''' what the user is typing.
         ''' </summary>
-        Private Sub OnFontFamilyChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnFontFamilyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FontSizeComboBox.TextChanged
             Dim canUpdate As Boolean = Not _pendingUpdate
             If Not canUpdate Then Return
             Dim comboBox As ToolStripComboBox = GetFontSizeComboBox(Me)
@@ -44,7 +44,7 @@ Namespace RichTextEditor
             comboBox = Nothing
         End Sub
 
-        Private Sub OnFontSizeValidating(ByVal sender As Object, ByVal e As CancelEventArgs)
+        Private Sub OnFontSizeValidating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles FontSizeComboBox.Validating
             Dim valid As Boolean = TrySetFontSize(_applyOnLeave)
             If Not valid Then
                 ' Cancelling keeps focus in the combo until the size is valid.
@@ -74,7 +74,7 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnBoldClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnBoldClick(ByVal sender As Object, ByVal e As EventArgs) Handles BoldToolStripButton.Click, BoldToolStripMenuItem.Click
             ToggleBold(sender, e)
         End Sub
 
@@ -96,7 +96,7 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnItalicClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnItalicClick(ByVal sender As Object, ByVal e As EventArgs) Handles ItalicToolStripButton.Click, ItalicToolStripMenuItem.Click
             ToggleItalic(sender, e)
         End Sub
 
@@ -118,7 +118,7 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnUnderlineClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnUnderlineClick(ByVal sender As Object, ByVal e As EventArgs) Handles UnderlineToolStripButton.Click, UnderlineToolStripMenuItem.Click
             ToggleUnderline(sender, e)
         End Sub
 
@@ -127,7 +127,7 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnAlignLeftClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnAlignLeftClick(ByVal sender As Object, ByVal e As EventArgs) Handles LeftToolStripButton.Click, LeftToolStripMenuItem.Click
             AlignLeft(sender, e)
         End Sub
 
@@ -136,7 +136,7 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnAlignCenterClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnAlignCenterClick(ByVal sender As Object, ByVal e As EventArgs) Handles CenterToolStripButton.Click, CenterToolStripMenuItem.Click
             AlignCenter(sender, e)
         End Sub
 
@@ -145,7 +145,7 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnAlignRightClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnAlignRightClick(ByVal sender As Object, ByVal e As EventArgs) Handles RightToolStripButton.Click, RightToolStripMenuItem.Click
             AlignRight(sender, e)
         End Sub
 
@@ -156,7 +156,7 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnBulletClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnBulletClick(ByVal sender As Object, ByVal e As EventArgs) Handles BulletsToolStripButton.Click, BulletsToolStripMenuItem.Click
             ToggleBulletList(sender, e)
         End Sub
 
@@ -188,7 +188,7 @@ Namespace RichTextEditor
             End With
         End Sub
 
-        Private Sub OnInsertImageClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnInsertImageClick(ByVal sender As Object, ByVal e As EventArgs) Handles InsertPictureToolStripButton.Click, InsertPictureToolStripMenuItem.Click
             InsertImage(sender, e)
         End Sub
 
@@ -216,7 +216,7 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnFindClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnFindClick(ByVal sender As Object, ByVal e As EventArgs) Handles FindToolStripButton.Click, FindToolStripMenuItem.Click
             FindText(sender, e)
         End Sub
 
@@ -249,7 +249,7 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnFindNextClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnFindNextClick(ByVal sender As Object, ByVal e As EventArgs) Handles FindNextToolStripButton.Click, FindNextToolStripMenuItem.Click
             FindNext(sender, e)
         End Sub
 

@@ -167,7 +167,7 @@ Partial Friend Class RichTextEditor2
         End Set
     End Property
 
-    Private Sub UpdateSizeSafely(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub UpdateSizeSafely(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton1.Click
         Try
             ' Val reads only the leading number and gives 0 for text without one, and CInt rounds,
             ' so "12.7px" gives 13. Overflow or any other error is swallowed and the indent stays

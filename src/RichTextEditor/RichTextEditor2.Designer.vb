@@ -4,6 +4,29 @@ Namespace RichTextEditor
 Partial Friend Class RichTextEditor2
     Inherits System.Windows.Forms.UserControl
 
+    Private _resource As System.ComponentModel.IContainer
+
+    Public Sub New()
+        InitializeComponent()
+        _maxFontSize = 72
+        _applyOnLeave = True
+        _applyOnChange = False
+        _isEnabledC = True
+        _bulletsEnabled = True
+        _insertPicturesEnabled = True
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso _resource IsNot Nothing Then
+                _resource.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager
@@ -73,11 +96,11 @@ Partial Friend Class RichTextEditor2
         AssignEditor(Me, New dl.ContentPanel())
         SuspendControlLayout(GetToolStrip(Me))
         SuspendControlLayout(GetContextMenuStrip(Me))
-        SuspendChildLayout(Me)
+        SuspendControlLayout(Me)
         '
         'ToolStrip
         '
-        SetToolStripBackColor(GetToolStrip(Me), ColorFromRgb(250, 250, 250))
+        SetControlBackColor(GetToolStrip(Me), ColorFromRgb(250, 250, 250))
         SetToolStripGripStyle(GetToolStrip(Me), ToolStripGripStyle.Hidden)
         AddItemsRange(GetToolStripItems(GetToolStrip(Me)), New ToolStripItem() {GetToolStripLabel(Me), GetToolStripSeparatorSix(Me), GetNewButton(Me), GetOpenButton(Me), GetSaveButton(Me), GetToolStripSeparatorBase(Me), GetFontColorButton(Me), GetBackColorButton(Me), GetToolStripSeparatorFour(Me), GetFontButton(Me), GetFontNameComboBox(Me), GetFontSizeComboBox(Me), GetBoldButton(Me), GetItalicButton(Me), GetUnderlineButton(Me), GetToolStripSeparatorFive(Me), GetLeftAlignButton(Me), GetCenterAlignButton(Me), GetRightAlignButton(Me), GetToolStripSeparatorSeven(Me), GetFindButton(Me), GetFindNextButton(Me), GetToolStripSeparatorThree(Me), GetBulletsButton(Me), GetInsertPictureButton(Me), GetToolStripSeparatorTwo(Me), GetCutButton(Me), GetCopyButton(Me), GetPasteButton(Me), GetToolStripSeparatorOne(Me), GetPrintButton(Me), GetGenericButton(Me), GetToolStripTextBox(Me)})
         SetControlLocation(GetToolStrip(Me), New Point(0, 0))
@@ -175,7 +198,7 @@ Partial Friend Class RichTextEditor2
         SetComboIntegralHeight(GetFontNameComboBox(Me), False)
         SetComboMaxDropDownItems(GetFontNameComboBox(Me), 9)
         SetItemName(GetFontNameComboBox(Me), AppResources.rbj(34158))
-        SetHostSize(GetFontNameComboBox(Me), New Size(80, 25))
+        SetItemSize(GetFontNameComboBox(Me), New Size(80, 25))
         SetComboSorted(GetFontNameComboBox(Me), True)
         SetItemToolTipText(GetFontNameComboBox(Me), AppResources.rbj(34150))
         '
@@ -186,7 +209,7 @@ Partial Friend Class RichTextEditor2
         SetComboFlatStyle(GetFontSizeComboBox(Me), FlatStyle.Standard)
         AddComboItemsRange(GetComboItems(GetFontSizeComboBox(Me)), New Object() {AppResources.rbj(34212), AppResources.rbj(34218), AppResources.rbj(34224), AppResources.rbj(34232), AppResources.rbj(34240), AppResources.rbj(34248), AppResources.rbj(34256), AppResources.rbj(34264), AppResources.rbj(34272), AppResources.rbj(34280), AppResources.rbj(34288), AppResources.rbj(34296), AppResources.rbj(34304), AppResources.rbj(34312), AppResources.rbj(34320), AppResources.rbj(34328)})
         SetItemName(GetFontSizeComboBox(Me), AppResources.rbj(34336))
-        SetHostSize(GetFontSizeComboBox(Me), New Size(75, 25))
+        SetItemSize(GetFontSizeComboBox(Me), New Size(75, 25))
         SetItemToolTipText(GetFontSizeComboBox(Me), AppResources.rbj(34390))
         '
         'BoldToolStripButton
@@ -366,8 +389,8 @@ Partial Friend Class RichTextEditor2
         'ToolStripTextBox
         '
         SetItemName(GetToolStripTextBox(Me), AppResources.rbj(28778))
-        SetHostSize(GetToolStripTextBox(Me), New Size(40, 23))
-        SetHostText(GetToolStripTextBox(Me), AppResources.rbj(3946))
+        SetItemSize(GetToolStripTextBox(Me), New Size(40, 23))
+        SetItemText(GetToolStripTextBox(Me), AppResources.rbj(3946))
         SetItemVisible(GetToolStripTextBox(Me), False)
         '
         'Dialogs
@@ -498,14 +521,14 @@ Partial Friend Class RichTextEditor2
         'SearchMenu
         '
         AddItemsRange(GetDropDownItems(GetSearchMenu(Me)), New ToolStripItem() {GetFindMenu(Me), GetFindNextMenu(Me)})
-        SetMenuEnabled(GetSearchMenu(Me), False)
+        SetItemEnabled(GetSearchMenu(Me), False)
         SetItemName(GetSearchMenu(Me), AppResources.rbj(37234))
         SetItemSize(GetSearchMenu(Me), New Size(258, 22))
         SetItemText(GetSearchMenu(Me), AppResources.rbj(37284))
         '
         'FindMenu
         '
-        SetMenuEnabled(GetFindMenu(Me), False)
+        SetItemEnabled(GetFindMenu(Me), False)
         SetItemName(GetFindMenu(Me), AppResources.rbj(37294))
         SetMenuShortcutKeys(GetFindMenu(Me), Keys.F Or Keys.Control)
         SetItemSize(GetFindMenu(Me), New Size(161, 22))
@@ -513,7 +536,7 @@ Partial Friend Class RichTextEditor2
         '
         'FindNextMenu
         '
-        SetMenuEnabled(GetFindNextMenu(Me), False)
+        SetItemEnabled(GetFindNextMenu(Me), False)
         SetItemName(GetFindNextMenu(Me), AppResources.rbj(37356))
         SetMenuShortcutKeys(GetFindNextMenu(Me), Keys.F3)
         SetItemSize(GetFindNextMenu(Me), New Size(161, 22))
@@ -535,7 +558,7 @@ Partial Friend Class RichTextEditor2
         'Splitter
         '
         SetControlBackColor(GetSplitter(Me), ColorFromRgb(252, 252, 252))
-        SetSplitterDock(GetSplitter(Me), DockStyle.Top)
+        SetControlDock(GetSplitter(Me), DockStyle.Top)
         SetControlEnabled(GetSplitter(Me), False)
         SetControlLocation(GetSplitter(Me), New Point(0, 25))
         SetControlName(GetSplitter(Me), AppResources.rbj(37600))
@@ -552,7 +575,7 @@ Partial Friend Class RichTextEditor2
         SetControlName(GetEditor(Me), AppResources.rbj(37622))
         SetControlSize(GetEditor(Me), New Size(695, 121))
         SetControlTabIndex(GetEditor(Me), 5)
-        SetRichTextText(GetEditor(Me), "")
+        SetControlText(GetEditor(Me), "")
         '
         'RichTextEditor2
         '
@@ -561,13 +584,76 @@ Partial Friend Class RichTextEditor2
         AddControlToCollection(GetControlControls(Me), GetEditor(Me))
         AddControlToCollection(GetControlControls(Me), GetSplitter(Me))
         AddControlToCollection(GetControlControls(Me), GetToolStrip(Me))
-        SetControlDesignName(Me, AppResources.rbj(37632))
-        SetControlPreferredSize(Me, New Size(695, 148))
+        SetControlName(Me, AppResources.rbj(37632))
+        SetControlSize(Me, New Size(695, 148))
         ResumeControlLayout(GetToolStrip(Me), False)
         PerformControlLayout(GetToolStrip(Me))
         ResumeControlLayout(GetContextMenuStrip(Me), False)
-        ResumeControlLayoutDeferred(Me, False)
-        PerformChildLayout(Me)
+        ResumeControlLayout(Me, False)
+        PerformControlLayout(Me)
     End Sub
+
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents NewToolStripButton As ToolStripButton
+    Friend WithEvents OpenToolStripButton As ToolStripButton
+    Friend WithEvents SaveToolStripButton As ToolStripButton
+    Friend WithEvents ToolStripSeparator As ToolStripSeparator
+    Friend WithEvents FontColorToolStripButton As ToolStripButton
+    Friend WithEvents BackColorToolStripButton As ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents FontToolStripButton As ToolStripButton
+    Friend WithEvents FontNameComboBox As ToolStripComboBox
+    Friend WithEvents FontSizeComboBox As ToolStripComboBox
+    Friend WithEvents BoldToolStripButton As ToolStripButton
+    Friend WithEvents ItalicToolStripButton As ToolStripButton
+    Friend WithEvents UnderlineToolStripButton As ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents LeftToolStripButton As ToolStripButton
+    Friend WithEvents CenterToolStripButton As ToolStripButton
+    Friend WithEvents RightToolStripButton As ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents FindToolStripButton As ToolStripButton
+    Friend WithEvents FindNextToolStripButton As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents BulletsToolStripButton As ToolStripButton
+    Friend WithEvents InsertPictureToolStripButton As ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents CutToolStripButton As ToolStripButton
+    Friend WithEvents CopyToolStripButton As ToolStripButton
+    Friend WithEvents PasteToolStripButton As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents PrintToolStripButton As ToolStripButton
+    Friend WithEvents ToolStripButton1 As ToolStripButton
+    Friend WithEvents ToolStripTextBox1 As ToolStripTextBox
+    Friend WithEvents FontDialog1 As FontDialog
+    Friend WithEvents ColorDialog1 As ColorDialog
+    Friend WithEvents OpenFileDialog1 As OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As SaveFileDialog
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents EditToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SelectAllToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CopyToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CutToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UndoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RedoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FormatToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BoldToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ItalicToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UnderlineToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FontToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AlignmentToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LeftToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CenterToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RightToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SearchToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FindToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FindNextToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BulletsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents InsertPictureToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Splitter1 As Splitter
+    Friend WithEvents RichTextBox1 As dl.ContentPanel
 End Class
 End Namespace

@@ -10,8 +10,7 @@ Namespace RichTextEditor
         Private _isEnabledC As Boolean
         Private _isEnabledD As Boolean
         Private _bulletsEnabled As Boolean
-        Private _changedHandler As EventHandler
-        Private _currentBinding As EditorState
+        Public Event ValueChanged As EventHandler
 
         Private Sub RefreshLayout(ByVal sender As Object, ByVal e As EventArgs)
             ' The toolbar keeps its own height and the editor fills the rest, e.g. a control 300
@@ -20,13 +19,13 @@ Namespace RichTextEditor
             Dim isEnabled As Boolean = _isEnabledC
             If isEnabled Then
                 SetControlBounds(GetToolStrip(Me), 0, 0, GetControlWidth(Me), GetControlHeight(GetToolStrip(Me)))
-                SetControlBounds(GetEditor(Me), 0, GetControlHeight(GetToolStrip(Me)), GetControlWidth(Me), ReadControlHeight(Me) - GetControlHeight(GetToolStrip(Me)))
+                SetControlBounds(GetEditor(Me), 0, GetControlHeight(GetToolStrip(Me)), GetControlWidth(Me), GetControlHeight(Me) - GetControlHeight(GetToolStrip(Me)))
             Else
-                SetControlBounds(GetEditor(Me), 0, 0, GetControlWidth(Me), ReadControlHeight(Me))
+                SetControlBounds(GetEditor(Me), 0, 0, GetControlWidth(Me), GetControlHeight(Me))
             End If
         End Sub
 
-        Private Sub InitializeValidation(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub InitializeValidation(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
             ' With this mode, a cancelled validation keeps focus inside the control, as
             ' HandleFormClosing does when the font name cannot be applied.
             SetUserControlAutoValidate(Me, AutoValidate.EnablePreventFocusChange)
@@ -34,16 +33,16 @@ Namespace RichTextEditor
             FocusControl(GetEditor(Me))
         End Sub
 
-        Private Sub HandleLayoutChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleLayoutChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Resize
             RefreshLayout(sender, e)
         End Sub
 
 #Region "处理快捷键"
-        Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles RichTextBox1.KeyDown
             Dim job As New dk.BackgroundJob(e)
             ' The bound handler gets the first chance to supply text; the built-in shortcuts below
             ' run only when it supplies none.
-            Dim handler As EditorState = _currentBinding
+            Dim handler As EditorState = CurrentBindingEvent
             If handler IsNot Nothing Then
                 InvokeResultCallback(handler, Me, job)
             End If
@@ -118,18 +117,18 @@ Namespace RichTextEditor
 #End Region
 
 #Region "控件状态"
-        Private Sub ApplyTextFormatting(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub ApplyTextFormatting(ByVal sender As Object, ByVal e As EventArgs) Handles RichTextBox1.SelectionChanged
             ' SelectionFont is Nothing when the selection mixes fonts; the font boxes and style
             ' buttons then keep their previous state, while alignment and bullets are still
             ' refreshed.
             Dim hasFont As Boolean = GetEditorSelectionFont(GetEditor(Me)) IsNot Nothing
             If hasFont Then
                 Dim selectionFont As Font = CType(GetEditorSelectionFont(GetEditor(Me)), Font)
-                SetHostText(GetFontNameComboBox(Me), GetFontName(selectionFont))
+                SetItemText(GetFontNameComboBox(Me), GetFontName(selectionFont))
                 ' The flag is up only while the size box is filled from the selection, so code
                 ' that checks it can tell this from user input.
                 _pendingUpdate = True
-                SetHostText(GetFontSizeComboBox(Me), FloatToString(GetFontSizeInPoints(selectionFont)))
+                SetItemText(GetFontSizeComboBox(Me), FloatToString(GetFontSizeInPoints(selectionFont)))
                 _pendingUpdate = False
                 SetButtonChecked(GetBoldButton(Me), IsFontBold(selectionFont))
                 SetButtonChecked(GetItalicButton(Me), IsFontItalic(selectionFont))
@@ -143,47 +142,47 @@ Namespace RichTextEditor
         End Sub
 
         '编辑菜单状态
-        Private Sub RaiseValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub RaiseValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RichTextBox1.TextChanged
             Dim hasText As Boolean = GetEditorTextLength(GetEditor(Me)) > 0
             ' The search menu also depends on _isEnabledD, unlike the find items.
-            SetMenuEnabled(GetSearchMenu(Me), hasText AndAlso _isEnabledD)
+            SetItemEnabled(GetSearchMenu(Me), hasText AndAlso _isEnabledD)
             SetItemEnabled(GetFindButton(Me), hasText)
-            SetMenuEnabled(GetFindMenu(Me), hasText)
+            SetItemEnabled(GetFindMenu(Me), hasText)
             ' Find-next needs both editor text and a non-empty _boundSource.
             Dim canFindNext As Boolean = hasText AndAlso GetStringLength(_boundSource) > 0
             SetItemEnabled(GetFindNextButton(Me), canFindNext)
-            SetMenuEnabled(GetFindNextMenu(Me), canFindNext)
+            SetItemEnabled(GetFindNextMenu(Me), canFindNext)
             ApplyTextFormatting(sender, e)
             ' Copying the delegate to a local before the Nothing check avoids calling a handler
             ' that was removed in between.
-            Dim handler As EventHandler = _changedHandler
+            Dim handler As EventHandler = ValueChangedEvent
             If handler IsNot Nothing Then
                 InvokeEventHandler(handler, sender, e)
             End If
         End Sub
 #End Region
 
-        Private Sub OnFirstCommand(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnFirstCommand(ByVal sender As Object, ByVal e As EventArgs) Handles CopyToolStripMenuItem.Click, CopyToolStripButton.Click
             CopyEditorText(GetEditor(Me))
         End Sub
 
-        Private Sub OnSecondCommand(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnSecondCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SelectAllToolStripMenuItem.Click
             SelectAllText(GetEditor(Me))
         End Sub
 
-        Private Sub OnThirdCommand(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnThirdCommand(ByVal sender As Object, ByVal e As EventArgs) Handles CutToolStripMenuItem.Click, CutToolStripButton.Click
             CutEditorText(GetEditor(Me))
         End Sub
 
-        Private Sub OnFourthCommand(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnFourthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles PasteToolStripMenuItem.Click, PasteToolStripButton.Click
             PasteEditorText(GetEditor(Me))
         End Sub
 
-        Private Sub OnFifthCommand(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnFifthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles UndoToolStripMenuItem.Click
             UndoEditorEdit(GetEditor(Me))
         End Sub
 
-        Private Sub OnSixthCommand(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnSixthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles RedoToolStripMenuItem.Click
             RedoEditorEdit(GetEditor(Me))
         End Sub
 
@@ -210,11 +209,11 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnDialogClosed(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnDialogClosed(ByVal sender As Object, ByVal e As EventArgs) Handles FontToolStripButton.Click, FontToolStripMenuItem.Click
             HandleDialogClose(sender, e)
         End Sub
 
-        Private Sub HandleOkClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleOkClick(ByVal sender As Object, ByVal e As EventArgs) Handles FontColorToolStripButton.Click
             SetColorDialogColor(GetPanelData(Me), ResolveForeColor())
             Dim accepted As Boolean = Not (ShowCommonDialog(GetPanelData(Me)) = DialogResult.Cancel)
             If Not accepted Then Exit Sub
@@ -223,18 +222,18 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As EventArgs) Handles BackColorToolStripButton.Click
             ' This sets the editor's background colour, and the dialog starts from the current
             ' background.
             SetColorDialogColor(GetPanelData(Me), ResolveBackColor())
             Dim accepted As Boolean = Not (ShowCommonDialog(GetPanelData(Me)) = DialogResult.Cancel)
             If Not accepted Then Exit Sub
-            SetEditorBackColor(GetEditor(Me), GetColorDialogColor(GetPanelData(Me)))
+            SetControlBackColor(GetEditor(Me), GetColorDialogColor(GetPanelData(Me)))
             RaiseValueChanged(sender, e)
             UpdateSelectionState()
         End Sub
 
-        Private Sub PopulateFontFamilies(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub PopulateFontFamilies(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
             Dim items As ComboBox.ObjectCollection = CType(GetComboItems(GetFontNameComboBox(Me)), ComboBox.ObjectCollection)
             ' Clearing first keeps repeated calls from adding each family twice.
             ClearComboItems(items)
@@ -244,7 +243,7 @@ Namespace RichTextEditor
             items = Nothing
         End Sub
 
-        Private Sub RefreshFontControls(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub RefreshFontControls(ByVal sender As Object, ByVal e As EventArgs) Handles FontNameComboBox.Leave
             ' On success focus moves on to the size box; otherwise it stays on the name box so the
             ' name can be corrected.
             If TrySetFontFamily(_applyOnLeave) Then
@@ -254,13 +253,13 @@ Namespace RichTextEditor
             End If
         End Sub
 
-        Private Sub ApplyFontStyle(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub ApplyFontStyle(ByVal sender As Object, ByVal e As EventArgs) Handles FontNameComboBox.SelectedIndexChanged
             TrySetFontFamily(_applyOnChange)
             ' Puts the caret at the end of the font name text.
             SetComboSelectionStart(GetFontNameComboBox(Me), GetStringLength(GetToolStripHostText(GetFontNameComboBox(Me))))
         End Sub
 
-        Private Sub UpdateFontSizeCombo(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub UpdateFontSizeCombo(ByVal sender As Object, ByVal e As EventArgs) Handles FontNameComboBox.TextChanged
             Dim combo As ToolStripComboBox = CType(GetFontNameComboBox(Me), ToolStripComboBox)
             ' The typed text and selection are saved here and restored after the apply step, so
             ' typing is not disturbed by whatever that step does to the box.
@@ -268,12 +267,12 @@ Namespace RichTextEditor
             Dim selectionStart As Integer = GetComboSelectionStart(combo)
             Dim selectionLength As Integer = GetComboSelectionLength(combo)
             TrySetFontFamily(_applyOnChange)
-            SetHostText(combo, typedText)
+            SetItemText(combo, typedText)
             SelectComboRange(combo, selectionStart, selectionLength)
             combo = Nothing
         End Sub
 
-        Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+        Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles FontNameComboBox.Validating
             If TrySetFontFamily(_applyOnLeave) Then
                 UpdateSelectionState()
             Else
