@@ -63,3 +63,31 @@ CREATE TABLE IF NOT EXISTS Record (
   ItemName VARCHAR(255) NOT NULL DEFAULT '',
   RecordTime DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP
 ) DEFAULT CHARSET=utf8mb4;
+
+-- inbound scans (bf.DataRecordGateway), one row a waybill
+CREATE TABLE IF NOT EXISTS TB_RuKu (
+  ID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  RuKuRiQi DATETIME NULL,
+  DanHao VARCHAR(64) NOT NULL DEFAULT '',
+  ZhongLiang DECIMAL(18,2) NOT NULL DEFAULT 0,
+  CangWei VARCHAR(64) NOT NULL DEFAULT '',
+  YeWuYuanXingMing VARCHAR(64) NOT NULL DEFAULT '',
+  YeWuYuanGongHao VARCHAR(64) NOT NULL DEFAULT '',
+  WenTiShuoMing VARCHAR(255) NOT NULL DEFAULT '',
+  KEY ix_ruku_danhao (DanHao),
+  KEY ix_ruku_riqi (RuKuRiQi)
+) DEFAULT CHARSET=utf8mb4;
+
+-- the log of saved inbound and outbound scans (StockOperations.OperationGateway)
+CREATE TABLE IF NOT EXISTS TB_CaoZuo (
+  ID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  CaoZuoRiQi DATETIME NULL,
+  CaoZuoLeiXing VARCHAR(32) NOT NULL DEFAULT '',
+  DanHao VARCHAR(64) NOT NULL DEFAULT '',
+  ZhongLiang DECIMAL(18,2) NOT NULL DEFAULT 0,
+  CangWei VARCHAR(64) NOT NULL DEFAULT '',
+  YeWuYuanXingMing VARCHAR(64) NOT NULL DEFAULT '',
+  YeWuYuanGongHao VARCHAR(64) NOT NULL DEFAULT '',
+  WenTiShuoMing VARCHAR(255) NOT NULL DEFAULT '',
+  KEY ix_caozuo_danhao (DanHao)
+) DEFAULT CHARSET=utf8mb4;

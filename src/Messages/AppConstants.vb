@@ -120,7 +120,8 @@ Namespace Messages
 
 #Region "Label template"
         ''' <summary>
-        ''' One element of a label template, and the ten data fields the template reader fills.
+        ''' One element of a label template: the ten members the template reader's GetOneData
+        ''' fills, in its order, then the picture.
         ''' </summary>
         Public Structure TemplateElement
             Public Location As Point
@@ -129,19 +130,11 @@ Namespace Messages
             Public Kind As String
             Public FieldName As String
             Public Text As String
+            Public Name As String
+            Public Tag As String
             Public StartPoint As Point
             Public EndPoint As Point
             Public Picture As Image
-            Public 收件人姓名 As String
-            Public 收件人所在地 As String
-            Public 收件人单位 As String
-            Public 收件人所在地址 As String
-            Public 运单号 As String
-            Public 揽件日期 As String
-            Public 寄件人所在地址 As String
-            Public 寄件人单位 As String
-            Public 寄件人联系人 As String
-            Public 寄件人电话 As String
         End Structure
 
         ''' <summary>

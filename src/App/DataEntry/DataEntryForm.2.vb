@@ -6,7 +6,7 @@ Namespace App.DataEntry
 
         Private _currentRecord As Object
 
-        Private Sub OnValidateClick(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnValidateClick(ByVal sender As Object, ByVal e As EventArgs) Handles checkBox1.Click
             If IsChecked(GetFirstCheckBox(Me)) Then
                 ' The date picker is usable only while the first check box is ticked.
                 SetControlEnabled(GetDatePicker(Me), True)
@@ -22,7 +22,7 @@ Namespace App.DataEntry
             SetSelectionLength(GetThirdTextBox(Me), GetTextBoxLength(GetThirdTextBox(Me)))
         End Sub
 
-        Private Sub OnSaveAndCheck(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnSaveAndCheck(ByVal sender As Object, ByVal e As EventArgs) Handles checkBox3.Click
             If IsChecked(GetThirdCheckBox(Me)) Then
                 ' Both branches write the same target and differ only in the final value, chosen
                 ' by the third check box.
@@ -48,7 +48,7 @@ Namespace App.DataEntry
             End Try
         End Sub
 
-        Private Sub OnPrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+        Private Sub OnPrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles printDocument1.PrintPage
             DrawLabel(e)
         End Sub
 
@@ -160,11 +160,11 @@ Namespace App.DataEntry
             Return result
         End Function
 
-        Private Sub SetStatusText(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub SetStatusText(ByVal sender As Object, ByVal e As EventArgs) Handles refreshTimer.Tick
             SetTextBoxText(GetNameTextBox(Me), FormatValue(ParseNumber(Messages.AppConstants.Value), Localization.AppResources.rbj(23862)))
         End Sub
 
-        Private Sub OnSettingChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub OnSettingChanged(ByVal sender As Object, ByVal e As EventArgs) Handles checkBox2.CheckedChanged
             If IsChecked(GetSecondCheckBox(Me)) Then
                 SetTimerEnabled(GetPrintDocument(Me), True)
                 ' 100 ms gives about ten ticks per second while the box stays checked.
@@ -174,5 +174,392 @@ Namespace App.DataEntry
             End If
         End Sub
 
+#Region "Controls, records and the calls the handlers go through"
+        Private Shared Function GetThirdTextBox(ByVal form As DataEntryForm) As TextBox
+            Return form.textBox3
+        End Function
+
+        Private Shared Function GetFirstComboBox(ByVal form As DataEntryForm) As ComboBox
+            Return form.comboBox1
+        End Function
+
+        Private Shared Function GetFirstTextBox(ByVal form As DataEntryForm) As TextBox
+            Return form.textBox1
+        End Function
+
+        Private Shared Function GetSecondTextBox(ByVal form As DataEntryForm) As ComboBox
+            Return form.textBox2
+        End Function
+
+        Private Shared Function GetNameTextBox(ByVal form As DataEntryForm) As TextBox
+            Return form.customTextBox1
+        End Function
+
+        Private Shared Function GetSelectorComboBox(ByVal form As DataEntryForm) As ComboBox
+            Return form.customComboBox1
+        End Function
+
+        Private Shared Function GetDatePicker(ByVal form As DataEntryForm) As DateTimePicker
+            Return form.dateTimePicker1
+        End Function
+
+        Private Shared Function GetFirstCheckBox(ByVal form As DataEntryForm) As CheckBox
+            Return form.checkBox1
+        End Function
+
+        Private Shared Function GetSecondCheckBox(ByVal form As DataEntryForm) As CheckBox
+            Return form.checkBox2
+        End Function
+
+        Private Shared Function GetThirdCheckBox(ByVal form As DataEntryForm) As CheckBox
+            Return form.checkBox3
+        End Function
+
+        Private Shared Function GetDataGrid(ByVal form As DataEntryForm) As DataGridView
+            Return form.dataGridView1
+        End Function
+
+        Private Shared Function GetLabelTwo(ByVal form As DataEntryForm) As Label
+            Return form.label2
+        End Function
+
+        Private Shared Function GetMenuStripHost(ByVal form As DataEntryForm) As PrintDocument
+            Return form.printDocument1
+        End Function
+
+        Private Shared Function GetPrintDocument(ByVal form As DataEntryForm) As Timer
+            Return form.refreshTimer
+        End Function
+
+        Private Shared Function GetComponentContainer(ByVal form As DataEntryForm) As Timer
+            Return form.focusTimer
+        End Function
+
+        ''' <summary>
+        ''' The scanned command code switches to the outbound station.
+        ''' </summary>
+        Private Shared Sub RefreshState(ByVal form As App.Main.MainForm)
+            form.OnSaveTemplate()
+        End Sub
+
+        Private Sub ClearInput()
+            RefreshLayout()
+        End Sub
+
+        ''' <summary>
+        ''' Adds the saved scan to the grid and counts it in label2.
+        ''' </summary>
+        Private Sub SaveEntry(ByVal record As bf.DataRecord)
+            dataGridView1.Rows.Add(record.EntryDate, record.DocumentNumber, record.Weight, record.Location, record.OperatorName, record.OperatorId, record.IssueDescription)
+            _currentPage += 1
+            label2.Text = CStr(_currentPage)
+        End Sub
+
+        ''' <summary>
+        ''' Logs the saved scan as an inbound operation.
+        ''' </summary>
+        Private Shared Function IsCodeAvailable(ByVal record As bf.DataRecord, ByVal connection As Object) As Boolean
+            Dim operation As New StockOperations.OperationRecord() With {.OperationDate = record.EntryDate, .CaoZuoLeiXing = GetType(bf.DataRecord).Name, .DocumentNumber = record.DocumentNumber, .ZhongLiang = record.Weight, .CangWei = record.Location, .YeWuYuanXingMing = record.OperatorName, .YeWuYuanGongHao = record.OperatorId, .WenTiShuoMing = record.IssueDescription}
+            Return StockOperations.OperationGateway.InsertRecord(operation, connection)
+        End Function
+
+        ''' <summary>
+        ''' The failure sound (the second sound of the settings window).
+        ''' </summary>
+        Private Shared Sub HasAccessRight()
+            If Messages.AppConstants.IsOnline Then
+                ak.LicenseChecker.ValidateEntry()
+            End If
+            ak.LicenseChecker.ValidateLicense()
+        End Sub
+
+        ''' <summary>
+        ''' The success sound (the first sound of the settings window).
+        ''' </summary>
+        Private Shared Sub HasEditRight()
+            If Messages.AppConstants.IsOnline Then
+                ak.LicenseChecker.ValidateEntry()
+            End If
+            ak.LicenseChecker.ValidateCredentials()
+        End Sub
+
+        Private Shared Sub ApplyRecordEntry(ByVal provider As Object, ByVal settings As App.Settings.SettingsLoader)
+            CType(provider, dv.DataBinder).conect(settings)
+        End Sub
+
+        Private Shared Function CanSaveRecord(ByVal connection As DataAccess.ConnectionManager) As Boolean
+            Return connection.TryOpen()
+        End Function
+
+        Private Shared Function GetPendingRecord(ByVal connection As DataAccess.ConnectionManager) As MySql.Data.MySqlClient.MySqlConnection
+            Return connection.GetMySqlConnection()
+        End Function
+
+        Private Shared Function HasPendingChanges(ByVal connection As DataAccess.ConnectionManager) As Boolean
+            Return connection.IsOpen()
+        End Function
+
+        Private Shared Function CheckEntryPair(ByVal documentNumber As String, ByVal connection As Object) As Boolean
+            Return bf.DataRecordGateway.HasMatchingRow(documentNumber, connection)
+        End Function
+
+        Private Shared Function CheckEntryTriple(ByVal record As bf.DataRecord, ByVal documentNumber As String, ByVal connection As Object) As Boolean
+            Return bf.DataRecordGateway.UpdateRecord(record, documentNumber, connection)
+        End Function
+
+        Private Shared Function CheckEntryExists(ByVal record As bf.DataRecord, ByVal connection As Object) As Boolean
+            Return bf.DataRecordGateway.InsertRecord(record, connection)
+        End Function
+
+        Private Shared Function LookupDisplayValue(ByVal code As String, ByVal connection As Object) As ec.OperatorRecord
+            Return SalesData.SalesDataAccess.MapReaderToRecord(code, connection)
+        End Function
+
+        Private Shared Function ResolveLookupValue(ByVal code As String, ByVal connection As Object) As dy.ItemRecord
+            Return DataAccess2.DbQueryHelper.MapRowToItem(code, connection)
+        End Function
+
+        Private Shared Function RunDataQuery(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+            Return Native.Ini.IniFileAccess.ReadValue(fileName, section, key, defaultValue)
+        End Function
+
+        Private Shared Sub ExecuteLongQuery(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal value As String)
+            Native.Ini.IniFileAccess.WriteValue(fileName, section, key, value)
+        End Sub
+
+        Private Shared Function IsRecordValid(ByVal fileName As String) As Boolean
+            Return System.IO.File.Exists(fileName)
+        End Function
+
+        Private Shared Sub LoadImportData(ByVal importData As Object)
+            CType(importData, SideSingleTemplate.MDImportData).Load()
+        End Sub
+
+        Private Shared Sub ImportDataText(ByVal importData As Object, ByVal fileName As String)
+            CType(importData, SideSingleTemplate.MDImportData).ImportText(fileName)
+        End Sub
+
+        Private Shared Function GetImportPageSize(ByVal importData As Object) As Size
+            Return CType(importData, SideSingleTemplate.MDImportData).PageSize
+        End Function
+
+        Private Shared Function GetImportTotalCount(ByVal importData As Object) As Long
+            Return CType(importData, SideSingleTemplate.MDImportData).TotalCount
+        End Function
+
+        Private Shared Sub SetEntryDate(ByVal record As bf.DataRecord, ByVal value As Date)
+            record.EntryDate = value
+        End Sub
+
+        Private Shared Function GetEntryDate(ByVal record As bf.DataRecord) As Date
+            Return record.EntryDate
+        End Function
+
+        Private Shared Sub SetDocumentNumber(ByVal record As bf.DataRecord, ByVal value As String)
+            record.DocumentNumber = value
+        End Sub
+
+        Private Shared Function GetDocumentNumber(ByVal record As bf.DataRecord) As String
+            Return record.DocumentNumber
+        End Function
+
+        Private Shared Sub SetWeight(ByVal record As bf.DataRecord, ByVal value As Decimal)
+            record.Weight = value
+        End Sub
+
+        Private Shared Sub SetLocation(ByVal record As bf.DataRecord, ByVal value As String)
+            record.Location = value
+        End Sub
+
+        Private Shared Function GetLocation(ByVal record As bf.DataRecord) As String
+            Return record.Location
+        End Function
+
+        Private Shared Sub SetOperatorName(ByVal record As bf.DataRecord, ByVal value As String)
+            record.OperatorName = value
+        End Sub
+
+        Private Shared Function GetOperatorName(ByVal record As bf.DataRecord) As String
+            Return record.OperatorName
+        End Function
+
+        Private Shared Sub SetOperatorId(ByVal record As bf.DataRecord, ByVal value As String)
+            record.OperatorId = value
+        End Sub
+
+        Private Shared Function GetOperatorId(ByVal record As bf.DataRecord) As String
+            Return record.OperatorId
+        End Function
+
+        Private Shared Sub SetIssueDescription(ByVal record As bf.DataRecord, ByVal value As String)
+            record.IssueDescription = value
+        End Sub
+
+        Private Shared Function GetIssueDescription(ByVal record As bf.DataRecord) As String
+            Return record.IssueDescription
+        End Function
+
+        Private Shared Function GetOperatorNameFromRecord(ByVal record As ec.OperatorRecord) As String
+            Return record.YeWuYuanXingMing
+        End Function
+
+        Private Shared Function GetOperatorIdFromRecord(ByVal record As ec.OperatorRecord) As String
+            Return record.YeWuYuanGongHao
+        End Function
+
+        Private Shared Function GetLocationFromRecord(ByVal record As dy.ItemRecord) As String
+            Return record.WeiZhi
+        End Function
+#End Region
+
+#Region "Plain wrappers"
+        Private Shared Function GetStartupPath() As String
+            Return Application.StartupPath
+        End Function
+
+        Private Shared Function GetCurrentTime() As Date
+            Return Now
+        End Function
+
+        Private Shared Function FormatValue(ByVal value As Object, ByVal style As String) As String
+            Return Format(value, style)
+        End Function
+
+        Private Shared Function ParseNumber(ByVal value As String) As Double
+            Return Val(value)
+        End Function
+
+        Private Shared Function ToDisplayString(ByVal value As Object) As String
+            Return value.ToString()
+        End Function
+
+        Private Shared Function ConcatStrings(ByVal first As String, ByVal second As String) As String
+            Return first & second
+        End Function
+
+        Private Shared Function TrimString(ByVal value As String) As String
+            Return Trim(value)
+        End Function
+
+        Private Shared Function IsChecked(ByVal box As CheckBox) As Boolean
+            Return box.Checked
+        End Function
+
+        Private Shared Sub SetControlEnabled(ByVal control As Control, ByVal value As Boolean)
+            control.Enabled = value
+        End Sub
+
+        Private Shared Sub FocusControl(ByVal control As Control)
+            control.Focus()
+        End Sub
+
+        Private Shared Sub SetTextBoxText(ByVal box As TextBox, ByVal value As String)
+            box.Text = value
+        End Sub
+
+        Private Shared Function GetTextBoxLength(ByVal box As TextBox) As Integer
+            Return box.TextLength
+        End Function
+
+        Private Shared Sub SetSelectionStart(ByVal box As TextBox, ByVal value As Integer)
+            box.SelectionStart = value
+        End Sub
+
+        Private Shared Sub SetSelectionLength(ByVal box As TextBox, ByVal value As Integer)
+            box.SelectionLength = value
+        End Sub
+
+        Private Shared Sub SetTimerEnabled(ByVal timer As Timer, ByVal value As Boolean)
+            timer.Enabled = value
+        End Sub
+
+        Private Shared Sub SetTimerInterval(ByVal timer As Timer, ByVal value As Integer)
+            timer.Interval = value
+        End Sub
+
+        Private Shared Sub ShowAsDialog(ByVal form As Form)
+            form.ShowDialog()
+        End Sub
+
+        Private Shared Function GetPrinterSettings(ByVal document As PrintDocument) As PrinterSettings
+            Return document.PrinterSettings
+        End Function
+
+        Private Shared Function GetDefaultPageSettings(ByVal settings As PrinterSettings) As PageSettings
+            Return settings.DefaultPageSettings
+        End Function
+
+        Private Shared Function GetPagePrinterSettings(ByVal settings As PageSettings) As PrinterSettings
+            Return settings.PrinterSettings
+        End Function
+
+        Private Shared Sub SetPrinterName(ByVal settings As PrinterSettings, ByVal name As String)
+            settings.PrinterName = name
+        End Sub
+
+        Private Shared Sub StartPrint(ByVal document As PrintDocument)
+            document.Print()
+        End Sub
+
+        Private Shared Function GetArrayUpperBound(ByVal values As Array, ByVal rank As Integer) As Long
+            Return UBound(values, rank)
+        End Function
+
+        Private Shared Function GetPageGraphics(ByVal e As PrintPageEventArgs) As Graphics
+            Return e.Graphics
+        End Function
+
+        Private Shared Function GetBlackColor() As Color
+            Return Color.Black
+        End Function
+
+        Private Shared Function GetWhiteColor() As Color
+            Return Color.White
+        End Function
+
+        Private Shared Function GetWhiteBrush() As Brush
+            Return Brushes.White
+        End Function
+
+        Private Shared Sub SetStringAlignment(ByVal format As StringFormat, ByVal value As StringAlignment)
+            format.Alignment = value
+        End Sub
+
+        Private Shared Sub SetLineAlignment(ByVal format As StringFormat, ByVal value As StringAlignment)
+            format.LineAlignment = value
+        End Sub
+
+        Private Shared Function ToRectangleF(ByVal rect As Rectangle) As RectangleF
+            Return rect
+        End Function
+
+        Private Shared Sub FillRectangleArea(ByVal g As Graphics, ByVal brush As Brush, ByVal rect As Rectangle)
+            g.FillRectangle(brush, rect)
+        End Sub
+
+        Private Shared Sub DrawLineSegment(ByVal g As Graphics, ByVal pen As Pen, ByVal startPoint As Point, ByVal endPoint As Point)
+            g.DrawLine(pen, startPoint, endPoint)
+        End Sub
+
+        Private Shared Sub DrawTextBlock(ByVal g As Graphics, ByVal text As String, ByVal font As Font, ByVal brush As Brush, ByVal rect As RectangleF, ByVal format As StringFormat)
+            g.DrawString(text, font, brush, rect, format)
+        End Sub
+
+        Private Shared Sub DrawImageAt(ByVal g As Graphics, ByVal image As Image, ByVal point As Point)
+            g.DrawImage(image, point)
+        End Sub
+
+        Private Shared Sub DrawImageInRect(ByVal g As Graphics, ByVal image As Image, ByVal rect As Rectangle)
+            g.DrawImage(image, rect)
+        End Sub
+
+        Private Shared Sub SetBarcodeIncludeLabel(ByVal generator As Object, ByVal value As Boolean)
+            CType(generator, BarcodeLib.Barcode).IncludeLabel = value
+        End Sub
+
+        Private Shared Function EncodeBarcode(ByVal generator As Object, ByVal type As BarcodeLib.TYPE, ByVal text As String, ByVal foreColor As Color, ByVal backColor As Color, ByVal width As Integer, ByVal height As Integer) As Image
+            Return CType(generator, BarcodeLib.Barcode).Encode(type, text, foreColor, backColor, width, height)
+        End Function
+#End Region
     End Class
 End Namespace

@@ -10,15 +10,15 @@ Namespace App.DataEntry
 
         Private _currentPage As Long
         Private _importData As Messages.AppConstants.FormState
-        Private _importData2 As Object
+        Private _importData2 As Object = New SideSingleTemplate.MDImportData()
         Private _barcodeGenerator As Object
 
-        Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+        Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
             ' MainForm.IsBusy is released whenever this form closes.
             d.AppContext.AppContextInstance.BSForm.IsBusy = False
         End Sub
 
-        Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
             ConfigurePrinter()
             _barcodeGenerator = New BarcodeLib.Barcode()
             Dim currentTime As DateTime = Now
@@ -55,7 +55,7 @@ Namespace App.DataEntry
                 ' gives Records(0..3) with entries at 1, 2 and 3.
                 ReDim _importData.Records(totalCount)
                 For i As Long = 1 To totalCount
-                    CType(_importData2, SideSingleTemplate.MDImportData).GetOneData(_importData.Records(i).收件人姓名, _importData.Records(i).收件人所在地, _importData.Records(i).收件人单位, _importData.Records(i).收件人所在地址, _importData.Records(i).运单号, _importData.Records(i).揽件日期, _importData.Records(i).寄件人所在地址, _importData.Records(i).寄件人单位, _importData.Records(i).寄件人联系人, _importData.Records(i).寄件人电话, i)
+                    CType(_importData2, SideSingleTemplate.MDImportData).GetOneData(_importData.Records(i).Location, _importData.Records(i).Size, _importData.Records(i).Font, _importData.Records(i).Kind, _importData.Records(i).FieldName, _importData.Records(i).Text, _importData.Records(i).Name, _importData.Records(i).Tag, _importData.Records(i).StartPoint, _importData.Records(i).EndPoint, i)
                 Next
             End If
         End Sub
@@ -64,7 +64,7 @@ Namespace App.DataEntry
             ClearInput()
         End Sub
 
-        Private Sub HandleMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Private Sub HandleMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dataGridView1.MouseClick
             ClearInput()
         End Sub
 
@@ -85,7 +85,7 @@ Namespace App.DataEntry
             GetDataGrid(Me).Columns(1).Width = 120
         End Sub
 
-        Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles textBox3.KeyPress
             If e.KeyChar = Chr(13) Then
                 ' Handled stops the Enter key from reaching the text box's default handling.
                 e.Handled = True
@@ -217,13 +217,13 @@ Namespace App.DataEntry
             End If
         End Sub
 
-        Private Sub HandleLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+        Private Sub HandleLinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles linkLabel1.LinkClicked
             ' Resets the page counter and shows 0 in the label.
             _currentPage = 0
             GetLabelTwo(Me).Text = CStr(_currentPage)
         End Sub
 
-        Private Sub HandleCloseRequest(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleCloseRequest(ByVal sender As Object, ByVal e As EventArgs) Handles focusTimer.Tick
             GetComponentContainer(Me).Enabled = False
             ClearInput()
         End Sub

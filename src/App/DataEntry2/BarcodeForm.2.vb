@@ -40,7 +40,7 @@ Partial Class BarcodeForm
         TextBox3.SelectionLength = TextBox3.TextLength
     End Sub
 
-    Private Sub OnPrintClicked(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnPrintClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox3.Click
         ' Both calls share their first three arguments. Only the last one depends on CheckBox3.
         If CheckBox3.Checked Then
             ForwardToGwDkf(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23944), Localization.AppResources.GetString(3548))
@@ -68,7 +68,7 @@ Partial Class BarcodeForm
         End Try
     End Sub
 
-    Private Sub OnPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub OnPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         DrawLabel(e)
     End Sub
 
@@ -105,7 +105,7 @@ Partial Class BarcodeForm
             e.Graphics.FillRectangle(Brushes.White, New Rectangle(0, 0, _barcodeData.PageSize.Width, _barcodeData.PageSize.Height))
             ' One barcode type is used for every barcode item on the label, so changing it changes
             ' all of them.
-            barcodeType = CType(27, BarcodeLib.TYPE)
+            barcodeType = BarcodeLib.TYPE.CODE128
             ' The encoder draws bars only. Any readable text under a barcode has to come from a
             ' separate text item in the template.
             _barcodeControl.IncludeLabel = False
@@ -196,11 +196,11 @@ Partial Class BarcodeForm
         Return result
     End Function
 
-    Private Sub OnSettingsChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnSettingsChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         MyTextBox1.Text = Format(ParseNumber(Messages.AppConstants.Value), Localization.AppResources.GetString(23862))
     End Sub
 
-    Private Sub OnProgressTick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnProgressTick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         ' This runs on every tick, so the checkbox state is picked up within one tick. The
         ' interval is reset to 100 each time.
         If CheckBox2.Checked Then
@@ -214,5 +214,417 @@ Partial Class BarcodeForm
     Friend Shared Sub RunApplication()
         AppServices.AppBootstrap.rdt()
     End Sub
+
+#Region "Controls, records and the calls the handlers go through"
+    Private Shared Function GetTextBoxThree(ByVal form As BarcodeForm) As TextBox
+        Return form.TextBox3
+    End Function
+
+    Private Shared Function GetComboBox(ByVal form As BarcodeForm) As ComboBox
+        Return form.ComboBox1
+    End Function
+
+    Private Shared Function GetTextBoxOne(ByVal form As BarcodeForm) As TextBox
+        Return form.TextBox1
+    End Function
+
+    Private Shared Function GetTextBoxTwo(ByVal form As BarcodeForm) As ComboBox
+        Return form.TextBox2
+    End Function
+
+    Private Shared Function GetMyTextBox(ByVal form As BarcodeForm) As TextBox
+        Return form.MyTextBox1
+    End Function
+
+    Private Shared Function GetMyComboBox(ByVal form As BarcodeForm) As ComboBox
+        Return form.MyComboBox1
+    End Function
+
+    Private Shared Function GetDateTimePicker(ByVal form As BarcodeForm) As DateTimePicker
+        Return form.DateTimePicker1
+    End Function
+
+    Private Shared Function GetCheckBoxOne(ByVal form As BarcodeForm) As CheckBox
+        Return form.CheckBox1
+    End Function
+
+    Private Shared Function GetCheckBoxThree(ByVal form As BarcodeForm) As CheckBox
+        Return form.CheckBox3
+    End Function
+
+    Private Shared Function GetDataGridView1(ByVal form As BarcodeForm) As DataGridView
+        Return form.DataGridView1
+    End Function
+
+    Private Shared Function GetLabelTwo(ByVal form As BarcodeForm) As Label
+        Return form.Label2
+    End Function
+
+    Private Shared Function GetHostedComponent(ByVal form As BarcodeForm) As Timer
+        Return form.Timer1
+    End Function
+
+    Private Shared Function GetSecondHostedComponent(ByVal form As BarcodeForm) As Timer
+        Return form.Timer2
+    End Function
+
+    Private Shared Function CallFormMethod(ByVal form As BarcodeForm) As System.ComponentModel.BackgroundWorker
+        Return form.BackgroundWorker1
+    End Function
+
+    Private Shared Function GetGlobalState() As d.AppContext
+        Return d.AppContext.AppContextInstance
+    End Function
+
+    Private Shared Function GetBsForm(ByVal state As d.AppContext) As App.Main.MainForm
+        Return state.BSForm
+    End Function
+
+    ''' <summary>
+    ''' The scanned command code switches to the inbound station.
+    ''' </summary>
+    Private Shared Sub RunGeCev(ByVal form As App.Main.MainForm)
+        form.OnApplyChanges()
+    End Sub
+
+    Private Sub CloseImportWindow()
+        RefreshPreview()
+    End Sub
+
+    ''' <summary>
+    ''' Adds the saved scan to the grid and counts it in Label2.
+    ''' </summary>
+    Private Sub PrepareRecord(ByVal record As OutboundData.OutboundRecord)
+        DataGridView1.Rows.Add(record.ShipmentDate, record.BillNumber, record.ZhongLiang, record.CangWei, record.YeWuYuanXingMing, record.YeWuYuanGongHao, record.WenTiShuoMing)
+        _currentOffset += 1
+        Label2.Text = CStr(_currentOffset)
+    End Sub
+
+    ''' <summary>
+    ''' Logs the saved scan as an outbound operation.
+    ''' </summary>
+    Private Shared Function CheckGqe(ByVal record As OutboundData.OutboundRecord, ByVal connection As Object) As Boolean
+        Dim operation As New StockOperations.OperationRecord() With {.OperationDate = record.ShipmentDate, .CaoZuoLeiXing = GetType(OutboundData.OutboundRecord).Name, .DocumentNumber = record.BillNumber, .ZhongLiang = record.ZhongLiang, .CangWei = record.CangWei, .YeWuYuanXingMing = record.YeWuYuanXingMing, .YeWuYuanGongHao = record.YeWuYuanGongHao, .WenTiShuoMing = record.WenTiShuoMing}
+        Return StockOperations.OperationGateway.InsertRecord(operation, connection)
+    End Function
+
+    ''' <summary>
+    ''' The failure sound (the second sound of the settings window).
+    ''' </summary>
+    Private Shared Sub IsEepEnabled()
+        If Messages.AppConstants.IsOnline Then
+            ak.LicenseChecker.ValidateEntry()
+        End If
+        ak.LicenseChecker.ValidateLicense()
+    End Sub
+
+    ''' <summary>
+    ''' The success sound (the first sound of the settings window).
+    ''' </summary>
+    Private Shared Sub IsEeoEnabled()
+        If Messages.AppConstants.IsOnline Then
+            ak.LicenseChecker.ValidateEntry()
+        End If
+        ak.LicenseChecker.ValidateCredentials()
+    End Sub
+
+    Private Shared Sub ApplyRecord(ByVal provider As Object, ByVal settings As App.Settings.SettingsLoader)
+        CType(provider, dv.DataBinder).conect(settings)
+    End Sub
+
+    Private Shared Function IsLzReady(ByVal connection As DataAccess.ConnectionManager) As Boolean
+        Return connection.TryOpen()
+    End Function
+
+    Private Shared Function GetLzValue(ByVal connection As DataAccess.ConnectionManager) As MySql.Data.MySqlClient.MySqlConnection
+        Return connection.GetMySqlConnection()
+    End Function
+
+    Private Shared Function CheckLzOgm(ByVal connection As DataAccess.ConnectionManager) As Boolean
+        Return connection.IsOpen()
+    End Function
+
+    Private Shared Function LookupByGlw(ByVal orderNo As String, ByVal connection As Object) As bf.DataRecord
+        Return bf.DataRecordGateway.MapDataRecord(orderNo, connection)
+    End Function
+
+    Private Shared Function CheckGhp(ByVal orderNo As String, ByVal connection As Object) As Boolean
+        Return Warehouse.DatabaseGateway.HasMatchingRow(orderNo, connection)
+    End Function
+
+    Private Shared Function CheckGhs(ByVal record As OutboundData.OutboundRecord, ByVal orderNo As String, ByVal connection As Object) As Boolean
+        Return Warehouse.DatabaseGateway.BuildUpdateParameters(record, orderNo, connection)
+    End Function
+
+    Private Shared Function CheckGhr(ByVal record As OutboundData.OutboundRecord, ByVal connection As Object) As Boolean
+        Return Warehouse.DatabaseGateway.BuildFilterParameters(record, connection)
+    End Function
+
+    Private Shared Function QueryMlOvr(ByVal code As String, ByVal connection As Object) As ec.OperatorRecord
+        Return SalesData.SalesDataAccess.MapReaderToRecord(code, connection)
+    End Function
+
+    Private Shared Function QueryMhOqa(ByVal code As String, ByVal connection As Object) As dy.ItemRecord
+        Return DataAccess2.DbQueryHelper.MapRowToItem(code, connection)
+    End Function
+
+    Private Shared Function ForwardToGwDke(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+        Return Native.Ini.IniFileAccess.ReadValue(fileName, section, key, defaultValue)
+    End Function
+
+    Private Shared Sub ForwardToGwDkf(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal value As String)
+        Native.Ini.IniFileAccess.WriteValue(fileName, section, key, value)
+    End Sub
+
+    Private Shared Function TestGyValue(ByVal fileName As String) As Boolean
+        Return System.IO.File.Exists(fileName)
+    End Function
+
+    Private Shared Sub LoadImportData(ByVal importData As Object)
+        CType(importData, SideSingleTemplate.MDImportData).Load()
+    End Sub
+
+    Private Shared Sub PutImportData(ByVal importData As Object, ByVal fileName As String)
+        CType(importData, SideSingleTemplate.MDImportData).ImportText(fileName)
+    End Sub
+
+    Private Shared Function GetImportSize(ByVal importData As Object) As Size
+        Return CType(importData, SideSingleTemplate.MDImportData).PageSize
+    End Function
+
+    Private Shared Function GetImportTotal(ByVal importData As Object) As Long
+        Return CType(importData, SideSingleTemplate.MDImportData).TotalCount
+    End Function
+
+    Private Shared Sub SetShipDate(ByVal record As OutboundData.OutboundRecord, ByVal value As Date)
+        record.ShipmentDate = value
+    End Sub
+
+    Private Shared Function GetShipDate(ByVal record As OutboundData.OutboundRecord) As Date
+        Return record.ShipmentDate
+    End Function
+
+    Private Shared Sub SetOrderNo(ByVal record As OutboundData.OutboundRecord, ByVal value As String)
+        record.BillNumber = value
+    End Sub
+
+    Private Shared Function GetOrderNo(ByVal record As OutboundData.OutboundRecord) As String
+        Return record.BillNumber
+    End Function
+
+    Private Shared Sub SetWeight(ByVal record As OutboundData.OutboundRecord, ByVal value As Decimal)
+        record.ZhongLiang = value
+    End Sub
+
+    Private Shared Sub SetBinLocation(ByVal record As OutboundData.OutboundRecord, ByVal value As String)
+        record.CangWei = value
+    End Sub
+
+    Private Shared Function GetRecordBinLocation(ByVal record As OutboundData.OutboundRecord) As String
+        Return record.CangWei
+    End Function
+
+    Private Shared Sub SetSalesmanName(ByVal record As OutboundData.OutboundRecord, ByVal value As String)
+        record.YeWuYuanXingMing = value
+    End Sub
+
+    Private Shared Function GetRecordSalesmanName(ByVal record As OutboundData.OutboundRecord) As String
+        Return record.YeWuYuanXingMing
+    End Function
+
+    Private Shared Sub SetSalesmanId(ByVal record As OutboundData.OutboundRecord, ByVal value As String)
+        record.YeWuYuanGongHao = value
+    End Sub
+
+    Private Shared Function GetRecordSalesmanId(ByVal record As OutboundData.OutboundRecord) As String
+        Return record.YeWuYuanGongHao
+    End Function
+
+    Private Shared Sub SetIssueDescription(ByVal record As OutboundData.OutboundRecord, ByVal value As String)
+        record.WenTiShuoMing = value
+    End Sub
+
+    Private Shared Function GetIssueDescription(ByVal record As OutboundData.OutboundRecord) As String
+        Return record.WenTiShuoMing
+    End Function
+
+    Private Shared Function GetBinLocation(ByVal record As bf.DataRecord) As String
+        Return record.Location
+    End Function
+
+    Private Shared Function GetItemOrderNo(ByVal record As bf.DataRecord) As String
+        Return record.DocumentNumber
+    End Function
+
+    Private Shared Function GetSalesmanName(ByVal record As ec.OperatorRecord) As String
+        Return record.YeWuYuanXingMing
+    End Function
+
+    Private Shared Function GetSalesmanId(ByVal record As ec.OperatorRecord) As String
+        Return record.YeWuYuanGongHao
+    End Function
+
+    Private Shared Function GetLocation(ByVal record As dy.ItemRecord) As String
+        Return record.WeiZhi
+    End Function
+#End Region
+
+#Region "Plain wrappers"
+    Private Shared Function GetNow() As Date
+        Return Now
+    End Function
+
+    Private Shared Function GetStartupPath() As String
+        Return Application.StartupPath
+    End Function
+
+    Private Shared Function FormatValue(ByVal value As Object, ByVal style As String) As String
+        Return Format(value, style)
+    End Function
+
+    Private Shared Function ToDateValue(ByVal value As Object) As Date
+        Return CDate(value)
+    End Function
+
+    Private Shared Function ParseNumber(ByVal value As String) As Double
+        Return Val(value)
+    End Function
+
+    Private Shared Function ToText(ByVal value As Object) As String
+        Return CStr(value)
+    End Function
+
+    Private Shared Function IntToText(ByVal value As Integer) As String
+        Return CStr(value)
+    End Function
+
+    Private Shared Function LongToText(ByVal value As Long) As String
+        Return CStr(value)
+    End Function
+
+    Private Shared Function ConcatStrings(ByVal first As String, ByVal second As String) As String
+        Return first & second
+    End Function
+
+    Private Shared Function CompareStrings(ByVal first As String, ByVal second As String, ByVal textCompare As Boolean) As Integer
+        Return Microsoft.VisualBasic.CompilerServices.Operators.CompareString(first, second, textCompare)
+    End Function
+
+    Private Shared Function ChooseValue(ByVal condition As Boolean, ByVal whenTrue As Object, ByVal whenFalse As Object) As Object
+        Return IIf(condition, whenTrue, whenFalse)
+    End Function
+
+    Private Shared Function TrimText(ByVal value As String) As String
+        Return Trim(value)
+    End Function
+
+    Private Shared Function TrimString(ByVal value As String) As String
+        Return value.Trim()
+    End Function
+
+    Private Shared Function GetTextLength(ByVal value As String) As Integer
+        Return Len(value)
+    End Function
+
+    Private Shared Function GetKeyChar(ByVal e As KeyPressEventArgs) As Char
+        Return e.KeyChar
+    End Function
+
+    Private Shared Sub SetKeyHandled(ByVal e As KeyPressEventArgs, ByVal value As Boolean)
+        e.Handled = value
+    End Sub
+
+    Private Shared Function GetTextBoxText(ByVal box As TextBox) As String
+        Return box.Text
+    End Function
+
+    Private Shared Sub SetTextBoxText(ByVal box As TextBox, ByVal value As String)
+        box.Text = value
+    End Sub
+
+    Private Shared Function GetTextBoxLength(ByVal box As TextBox) As Integer
+        Return box.TextLength
+    End Function
+
+    Private Shared Function GetComboText(ByVal box As ComboBox) As String
+        Return box.Text
+    End Function
+
+    Private Shared Sub SetComboText(ByVal box As ComboBox, ByVal value As String)
+        box.Text = value
+    End Sub
+
+    Private Shared Function IsChecked(ByVal box As CheckBox) As Boolean
+        Return box.Checked
+    End Function
+
+    Private Shared Sub SetCheckBoxChecked(ByVal box As CheckBox, ByVal value As Boolean)
+        box.Checked = value
+    End Sub
+
+    Private Shared Function GetPickerValue(ByVal picker As DateTimePicker) As Date
+        Return picker.Value
+    End Function
+
+    Private Shared Sub SetPickerValue(ByVal picker As DateTimePicker, ByVal value As Date)
+        picker.Value = value
+    End Sub
+
+    Private Shared Sub SetLabelText(ByVal label As Label, ByVal value As String)
+        label.Text = value
+    End Sub
+
+    Private Shared Sub SetControlEnabled(ByVal control As Control, ByVal value As Boolean)
+        control.Enabled = value
+    End Sub
+
+    Private Shared Sub SetTimerEnabled(ByVal timer As Timer, ByVal value As Boolean)
+        timer.Enabled = value
+    End Sub
+
+    Private Shared Function ShowFormDialog(ByVal form As Form) As DialogResult
+        Return form.ShowDialog()
+    End Function
+
+    Private Shared Sub SetWorkerReportsProgress(ByVal worker As System.ComponentModel.BackgroundWorker, ByVal value As Boolean)
+        worker.WorkerReportsProgress = value
+    End Sub
+
+    Private Shared Sub SetWorkerSupportsCancellation(ByVal worker As System.ComponentModel.BackgroundWorker, ByVal value As Boolean)
+        worker.WorkerSupportsCancellation = value
+    End Sub
+
+    Private Shared Function GetWorkerIsBusy(ByVal worker As System.ComponentModel.BackgroundWorker) As Boolean
+        Return worker.IsBusy
+    End Function
+
+    Private Shared Sub RunWorker(ByVal worker As System.ComponentModel.BackgroundWorker)
+        worker.RunWorkerAsync()
+    End Sub
+
+    Private Shared Function GetGridColumns(ByVal grid As DataGridView) As DataGridViewColumnCollection
+        Return grid.Columns
+    End Function
+
+    Private Shared Sub ClearGridColumns(ByVal columns As DataGridViewColumnCollection)
+        columns.Clear()
+    End Sub
+
+    Private Shared Sub AddGridColumn(ByVal columns As DataGridViewColumnCollection, ByVal name As String, ByVal header As String)
+        columns.Add(name, header)
+    End Sub
+
+    Private Shared Function GetGridColumnAt(ByVal columns As DataGridViewColumnCollection, ByVal index As Integer) As DataGridViewColumn
+        Return columns(index)
+    End Function
+
+    Private Shared Sub SetColumnWidth(ByVal column As DataGridViewColumn, ByVal width As Integer)
+        column.Width = width
+    End Sub
+
+    Private Shared Sub SetGridDataSource(ByVal grid As DataGridView, ByVal value As Object)
+        grid.DataSource = value
+    End Sub
+#End Region
 End Class
 End Namespace

@@ -15,12 +15,12 @@ Partial Friend Class BarcodeForm
 #Region "定义全局变量"
 #End Region
 
-    Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing the window clears the main form's saved flag.
         DirectCast(GetBsForm(GetGlobalState()), App.Main.MainForm).IsSaved = False
     End Sub
 
-    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim m_vTemp As String
         Dim m_vYM As DateTime
         ApplyPanelLayout()
@@ -63,16 +63,16 @@ Partial Friend Class BarcodeForm
             ' OverflowException if total exceeds Int32.MaxValue.
             ReDim _barcodeData.Records(CInt(total))
             For i As Long = 1 To total
-                DirectCast(_importData, MDImportData).GetOneData(_barcodeData.Records(CInt(i)).收件人姓名, _barcodeData.Records(CInt(i)).收件人所在地, _barcodeData.Records(CInt(i)).收件人单位, _barcodeData.Records(CInt(i)).收件人所在地址, _barcodeData.Records(CInt(i)).运单号, _barcodeData.Records(CInt(i)).揽件日期, _barcodeData.Records(CInt(i)).寄件人所在地址, _barcodeData.Records(CInt(i)).寄件人单位, _barcodeData.Records(CInt(i)).寄件人联系人, _barcodeData.Records(CInt(i)).寄件人电话, i)
+                DirectCast(_importData, MDImportData).GetOneData(_barcodeData.Records(CInt(i)).Location, _barcodeData.Records(CInt(i)).Size, _barcodeData.Records(CInt(i)).Font, _barcodeData.Records(CInt(i)).Kind, _barcodeData.Records(CInt(i)).FieldName, _barcodeData.Records(CInt(i)).Text, _barcodeData.Records(CInt(i)).Name, _barcodeData.Records(CInt(i)).Tag, _barcodeData.Records(CInt(i)).StartPoint, _barcodeData.Records(CInt(i)).EndPoint, i)
             Next
         End If
     End Sub
 
-    Private Sub HandleWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub HandleWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         CloseImportWindow()
     End Sub
 
-    Private Sub HandleMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub HandleMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
         CloseImportWindow()
     End Sub
 
@@ -92,7 +92,7 @@ Partial Friend Class BarcodeForm
         SetColumnWidth(GetGridColumnAt(GetGridColumns(GetDataGridView1(Me)), 1), 120)
     End Sub
 
-    Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub HandleKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
         Dim m_vStr As String
         Dim vdate As DateTime
         Dim connection As DataAccess.ConnectionManager
@@ -246,7 +246,7 @@ Partial Friend Class BarcodeForm
         End If
     End Sub
 
-    Private Sub HandleLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub HandleLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         ' Clicking the link resets the shown counter to 0.
         _currentOffset = 0
         SetLabelText(GetLabelTwo(Me), LongToText(_currentOffset))
@@ -262,7 +262,7 @@ Partial Friend Class BarcodeForm
     ''' The picker is re-synced on every activation, because its date is only used when checkbox one
     ''' is checked.
     ''' </summary>
-    Private Sub HandleActivated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleActivated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If IsChecked(GetCheckBoxOne(Me)) Then
             SetControlEnabled(GetDateTimePicker(Me), True)
         Else
