@@ -97,3 +97,17 @@ CREATE TABLE IF NOT EXISTS sys_data_wenti (
   wentishuoming VARCHAR(255) NOT NULL DEFAULT '',
   UNIQUE KEY ux_wenti_wentishuoming (wentishuoming)
 ) DEFAULT CHARSET=utf8mb4;
+
+-- the log of saved inbound and outbound scans (StockOperations.OperationGateway)
+CREATE TABLE IF NOT EXISTS TB_CaoZuo (
+  ID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  CaoZuoRiQi DATETIME NULL,
+  CaoZuoLeiXing VARCHAR(32) NOT NULL DEFAULT '',
+  DanHao VARCHAR(64) NOT NULL DEFAULT '',
+  ZhongLiang DECIMAL(18,2) NOT NULL DEFAULT 0,
+  CangWei VARCHAR(64) NOT NULL DEFAULT '',
+  YeWuYuanXingMing VARCHAR(64) NOT NULL DEFAULT '',
+  YeWuYuanGongHao VARCHAR(64) NOT NULL DEFAULT '',
+  WenTiShuoMing VARCHAR(255) NOT NULL DEFAULT '',
+  KEY ix_caozuo_danhao (DanHao)
+) DEFAULT CHARSET=utf8mb4;
