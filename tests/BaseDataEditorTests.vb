@@ -68,28 +68,34 @@ Public Class BaseDataEditorTests
         UseLocalDatabase()
         Dim code As String = "I-" & Guid.NewGuid().ToString("N").Substring(0, 12)
         Dim position As Func(Of Object) = Function() Scalar("select weizhi from sys_data_zhaopin where bianhao=@p0", code)
-        Using form As New RecordEditor.RecordEditorForm(), answers As New DialogAnswerer()
-            form.Show()
-            WaitFor(Function() form.DataGridView1.DataSource IsNot Nothing)
+        Try
+            Using form As New RecordEditor.RecordEditorForm(), answers As New DialogAnswerer()
+                form.Show()
+                ' The load sets the grid from inside its worker; a save while that worker still runs
+                ' skips the reload, so the first load must have finished.
+                WaitFor(Function() form.DataGridView1.DataSource IsNot Nothing AndAlso Not form.BackgroundWorker1.IsBusy)
 
-            form.ToolStripButton1.PerformClick()
-            form.TextBox2.Text = "I-shelf-1"
-            form.TextBox3.Text = code
-            form.ToolStripButton5.PerformClick()
-            Assert.Equal("I-shelf-1", position())
+                form.ToolStripButton1.PerformClick()
+                form.TextBox2.Text = "I-shelf-1"
+                form.TextBox3.Text = code
+                form.ToolStripButton5.PerformClick()
+                Assert.Equal("I-shelf-1", position())
 
-            ClickRow(form.DataGridView1, 1, code)
-            Assert.Equal("I-shelf-1", form.TextBox2.Text)
-            AssertLastRowSelectable(form.DataGridView1)
-            form.ToolStripButton2.PerformClick()
-            form.TextBox2.Text = "I-shelf-2"
-            form.ToolStripButton5.PerformClick()
-            Assert.Equal("I-shelf-2", position())
+                ClickRow(form.DataGridView1, 1, code)
+                Assert.Equal("I-shelf-1", form.TextBox2.Text)
+                AssertLastRowSelectable(form.DataGridView1)
+                form.ToolStripButton2.PerformClick()
+                form.TextBox2.Text = "I-shelf-2"
+                form.ToolStripButton5.PerformClick()
+                Assert.Equal("I-shelf-2", position())
 
-            form.ToolStripButton3.PerformClick()
-            Assert.Null(position())
-            WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
-        End Using
+                form.ToolStripButton3.PerformClick()
+                Assert.Null(position())
+                WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
+            End Using
+        Finally
+            Scalar("delete from sys_data_zhaopin where bianhao=@p0", code)
+        End Try
     End Sub
 
     <Fact>
@@ -97,34 +103,40 @@ Public Class BaseDataEditorTests
         UseLocalDatabase()
         Dim text As String = "I-problem-" & Guid.NewGuid().ToString("N").Substring(0, 12)
         Dim count As Func(Of String, Object) = Function(t) Scalar("select count(*) from sys_data_wenti where wentishuoming=@p0", t)
-        Using form As New EditorForms.ProblemEditor(), answers As New DialogAnswerer()
-            form.Show()
-            WaitFor(Function() form.DataGridView1.DataSource IsNot Nothing)
+        Try
+            Using form As New EditorForms.ProblemEditor(), answers As New DialogAnswerer()
+                form.Show()
+                ' The load sets the grid from inside its worker; a save while that worker still runs
+                ' skips the reload, so the first load must have finished.
+                WaitFor(Function() form.DataGridView1.DataSource IsNot Nothing AndAlso Not form.BackgroundWorker1.IsBusy)
 
-            form.ToolStripButton1.PerformClick()
-            form.TextBox2.Text = text
-            form.ToolStripButton5.PerformClick()
-            Assert.Equal(1L, count(text))
-            ' A second add of the same description is refused.
-            form.ToolStripButton1.PerformClick()
-            form.TextBox2.Text = text
-            form.ToolStripButton5.PerformClick()
-            Assert.Equal(1L, count(text))
-            form.ToolStripButton4.PerformClick()
+                form.ToolStripButton1.PerformClick()
+                form.TextBox2.Text = text
+                form.ToolStripButton5.PerformClick()
+                Assert.Equal(1L, count(text))
+                ' A second add of the same description is refused.
+                form.ToolStripButton1.PerformClick()
+                form.TextBox2.Text = text
+                form.ToolStripButton5.PerformClick()
+                Assert.Equal(1L, count(text))
+                form.ToolStripButton4.PerformClick()
 
-            ClickRow(form.DataGridView1, 0, text)
-            Assert.Equal(text, form.TextBox2.Text)
-            AssertLastRowSelectable(form.DataGridView1)
-            form.ToolStripButton2.PerformClick()
-            form.TextBox2.Text = text & "-2"
-            form.ToolStripButton5.PerformClick()
-            Assert.Equal(0L, count(text))
-            Assert.Equal(1L, count(text & "-2"))
+                ClickRow(form.DataGridView1, 0, text)
+                Assert.Equal(text, form.TextBox2.Text)
+                AssertLastRowSelectable(form.DataGridView1)
+                form.ToolStripButton2.PerformClick()
+                form.TextBox2.Text = text & "-2"
+                form.ToolStripButton5.PerformClick()
+                Assert.Equal(0L, count(text))
+                Assert.Equal(1L, count(text & "-2"))
 
-            form.ToolStripButton3.PerformClick()
-            Assert.Equal(0L, count(text & "-2"))
-            WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
-        End Using
+                form.ToolStripButton3.PerformClick()
+                Assert.Equal(0L, count(text & "-2"))
+                WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
+            End Using
+        Finally
+            Scalar("delete from sys_data_wenti where wentishuoming in (@p0, @p1)", text, text & "-2")
+        End Try
     End Sub
     <Fact>
     Public Sub SetupFormOpensTheAskedPageAndItsLinksSwitchPages()
