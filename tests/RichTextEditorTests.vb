@@ -2,9 +2,19 @@ Imports System.Reflection
 Imports RichTextEditor
 
 Public Class RichTextEditorTests
+    Implements IDisposable
+
+    ' The forms this test placed editors on, closed after it even when it fails.
+    Private ReadOnly hosts As New List(Of Form)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        hosts.ForEach(Sub(host) host.Dispose())
+    End Sub
+
     ' The control placed on a shown form, with its text typed in and the given range selected.
-    Private Shared Function PlaceEditor(ByVal text As String, ByVal start As Integer, ByVal length As Integer) As RichTextEditor2
+    Private Function PlaceEditor(ByVal text As String, ByVal start As Integer, ByVal length As Integer) As RichTextEditor2
         Dim host As New Form
+        hosts.Add(host)
         Dim editor As New RichTextEditor2
         host.Controls.Add(editor)
         host.Show()
@@ -21,7 +31,6 @@ Public Class RichTextEditorTests
         Assert.True(editor.BoldToolStripButton.Checked)
         editor.BoldToolStripMenuItem.PerformClick()
         Assert.False(editor.RichTextBox1.SelectionFont.Bold)
-        editor.FindForm().Close()
     End Sub
 
     <Fact>
@@ -32,31 +41,30 @@ Public Class RichTextEditorTests
         Assert.Equal(before, editor.RichTextBox1.SelectionFont.SizeInPoints)
         editor.FontSizeComboBox.Text = "20"
         Assert.Equal(20.0F, editor.RichTextBox1.SelectionFont.SizeInPoints)
-        editor.FindForm().Close()
     End Sub
 
     <Fact>
     Public Sub FindSelectsTheFoundTextAndFindNextTheNextOne()
         Dim editor As RichTextEditor2 = PlaceEditor("box shelf box", 0, 0)
         ' The find dialog is modal: a timer fills it in and presses OK once it is open.
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim dialog As FindDialogs.FindDialog = Application.OpenForms.OfType(Of FindDialogs.FindDialog)().FirstOrDefault()
-                                   If dialog IsNot Nothing Then
-                                       timer.Stop()
-                                       dialog.SearchTextBox.Text = "box"
-                                       dialog.OkButton.PerformClick()
-                                   End If
-                               End Sub
-        timer.Start()
-        editor.FindToolStripMenuItem.PerformClick()
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       Dim dialog As FindDialogs.FindDialog = Application.OpenForms.OfType(Of FindDialogs.FindDialog)().FirstOrDefault()
+                                       If dialog IsNot Nothing Then
+                                           timer.Stop()
+                                           dialog.SearchTextBox.Text = "box"
+                                           dialog.OkButton.PerformClick()
+                                       End If
+                                   End Sub
+            timer.Start()
+            editor.FindToolStripMenuItem.PerformClick()
+        End Using
         Assert.Equal(0, editor.RichTextBox1.SelectionStart)
         Assert.Equal("box", editor.RichTextBox1.SelectedText)
         Assert.True(editor.FindNextToolStripButton.Enabled)
         editor.FindNextToolStripButton.PerformClick()
         Assert.Equal(10, editor.RichTextBox1.SelectionStart)
         Assert.Equal("box", editor.RichTextBox1.SelectedText)
-        editor.FindForm().Close()
     End Sub
 
     <Fact>
@@ -70,8 +78,6 @@ Public Class RichTextEditorTests
         Assert.Equal("shelf A-12", copy.Text.TrimEnd(ControlChars.Lf))
         copy.RichTextBox1.Select(0, 5)
         Assert.True(copy.RichTextBox1.SelectionFont.Bold)
-        editor.FindForm().Close()
-        copy.FindForm().Close()
     End Sub
 
     <Fact>
@@ -87,6 +93,5 @@ Public Class RichTextEditorTests
         Assert.Equal("AxB", editor.Text)
         Assert.True(pressed.SuppressKeyPress)
         Assert.True(changes > 0)
-        editor.FindForm().Close()
     End Sub
 End Class
