@@ -154,15 +154,15 @@ Public Class CoreTests
     <Fact>
     Public Sub BarcodeTypeNamesAreReloadedFromSettingsIni()
         Dim file As String = Application.StartupPath & "\Settings.ini"
-        Dim existed As Boolean = IO.File.Exists(file)
-        Native.Ini.IniFileAccess.WriteValue(file, "BarcodeType", "Name3", "B third")
-        Native.Ini.IniFileAccess.WriteValue(file, "BarcodeType", "Printer", "B printer")
+        Dim before As String = If(IO.File.Exists(file), IO.File.ReadAllText(file), Nothing)
         Try
+            Native.Ini.IniFileAccess.WriteValue(file, "BarcodeType", "Name3", "B third")
+            Native.Ini.IniFileAccess.WriteValue(file, "BarcodeType", "Printer", "B printer")
             Messages.AppConstants.ShowAppNotice()
             Assert.Equal("B third", Messages.AppConstants.BarcodeTypeNames.Name3)
             Assert.Equal("B printer", Messages.AppConstants.BarcodeTypeNames.PrinterName)
         Finally
-            If Not existed Then IO.File.Delete(file)
+            If before Is Nothing Then IO.File.Delete(file) Else IO.File.WriteAllText(file, before)
         End Try
     End Sub
 
