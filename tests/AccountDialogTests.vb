@@ -29,6 +29,7 @@ Public Class AccountDialogTests
             PressEnter(lockScreen.MyTextBox1)
             Assert.True(lockScreen.IsDisposed)
         Finally
+            lockScreen.Dispose()
             Messages.AppConstants.dmd = saved
         End Try
     End Sub

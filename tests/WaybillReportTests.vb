@@ -71,28 +71,29 @@ Public Class WaybillReportTests
 
     <Fact>
     Public Sub BusyPanelShowsOverTheFormAndHidesAndClosingClearsHasScan()
-        Dim form As New Dialogs2.BrowserDialog()
-        form.Show()
-        form.BeginAsyncIndication()
-        Dim view As ProgressPanels.ProgressView = form.Controls.OfType(Of ProgressPanels.ProgressView)().Single()
-        Assert.True(view.Visible)
-        Assert.Equal(0, form.Controls.GetChildIndex(view))
-        Assert.Equal(CInt((form.Width - view.Width) / 2), view.Left)
-        form.EndAsyncIndication()
-        Dim deadline As Date = Now.AddSeconds(5)
-        While view.Visible AndAlso Now < deadline
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Assert.False(view.Visible)
+        Using form As New Dialogs2.BrowserDialog()
+            form.Show()
+            form.BeginAsyncIndication()
+            Dim view As ProgressPanels.ProgressView = form.Controls.OfType(Of ProgressPanels.ProgressView)().Single()
+            Assert.True(view.Visible)
+            Assert.Equal(0, form.Controls.GetChildIndex(view))
+            Assert.Equal(CInt((form.Width - view.Width) / 2), view.Left)
+            form.EndAsyncIndication()
+            Dim deadline As Date = Now.AddSeconds(5)
+            While view.Visible AndAlso Now < deadline
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+            Assert.False(view.Visible)
 
-        form.MyTextBox1.Text = "L2999"
-        form.Button2.PerformClick()
-        Assert.Equal("", form.MyTextBox1.Text)
+            form.MyTextBox1.Text = "L2999"
+            form.Button2.PerformClick()
+            Assert.Equal("", form.MyTextBox1.Text)
 
-        d.AppContext.AppContextInstance.BSForm.HasScan = True
-        form.Close()
-        Assert.False(d.AppContext.AppContextInstance.BSForm.HasScan)
+            d.AppContext.AppContextInstance.BSForm.HasScan = True
+            form.Close()
+            Assert.False(d.AppContext.AppContextInstance.BSForm.HasScan)
+        End Using
     End Sub
 
     <Fact>
