@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 ''' <summary>
 ''' Issue K: the account dialogs (lock screen, change password, renewal order).

@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 ''' <summary>
 ''' Issue I: the base-data editors driven through their own buttons against the local MariaDB.

@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 Public Class LoginTests
     Private Const Account As String = "D-login-2991"

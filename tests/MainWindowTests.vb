@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 ''' <summary>
 ''' Issue E: the main window (App.Main.MainForm) and its tab host (Controls3.OrderSession).

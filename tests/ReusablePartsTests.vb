@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports System.Reflection
 
 Public Class ReusablePartsTests
     Private Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports RichTextEditor
 
 Public Class RichTextEditorTests

@@ -1,5 +1,4 @@
 Imports System.Drawing.Printing
-Imports System.Reflection
 Imports MySql.Data.MySqlClient
 Imports App.DataEntry
 Imports App.DataEntry2

@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 Public Class WaybillReportTests
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance

@@ -6,7 +6,6 @@
 ' legend on the right. The framework assembly is not referenced: this code takes its place.
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
-Imports System.Drawing
 
 Namespace System.Windows.Forms.DataVisualization.Charting
 
