@@ -358,15 +358,6 @@ Partial Class ProblemEditor
 
     End Sub
 
-    Private Sub DataGridView1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView1.SelectionChanged
-        Try
-            If Me.DataGridView1.SelectedRows(0).IsNewRow Then
-                Me.DataGridView1.ClearSelection()
-            End If
-        Catch ex As Exception
-        End Try
-    End Sub
-
     Private Sub dataGridView1_MouseClick( _
         ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
         Handles DataGridView1.MouseClick

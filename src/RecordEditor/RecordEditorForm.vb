@@ -224,18 +224,6 @@ Class RecordEditorForm
             DataGridView1.Rows(j).HeaderCell.Value = (j + 1).ToString
         Next
     End Sub
-    Private Sub DataGridView1_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView1.SelectionChanged
-        Try
-            ' SelectedRows(0) throws when nothing is selected. The Catch turns that into a no-op.
-            ' Selecting the new-row placeholder clears the selection.
-            Dim b As Boolean = DataGridView1.SelectedRows(0).IsNewRow
-            If b Then
-                DataGridView1.ClearSelection()
-            End If
-        Catch ex As Exception
-            Return
-        End Try
-    End Sub
     Private Sub DataGridView1_MouseClick(sender As Object, e As MouseEventArgs) Handles DataGridView1.MouseClick
         Try
             Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
