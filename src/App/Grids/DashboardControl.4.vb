@@ -99,7 +99,6 @@ Partial Friend Class DashboardControl
     Friend Enum BarStyle
         Normal = 0
         Ascending
-        Descending
     End Enum
 
 End Class
