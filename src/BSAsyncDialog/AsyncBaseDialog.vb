@@ -20,9 +20,7 @@ Namespace BSAsyncDialog
         End Sub
 
         Public Sub EndAsyncIndication()
-            If busyView IsNot Nothing Then
-                busyView.Running = False
-            End If
+            busyView.Running = False
         End Sub
     End Class
 End Namespace
