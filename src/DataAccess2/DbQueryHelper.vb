@@ -163,7 +163,6 @@ Class DbQueryHelper
         Sql = "Update sys_data_zhaopin set weizhi =@WeiZhi where bianhao =@BianHao;"
 
         UpdateparamInfo = New MySql.Data.MySqlClient.MySqlParameter() {
-        New MySql.Data.MySqlClient.MySqlParameter("@XuHao", MySql.Data.MySqlClient.MySqlDbType.VarChar),
         New MySql.Data.MySqlClient.MySqlParameter("@WeiZhi", MySql.Data.MySqlClient.MySqlDbType.VarChar),
         New MySql.Data.MySqlClient.MySqlParameter("@BianHao", MySql.Data.MySqlClient.MySqlDbType.VarChar)}
 
@@ -174,9 +173,8 @@ Class DbQueryHelper
             SqlCmd.Parameters.AddRange(UpdateparamInfo)
         End If
 
-        UpdateparamInfo(0).Value = CType(infSr, dy.ItemRecord).XuHao
-        UpdateparamInfo(1).Value = CType(infSr, dy.ItemRecord).WeiZhi
-        UpdateparamInfo(2).Value = CType(infSr, dy.ItemRecord).BianHao
+        UpdateparamInfo(0).Value = CType(infSr, dy.ItemRecord).WeiZhi
+        UpdateparamInfo(1).Value = CType(infSr, dy.ItemRecord).BianHao
 
         If SqlCmd.ExecuteNonQuery > 0 Then
             Return True
