@@ -63,26 +63,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             MyBase.InsertItem(index, item)
             _owner.Invalidate()
         End Sub
-
-        Protected Overrides Sub SetItem(ByVal index As Integer, ByVal item As T)
-            item.Owner = _owner
-            MyBase.SetItem(index, item)
-            _owner.Invalidate()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(ByVal index As Integer)
-            Me(index).Owner = Nothing
-            MyBase.RemoveItem(index)
-            _owner.Invalidate()
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            For Each element As T In Me
-                element.Owner = Nothing
-            Next
-            MyBase.ClearItems()
-            _owner.Invalidate()
-        End Sub
     End Class
 
     Public Class Grid
@@ -157,11 +137,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As DataPoint)
             item.Series = _series
             MyBase.InsertItem(index, item)
-            _series.Repaint()
-        End Sub
-
-        Protected Overrides Sub RemoveItem(ByVal index As Integer)
-            MyBase.RemoveItem(index)
             _series.Repaint()
         End Sub
 

@@ -41,20 +41,6 @@ Namespace BS.NavigationBar
             Invalidate()
         End Sub
 
-        Friend Sub BandRemoved(ByVal band As NaviBand)
-            Controls.Remove(band)
-            If band Is _activeBand Then ActiveBand = If(Bands.Count > 0, Bands(0), Nothing)
-            PerformLayout()
-            Invalidate()
-        End Sub
-
-        ''' <summary>A band added through Controls.Add joins Bands too.</summary>
-        Protected Overrides Sub OnControlAdded(ByVal e As ControlEventArgs)
-            MyBase.OnControlAdded(e)
-            Dim band As NaviBand = TryCast(e.Control, NaviBand)
-            If band IsNot Nothing AndAlso Not Bands.Contains(band) Then Bands.Add(band)
-        End Sub
-
         Private Function ButtonBounds(ByVal index As Integer) As Rectangle
             Return New Rectangle(0, Height - (Bands.Count - index) * CaptionHeight, Width, CaptionHeight)
         End Function
@@ -92,7 +78,7 @@ Namespace BS.NavigationBar
         End Sub
     End Class
 
-    ''' <summary>The bands of a NaviBar; adding or removing one adds or removes its control.</summary>
+    ''' <summary>The bands of a NaviBar; adding one adds its control.</summary>
     Public Class NaviBandCollection
         Inherits Collection(Of NaviBand)
 
@@ -102,21 +88,9 @@ Namespace BS.NavigationBar
             _bar = bar
         End Sub
 
-        Public Sub AddRange(ByVal bands() As NaviBand)
-            For Each band As NaviBand In bands
-                Add(band)
-            Next
-        End Sub
-
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As NaviBand)
             MyBase.InsertItem(index, item)
             _bar.BandAdded(item)
-        End Sub
-
-        Protected Overrides Sub RemoveItem(ByVal index As Integer)
-            Dim band As NaviBand = Me(index)
-            MyBase.RemoveItem(index)
-            _bar.BandRemoved(band)
         End Sub
     End Class
 
