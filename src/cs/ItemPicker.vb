@@ -15,12 +15,10 @@ Friend Class ItemPicker
 
     Private WithEvents spinTimer As New Timer()
     Private position As Integer = 0
-    Private mActive As Boolean = False
     Private mColor As Color = Color.DarkGray
     Private mInnerRadius As Integer = 5
     Private mSpokeCount As Integer = 12
     Private mOuterRadius As Integer = 11
-    Private mSpeed As Integer = 100
     Private mThickness As Integer = 2
     Private mMode As ContentMode = ContentMode.LargeMetro
 
@@ -28,16 +26,15 @@ Friend Class ItemPicker
         Me.SetStyle(ControlStyles.SupportsTransparentBackColor Or ControlStyles.UserPaint Or _
                     ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or _
                     ControlStyles.ResizeRedraw, True)
-        spinTimer.Interval = mSpeed
+        spinTimer.Interval = 100
     End Sub
 
     ''' <summary>On: the spokes turn.</summary>
     Public Property rlc() As Boolean
         Get
-            Return mActive
+            Return spinTimer.Enabled
         End Get
         Set(ByVal value As Boolean)
-            mActive = value
             spinTimer.Enabled = value
             Me.Invalidate()
         End Set
@@ -91,11 +88,10 @@ Friend Class ItemPicker
     ''' <summary>Milliseconds per step.</summary>
     Public Property rle() As Integer
         Get
-            Return mSpeed
+            Return spinTimer.Interval
         End Get
         Set(ByVal value As Integer)
-            mSpeed = value
-            spinTimer.Interval = Math.Max(value, 1)
+            spinTimer.Interval = value
         End Set
     End Property
 
@@ -129,13 +125,12 @@ Friend Class ItemPicker
     End Property
 
     Private Sub spinTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles spinTimer.Tick
-        position = (position + 1) Mod Math.Max(mSpokeCount, 1)
+        position = (position + 1) Mod mSpokeCount
         Me.Invalidate()
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         MyBase.OnPaint(e)
-        If mSpokeCount <= 0 Then Return
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
         Dim cx As Single = Me.Width / 2.0F, cy As Single = Me.Height / 2.0F
         For i As Integer = 0 To mSpokeCount - 1
