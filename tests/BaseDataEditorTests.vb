@@ -6,38 +6,6 @@
 ''' </summary>
 Public Class BaseDataEditorTests
     ''' <summary>
-    ''' Answers every message or confirmation dialog OK while it is alive.
-    ''' </summary>
-    Private NotInheritable Class DialogAnswerer
-        Implements IDisposable
-        Private ReadOnly timer As New Timer() With {.Interval = 50}
-
-        Sub New()
-            AddHandler timer.Tick, Sub()
-                                       For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                           If Not open.Visible Then Continue For
-                                           If TypeOf open Is Dialogs.AboutDialog Then CType(open, Dialogs.AboutDialog).CommandLink1.PerformClick()
-                                           If TypeOf open Is App.Prompts.ConfirmDialog Then CType(open, App.Prompts.ConfirmDialog).CommandLink1.PerformClick()
-                                       Next
-                                   End Sub
-            timer.Start()
-        End Sub
-
-        Sub Dispose() Implements IDisposable.Dispose
-            timer.Dispose()
-        End Sub
-    End Class
-
-    Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
-        Dim deadline As Date = Date.Now.AddSeconds(15)
-        While Not condition()
-            Assert.True(Date.Now < deadline, "timed out")
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
-
-    ''' <summary>
     ''' Waits for the grid to show a row whose cell in column holds value, then clicks that row.
     ''' </summary>
     Private Shared Sub ClickRow(ByVal grid As DataGridView, ByVal column As Integer, ByVal value As String)

@@ -5,15 +5,6 @@ Imports MySql.Data.MySqlClient
 ''' local MariaDB. Rows carry the prefix "FG-" and dates in the year 2613, and are removed at the end.
 ''' </summary>
 Public Class DashboardTests
-    ''' <summary>Pumps the message loop until the condition holds (or 20 seconds pass).</summary>
-    Friend Shared Sub WaitFor(ByVal done As Func(Of Boolean))
-        Dim started As Date = Date.Now
-        While Not done() AndAlso (Date.Now - started).TotalSeconds < 20
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-    End Sub
-
     Friend Shared Sub AddInbound(ByVal billNo As String, ByVal entryDate As Date)
         Scalar("INSERT INTO TB_RuKu(RuKuRiQi,DanHao) VALUES(@p0,@p1)", entryDate, billNo)
     End Sub

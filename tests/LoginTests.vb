@@ -3,36 +3,6 @@ Public Class LoginTests
     Private Const Account As String = "D-login-2991"
 
     ''' <summary>
-    ''' Pumps the test thread's messages (worker completions, timers, modal dialogs) until done.
-    ''' </summary>
-    Private Shared Sub PumpUntil(ByVal done As Func(Of Boolean))
-        Dim deadline As Date = Date.Now.AddSeconds(20)
-        Do Until done() OrElse Date.Now > deadline
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-    End Sub
-
-    ''' <summary>
-    ''' Answers the first open dialog of type T with the action, from a timer that runs inside its
-    ''' modal loop.
-    ''' </summary>
-    Private Shared Function AnswerWhenShown(Of T As Form)(ByVal action As Action(Of T)) As Timer
-        Dim clicker As New Timer With {.Interval = 50}
-        AddHandler clicker.Tick, Sub()
-                                     For Each open As Form In Application.OpenForms
-                                         If TypeOf open Is T AndAlso open.Visible Then
-                                             clicker.Stop()
-                                             action(DirectCast(open, T))
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        clicker.Start()
-        Return clicker
-    End Function
-
-    ''' <summary>
     ''' Does what the window's Load does to its pre-login connection, with the local settings.
     ''' </summary>
     Private Shared Sub PointAtLocalDatabase(ByVal form As MainForms.ActivationForm)
@@ -92,13 +62,13 @@ Public Class LoginTests
                 Dim stored As String = Messages.AppConstants.dni()
                 Assert.NotEqual("", stored)
                 Assert.Equal(stored, Messages.AppConstants.RegisteredCode)
-                PumpUntil(Function() form.LinkLabel1.Enabled)
+                WaitFor(Function() form.LinkLabel1.Enabled)
                 Assert.True(form.LinkLabel1.Enabled)
 
                 Messages.AppConstants.RegisteredCode = ""
                 onTick.Invoke(form.Timer1, New Object() {EventArgs.Empty})
                 Assert.Equal(stored, Messages.AppConstants.RegisteredCode)
-                PumpUntil(Function() Not form.BackgroundWorker1.IsBusy)
+                WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
             Finally
                 Messages.AppConstants.dnj(before)
                 If Not existed Then IO.File.Delete(file)
@@ -116,7 +86,7 @@ Public Class LoginTests
                                                                               prompt.CommandLink1.PerformClick()
                                                                           End Sub)
                 form.BackgroundWorker1.RunWorkerAsync()
-                PumpUntil(Function() form.LinkLabel1.Enabled)
+                WaitFor(Function() form.LinkLabel1.Enabled)
             End Using
             Assert.Equal(1, prompts)
             Assert.True(form.LinkLabel1.Enabled)

@@ -17,7 +17,7 @@ Public Class RecordBrowserTests
         Dim finished As Boolean = False
         AddHandler worker.RunWorkerCompleted, Sub(sender, e) finished = True
         button.PerformClick()
-        DashboardTests.WaitFor(Function() finished)
+        WaitFor(Function() finished)
     End Sub
 
     Private Shared Function Listed(ByVal list As ListView) As String
@@ -86,19 +86,12 @@ Public Class RecordBrowserTests
 
     <Fact>
     Public Sub RecordFormDeletesTheCurrentRowsWaybillAfterConfirm()
-        ' Answers the confirmation with OK and closes the message that follows.
-        Dim answer As New Timer() With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    For Each open As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                        If TypeOf open Is App.Prompts.ConfirmDialog Then CType(open, App.Prompts.ConfirmDialog).CommandLink1.PerformClick()
-                                        If TypeOf open Is Global.Dialogs.AboutDialog Then CType(open, Global.Dialogs.AboutDialog).CommandLink1.PerformClick()
-                                    Next
-                                End Sub
         Try
             DashboardTests.AddInbound("FG-D", Day)
             DashboardTests.AddInbound("FG-D", Day.AddHours(1))
             UseLocalDatabase()
-            Using form As New App.Records.RecordForm()
+            ' The confirmation is answered OK and the message that follows is closed.
+            Using form As New App.Records.RecordForm(), answers As New DialogAnswerer()
                 form.Show()
                 Dim rows As New DataTable()
                 rows.Columns.Add("ID")
@@ -108,14 +101,11 @@ Public Class RecordBrowserTests
                 Dim grid As DataGridView = form.BsDataGridView1.DataGridView1
                 grid.DataSource = rows
                 grid.CurrentCell = grid.Rows(1).Cells(1)
-                answer.Start()
                 form.删除记录ToolStripMenuItem.PerformClick()
-                answer.Stop()
                 Assert.Equal(1, grid.Rows.Count)
                 Assert.Equal(0L, CLng(Scalar("SELECT count(*) FROM TB_RuKu WHERE DanHao='FG-D'")))
             End Using
         Finally
-            answer.Dispose()
             DashboardTests.RemoveOwnRows()
         End Try
     End Sub

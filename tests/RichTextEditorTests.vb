@@ -45,17 +45,11 @@ Public Class RichTextEditorTests
     <Fact>
     Public Sub FindSelectsTheFoundTextAndFindNextTheNextOne()
         Dim editor As RichTextEditor2 = PlaceEditor("box shelf box", 0, 0)
-        ' The find dialog is modal: a timer fills it in and presses OK once it is open.
-        Using timer As New Timer With {.Interval = 50}
-            AddHandler timer.Tick, Sub()
-                                       Dim dialog As FindDialogs.FindDialog = Application.OpenForms.OfType(Of FindDialogs.FindDialog)().FirstOrDefault()
-                                       If dialog IsNot Nothing Then
-                                           timer.Stop()
-                                           dialog.SearchTextBox.Text = "box"
-                                           dialog.OkButton.PerformClick()
-                                       End If
-                                   End Sub
-            timer.Start()
+        ' The find dialog is modal: it is filled in and OK pressed once it is open.
+        Using AnswerWhenShown(Of FindDialogs.FindDialog)(Sub(dialog)
+                                                             dialog.SearchTextBox.Text = "box"
+                                                             dialog.OkButton.PerformClick()
+                                                         End Sub)
             editor.FindToolStripMenuItem.PerformClick()
         End Using
         Assert.Equal(0, editor.RichTextBox1.SelectionStart)

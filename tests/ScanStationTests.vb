@@ -25,26 +25,6 @@ Public Class ScanStationTests
         Raise(GetType(Control), box, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
     End Sub
 
-    ''' <summary>
-    ''' Presses the first button (OK) of the next modal dialog of type T once it is up; the returned
-    ''' timer's Tag is True when it did.
-    ''' </summary>
-    Private Shared Function AnswerNext(Of T As Form)(ByVal press As Action(Of T)) As Timer
-        Dim timer As New Timer() With {.Interval = 50, .Tag = False}
-        AddHandler timer.Tick, Sub()
-                                   For Each open As Form In Application.OpenForms
-                                       If TypeOf open Is T AndAlso open.Visible Then
-                                           timer.Stop()
-                                           timer.Tag = True
-                                           press(CType(open, T))
-                                           Return
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Return timer
-    End Function
-
     Private Shared Function NewInboundStation() As DataEntryForm
         UseLocalDatabase()
         Messages.AppConstants.ServerTime = New Date(2093, 3, 1)
@@ -71,7 +51,7 @@ Public Class ScanStationTests
 
                 ' The second scan of the same waybill asks first, then updates its row.
                 form.customTextBox1.Text = "2.25"
-                Using answer As Timer = AnswerNext(Of App.Prompts.ConfirmDialog)(Sub(dialog) dialog.CommandLink1.PerformClick())
+                Using answer As Timer = AnswerWhenShown(Of App.Prompts.ConfirmDialog)(Sub(dialog) dialog.CommandLink1.PerformClick())
                     Scan(form.textBox3, bill)
                     Assert.True(CBool(answer.Tag))
                 End Using
@@ -119,7 +99,7 @@ Public Class ScanStationTests
         Using form As New BarcodeForm()
             form.Show()
             form.ComboBox1.Text = "H operator"
-            Using answer As Timer = AnswerNext(Of Dialogs.AboutDialog)(Sub(dialog) dialog.CommandLink1.PerformClick())
+            Using answer As Timer = AnswerWhenShown(Of Dialogs.AboutDialog)(Sub(dialog) dialog.CommandLink1.PerformClick())
                 Scan(form.TextBox3, bill)
                 Assert.True(CBool(answer.Tag))
             End Using

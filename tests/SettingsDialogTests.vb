@@ -7,26 +7,12 @@ Public Class SettingsDialogTests
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function
 
-    ''' <summary>
-    ''' Closes the message dialogs a handler opens, once they are shown.
-    ''' </summary>
-    Private Shared Function DialogCloser() As Timer
-        Dim closer As New Timer With {.Interval = 50}
-        AddHandler closer.Tick, Sub()
-                                    For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                        If TypeOf open Is Dialogs.AboutDialog Then open.Close()
-                                    Next
-                                End Sub
-        closer.Start()
-        Return closer
-    End Function
-
     <Fact>
     Public Sub LabelNamesAreSavedToSettingsIniAndShownAgain()
         Dim file As String = Application.StartupPath & "\Settings.ini"
         Dim before As String = If(IO.File.Exists(file), IO.File.ReadAllText(file), Nothing)
         Try
-            Using form As New MainApp.MainForm(), closer As Timer = DialogCloser()
+            Using form As New MainApp.MainForm(), closer As Timer = AnswerWhenShown(Of Dialogs.AboutDialog)(Sub(dialog) dialog.Close())
                 form.Show()
                 form.MyTextBox1.Text = "J first"
                 form.MyTextBox3.Text = "J third"

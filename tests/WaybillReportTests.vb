@@ -78,11 +78,7 @@ Public Class WaybillReportTests
             Assert.Equal(0, form.Controls.GetChildIndex(view))
             Assert.Equal(CInt((form.Width - view.Width) / 2), view.Left)
             form.EndAsyncIndication()
-            Dim deadline As Date = Now.AddSeconds(5)
-            While view.Visible AndAlso Now < deadline
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            End While
+            WaitFor(Function() Not view.Visible)
             Assert.False(view.Visible)
 
             form.MyTextBox1.Text = "L2999"
