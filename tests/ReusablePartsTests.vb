@@ -135,16 +135,18 @@ Public Class ReusablePartsTests
     End Sub
 
     <Fact>
-    Public Sub DecimalTextBoxTakesDigitsAndRefusesLetters()
-        Using box As New TextBoxControls.CustomTextBox()
-            box.DataType = TextBoxControls.TextDataType.数字_小数
-            Dim letter As New KeyPressEventArgs("x"c)
-            Dim digit As New KeyPressEventArgs("7"c)
-            Raise(box, "OnKeyPress", letter)
-            Raise(box, "OnKeyPress", digit)
-            Assert.True(letter.Handled)
-            Assert.False(digit.Handled)
-        End Using
+    Public Sub NumberTextBoxesTakeDigitsAndRefuseLetters()
+        For Each kind As TextBoxControls.TextDataType In {TextBoxControls.TextDataType.数字_小数, TextBoxControls.TextDataType.数字_整数}
+            Using box As New TextBoxControls.CustomTextBox()
+                box.DataType = kind
+                Dim letter As New KeyPressEventArgs("x"c)
+                Dim digit As New KeyPressEventArgs("7"c)
+                Raise(box, "OnKeyPress", letter)
+                Raise(box, "OnKeyPress", digit)
+                Assert.True(letter.Handled, kind.ToString())
+                Assert.False(digit.Handled, kind.ToString())
+            End Using
+        Next
     End Sub
 
     <Fact>
