@@ -28,22 +28,26 @@ Public Class CoreTests
     <Fact>
     Public Sub ShelfPositionsInsertReadUpdateDeleteThroughDbQueryHelper()
         Dim code As String = Unique("B-")
-        Using conn As MySqlConnection = OpenConnection()
-            Assert.True(DataAccess2.DbQueryHelper.PopulateParameters(New dy.ItemRecord With {.WeiZhi = "B-shelf-1", .BianHao = code}, conn))
-            Assert.True(DataAccess2.DbQueryHelper.ExistsInDatabase(code, conn))
-            Dim item As dy.ItemRecord = DataAccess2.DbQueryHelper.MapRowToItem(code, conn)
-            Assert.True(item.XuHao > 0)
-            Assert.Equal("B-shelf-1", item.WeiZhi)
-            Assert.Equal("B-shelf-1", DataAccess2.DbQueryHelper.MapReaderToItem(item.XuHao, conn).WeiZhi)
+        Try
+            Using conn As MySqlConnection = OpenConnection()
+                Assert.True(DataAccess2.DbQueryHelper.PopulateParameters(New dy.ItemRecord With {.WeiZhi = "B-shelf-1", .BianHao = code}, conn))
+                Assert.True(DataAccess2.DbQueryHelper.ExistsInDatabase(code, conn))
+                Dim item As dy.ItemRecord = DataAccess2.DbQueryHelper.MapRowToItem(code, conn)
+                Assert.True(item.XuHao > 0)
+                Assert.Equal("B-shelf-1", item.WeiZhi)
+                Assert.Equal("B-shelf-1", DataAccess2.DbQueryHelper.MapReaderToItem(item.XuHao, conn).WeiZhi)
 
-            item.WeiZhi = "B-shelf-2"
-            Assert.True(DataAccess2.DbQueryHelper.PopulateParametersFromTable(item, code, conn))
-            Assert.Equal("B-shelf-2", DataAccess2.DbQueryHelper.MapRowToItem(code, conn).WeiZhi)
-            Assert.Contains(DataAccess2.DbQueryHelper.BuildFilteredTable(conn).Rows.Cast(Of DataRow)(), Function(r) CStr(r("bianhao")) = code)
+                item.WeiZhi = "B-shelf-2"
+                Assert.True(DataAccess2.DbQueryHelper.PopulateParametersFromTable(item, code, conn))
+                Assert.Equal("B-shelf-2", DataAccess2.DbQueryHelper.MapRowToItem(code, conn).WeiZhi)
+                Assert.Contains(DataAccess2.DbQueryHelper.BuildFilteredTable(conn).Rows.Cast(Of DataRow)(), Function(r) CStr(r("bianhao")) = code)
 
-            Assert.True(DataAccess2.DbQueryHelper.CommandHasRows(code, conn))
-            Assert.False(DataAccess2.DbQueryHelper.ExistsInDatabase(code, conn))
-        End Using
+                Assert.True(DataAccess2.DbQueryHelper.CommandHasRows(code, conn))
+                Assert.False(DataAccess2.DbQueryHelper.ExistsInDatabase(code, conn))
+            End Using
+        Finally
+            Scalar("delete from sys_data_zhaopin where bianhao=@p0", code)
+        End Try
     End Sub
 
     <Fact>
@@ -51,43 +55,51 @@ Public Class CoreTests
         UseLocalDatabase()
         Dim number As String = Unique("B-")
         Dim order As New az.OrderRecord With {.TianJiaRiQi = #3/4/2092 10:00:00 AM#, .DingDanHao = number, .BiaoMing = "one", .ZhangHao = "b-account", .DingDanZhuangTai = "new"}
-        Assert.True(App.Data.DataAccessHelper.InsertRecord(order))
+        Try
+            Assert.True(App.Data.DataAccessHelper.InsertRecord(order))
 
-        Dim table As DataTable = App.Data.DataAccessHelper.LoadTableBetweenDates(Picker(#3/4/2092#), Picker(#3/4/2092 11:59:59 PM#))
-        Dim row As DataRow = table.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("dingdanhao")) = number)
-        Dim read As az.OrderRecord = App.Data.DataAccessHelper.ReadOrderRecord(row("xuhao"))
-        Assert.Equal("one", read.BiaoMing)
-        Assert.Equal(#3/4/2092 10:00:00 AM#, read.TianJiaRiQi)
+            Dim table As DataTable = App.Data.DataAccessHelper.LoadTableBetweenDates(Picker(#3/4/2092#), Picker(#3/4/2092 11:59:59 PM#))
+            Dim row As DataRow = table.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("dingdanhao")) = number)
+            Dim read As az.OrderRecord = App.Data.DataAccessHelper.ReadOrderRecord(row("xuhao"))
+            Assert.Equal("one", read.BiaoMing)
+            Assert.Equal(#3/4/2092 10:00:00 AM#, read.TianJiaRiQi)
 
-        read.BiaoMing = "two"
-        Assert.True(App.Data.DataAccessHelper.UpdateRecord(read))
-        Assert.Equal("two", App.Data.DataAccessHelper.ReadOrderRecord(read.XuHao).BiaoMing)
-        Assert.True(App.Data.DataAccessHelper.DeleteRecord(read.XuHao))
-        Assert.False(App.Data.DataAccessHelper.DeleteRecord(read.XuHao))
+            read.BiaoMing = "two"
+            Assert.True(App.Data.DataAccessHelper.UpdateRecord(read))
+            Assert.Equal("two", App.Data.DataAccessHelper.ReadOrderRecord(read.XuHao).BiaoMing)
+            Assert.True(App.Data.DataAccessHelper.DeleteRecord(read.XuHao))
+            Assert.False(App.Data.DataAccessHelper.DeleteRecord(read.XuHao))
+        Finally
+            Scalar("delete from dingdan_main where dingdanhao=@p0", number)
+        End Try
     End Sub
 
     <Fact>
     Public Sub OrdersInsertReadUpdateDeleteThroughTheColumnArrays()
         Dim number As String = Unique("B-")
-        Using conn As MySqlConnection = OpenConnection()
-            Dim order As New az.OrderRecord With {.TianJiaRiQi = #3/5/2092 9:30:00 AM#, .DingDanHao = number, .BiaoMing = "one", .ZhangHao = "b-account", .DingDanZhuangTai = "new"}
-            Assert.True(App.Data.DataAccessHelper.InsertObject(order, conn))
-            Dim key As Object = Scalar("select xuhao from dingdan_main where dingdanhao=@p0", number)
-            Assert.True(App.Data.DataAccessHelper.HasRecordOnConnection(key, conn))
+        Try
+            Using conn As MySqlConnection = OpenConnection()
+                Dim order As New az.OrderRecord With {.TianJiaRiQi = #3/5/2092 9:30:00 AM#, .DingDanHao = number, .BiaoMing = "one", .ZhangHao = "b-account", .DingDanZhuangTai = "new"}
+                Assert.True(App.Data.DataAccessHelper.InsertObject(order, conn))
+                Dim key As Object = Scalar("select xuhao from dingdan_main where dingdanhao=@p0", number)
+                Assert.True(App.Data.DataAccessHelper.HasRecordOnConnection(key, conn))
 
-            Dim read As az.OrderRecord = App.Data.DataAccessHelper.LoadObjectFromReader(key, conn)
-            Assert.Equal(number, read.DingDanHao)
-            Assert.Equal(#3/5/2092 9:30:00 AM#, read.TianJiaRiQi)
-            Assert.Equal("new", read.DingDanZhuangTai)
+                Dim read As az.OrderRecord = App.Data.DataAccessHelper.LoadObjectFromReader(key, conn)
+                Assert.Equal(number, read.DingDanHao)
+                Assert.Equal(#3/5/2092 9:30:00 AM#, read.TianJiaRiQi)
+                Assert.Equal("new", read.DingDanZhuangTai)
 
-            read.DingDanZhuangTai = "paid"
-            Assert.True(App.Data.DataAccessHelper.UpdateObject(read, key, conn))
-            Assert.Equal("paid", App.Data.DataAccessHelper.LoadObjectFromReader(key, conn).DingDanZhuangTai)
-            Assert.Equal(1, App.Data.DataAccessHelper.SearchTable(Picker(#3/5/2092#), Picker(#3/5/2092 11:59:59 PM#), conn).Select("dingdanhao='" & number & "'").Length)
+                read.DingDanZhuangTai = "paid"
+                Assert.True(App.Data.DataAccessHelper.UpdateObject(read, key, conn))
+                Assert.Equal("paid", App.Data.DataAccessHelper.LoadObjectFromReader(key, conn).DingDanZhuangTai)
+                Assert.Equal(1, App.Data.DataAccessHelper.SearchTable(Picker(#3/5/2092#), Picker(#3/5/2092 11:59:59 PM#), conn).Select("dingdanhao='" & number & "'").Length)
 
-            Assert.True(App.Data.DataAccessHelper.ExecuteStatement(key, conn))
-            Assert.False(App.Data.DataAccessHelper.HasRecordOnConnection(key, conn))
-        End Using
+                Assert.True(App.Data.DataAccessHelper.ExecuteStatement(key, conn))
+                Assert.False(App.Data.DataAccessHelper.HasRecordOnConnection(key, conn))
+            End Using
+        Finally
+            Scalar("delete from dingdan_main where dingdanhao=@p0", number)
+        End Try
     End Sub
 
     <Fact>
