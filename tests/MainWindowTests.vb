@@ -131,12 +131,17 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ClockTickAddsOneSecond()
-        Using main As New App.Main.MainForm()
-            Messages.AppConstants.ServerTime = #2/3/2093 11:59:59 PM#
-            Invoke(GetType(Timer), main.Timer3, "OnTick", EventArgs.Empty)
-            Assert.Equal(#2/4/2093#, Messages.AppConstants.ServerTime)
-            Assert.EndsWith(#2/4/2093#.ToString(), main.ToolStripStatusLabel1.Text)
-        End Using
+        Dim savedTime As Date = Messages.AppConstants.ServerTime
+        Try
+            Using main As New App.Main.MainForm()
+                Messages.AppConstants.ServerTime = #2/3/2093 11:59:59 PM#
+                Invoke(GetType(Timer), main.Timer3, "OnTick", EventArgs.Empty)
+                Assert.Equal(#2/4/2093#, Messages.AppConstants.ServerTime)
+                Assert.EndsWith(#2/4/2093#.ToString(), main.ToolStripStatusLabel1.Text)
+            End Using
+        Finally
+            Messages.AppConstants.ServerTime = savedTime
+        End Try
     End Sub
 
     <Fact>

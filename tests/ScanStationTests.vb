@@ -73,6 +73,7 @@ Public Class ScanStationTests
     Public Sub ShelfCodeScanFillsTheShelfFromShelfPositions()
         Dim code As String = Unique("H").Substring(0, 7)
         Scalar("insert into sys_data_zhaopin(weizhi,bianhao) values(@p0,@p1)", "H-shelf-7", code)
+        Dim savedLengths() As Integer = {Messages.AppConstants.LocationCodeLength, Messages.AppConstants.OperatorCodeLength}
         Try
             UseLocalDatabase()
             Messages.AppConstants.LocationCodeLength = 7
@@ -88,6 +89,8 @@ Public Class ScanStationTests
             End Using
         Finally
             Scalar("delete from sys_data_zhaopin where bianhao=@p0", code)
+            Messages.AppConstants.LocationCodeLength = savedLengths(0)
+            Messages.AppConstants.OperatorCodeLength = savedLengths(1)
         End Try
     End Sub
 
