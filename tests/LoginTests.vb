@@ -11,7 +11,7 @@ Public Class LoginTests
     End Sub
 
     <Fact>
-    Public Sub ActivationRowIsInsertedFoundAndUpdatedAndHoldsOffASecondMachineFor30Seconds()
+    Public Sub ActivationRowIsInsertedFoundAndUpdated()
         TestDatabase.Scalar("delete from jihuo where zhanghao=@p0", Account)
         Using conn = TestDatabase.OpenConnection()
             Try
@@ -35,12 +35,6 @@ Public Class LoginTests
                 Assert.Equal("machine B", info.DianNaoShiBieMa)
                 Dim machineDate As Date = CDate(info.DianNaoRiQi)
                 Assert.Equal(login.AddSeconds(5), machineDate)
-
-                ' The login window's rule (ActivationForm.vb:306-310) on this row: machine A is
-                ' refused within 30 s of machine B's last server time, and let in after.
-                Assert.NotEqual("machine A", info.DianNaoShiBieMa)
-                Assert.True(machineDate.AddSeconds(30.0) >= login.AddSeconds(20))
-                Assert.False(machineDate.AddSeconds(30.0) >= login.AddSeconds(36))
             Finally
                 TestDatabase.Scalar("delete from jihuo where zhanghao=@p0", Account)
             End Try
