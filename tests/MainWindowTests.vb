@@ -110,11 +110,10 @@ Public Class MainWindowTests
     Public Sub DialogItemsShowTheirDialogs()
         UseLocalDatabase()
         Using main As New App.Main.MainForm()
-            ' Left out: 参数设置 (App.Configuration.SettingsForm, whose INI path under the hidden-text
-            ' stand-in is the startup folder itself, so its Load's first write throws) and 购买续费
-            ' (App.Forms.MainForm, whose Load writes into the WebBrowser's Document, Nothing under
-            ' Mono). A Load that throws inside ShowDialog leaves Mono with a disposed dialog whose
-            ' queued window messages later crash the test host.
+            ' Left out: 购买续费 (App.Forms.MainForm, whose Load writes into the WebBrowser's
+            ' Document, Nothing under Mono). A Load that throws inside ShowDialog leaves Mono with a
+            ' disposed dialog whose queued window messages later crash the test host.
+            Assert.Equal(GetType(App.Configuration.SettingsForm), DialogOf(Sub() main.参数设置ToolStripMenuItem.PerformClick()))
             Assert.Equal(GetType(MainApp.MainForm), DialogOf(Sub() main.本店信息ToolStripMenuItem.PerformClick()))
             Assert.Equal(GetType(App.Dialogs.AboutDialog), DialogOf(Sub() main.关于ToolStripMenuItem.PerformClick()))
             Assert.Equal(GetType(App.Installer.MainForm), DialogOf(Sub() main.更新升级ToolStripMenuItem.PerformClick()))

@@ -44,40 +44,44 @@ Namespace Native.Ini
 
         ''' <summary>
         ''' Writes key=value into [section] of the INI file, creating the file, the section or the
-        ''' key when missing.
+        ''' key when missing. A file that cannot be written is left as it is, without an exception,
+        ''' as with WritePrivateProfileString.
         ''' </summary>
         Public Shared Sub WriteValue(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal value As String)
-            Dim lines As New List(Of String)
-            If System.IO.File.Exists(fileName) Then
-                lines.AddRange(System.IO.File.ReadAllLines(fileName, System.Text.Encoding.Default))
-            End If
-            Dim sectionAt As Integer = -1
-            Dim insertAt As Integer = -1
-            For i As Integer = 0 To lines.Count - 1
-                Dim text As String = lines(i).Trim()
-                If text.StartsWith("[") AndAlso text.EndsWith("]") Then
-                    If sectionAt >= 0 Then
-                        Exit For
-                    End If
-                    If String.Equals(text.Substring(1, text.Length - 2).Trim(), section, StringComparison.OrdinalIgnoreCase) Then
-                        sectionAt = i
-                        insertAt = i + 1
-                    End If
-                ElseIf sectionAt >= 0 AndAlso text <> "" Then
-                    insertAt = i + 1
-                    If text.Contains("=") AndAlso String.Equals(text.Substring(0, text.IndexOf("=")).Trim(), key, StringComparison.OrdinalIgnoreCase) Then
-                        lines(i) = key & "=" & value
-                        System.IO.File.WriteAllLines(fileName, lines, System.Text.Encoding.Default)
-                        Return
-                    End If
+            Try
+                Dim lines As New List(Of String)
+                If System.IO.File.Exists(fileName) Then
+                    lines.AddRange(System.IO.File.ReadAllLines(fileName, System.Text.Encoding.Default))
                 End If
-            Next
-            If sectionAt < 0 Then
-                lines.Add("[" & section & "]")
-                insertAt = lines.Count
-            End If
-            lines.Insert(insertAt, key & "=" & value)
-            System.IO.File.WriteAllLines(fileName, lines, System.Text.Encoding.Default)
+                Dim sectionAt As Integer = -1
+                Dim insertAt As Integer = -1
+                For i As Integer = 0 To lines.Count - 1
+                    Dim text As String = lines(i).Trim()
+                    If text.StartsWith("[") AndAlso text.EndsWith("]") Then
+                        If sectionAt >= 0 Then
+                            Exit For
+                        End If
+                        If String.Equals(text.Substring(1, text.Length - 2).Trim(), section, StringComparison.OrdinalIgnoreCase) Then
+                            sectionAt = i
+                            insertAt = i + 1
+                        End If
+                    ElseIf sectionAt >= 0 AndAlso text <> "" Then
+                        insertAt = i + 1
+                        If text.Contains("=") AndAlso String.Equals(text.Substring(0, text.IndexOf("=")).Trim(), key, StringComparison.OrdinalIgnoreCase) Then
+                            lines(i) = key & "=" & value
+                            System.IO.File.WriteAllLines(fileName, lines, System.Text.Encoding.Default)
+                            Return
+                        End If
+                    End If
+                Next
+                If sectionAt < 0 Then
+                    lines.Add("[" & section & "]")
+                    insertAt = lines.Count
+                End If
+                lines.Insert(insertAt, key & "=" & value)
+                System.IO.File.WriteAllLines(fileName, lines, System.Text.Encoding.Default)
+            Catch ex As Exception When TypeOf ex Is System.IO.IOException OrElse TypeOf ex Is UnauthorizedAccessException
+            End Try
         End Sub
 #End Region
 
