@@ -46,8 +46,9 @@ Namespace AccountStore
             Dim cmd As MySqlCommand
             Dim reader As MySqlDataReader
             conn = AppConstants.DbConnection.GetMySqlConnection()
-            sql = AppResources.GetString(13584) & DirectCast(key, String) & AppResources.GetString(6854)
+            sql = AppResources.GetString(13584).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
             cmd = New MySqlCommand(sql, conn)
+            cmd.Parameters.AddWithValue("@Key", DirectCast(key, String))
             reader = cmd.ExecuteReader()
             Dim found As Boolean = reader.Read
             reader.Close()
@@ -69,8 +70,9 @@ Namespace AccountStore
 
             entry = New AccountEntry
             conn = AppConstants.DbConnection.GetMySqlConnection()
-            sql = AppResources.GetString(13644) & DirectCast(key, String) & AppResources.GetString(6854)
+            sql = AppResources.GetString(13644).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
             cmd = New MySqlCommand(sql, conn)
+            cmd.Parameters.AddWithValue("@Key", DirectCast(key, String))
             reader = cmd.ExecuteReader()
             Dim found As Boolean = reader.Read
             If found = True Then
@@ -149,9 +151,10 @@ Namespace AccountStore
             Dim sql As String
             Dim conn As MySqlConnection
             Dim cmd As MySqlCommand
-            sql = AppResources.GetString(14046) & DirectCast(key, String) & AppResources.GetString(6854)
+            sql = AppResources.GetString(14046).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
             conn = AppConstants.DbConnection.GetMySqlConnection()
             cmd = New MySqlCommand(sql, conn)
+            cmd.Parameters.AddWithValue("@Key", DirectCast(key, String))
             If cmd.ExecuteNonQuery() > 0 Then
                 Return True
             Else
@@ -192,8 +195,9 @@ Namespace AccountStore
             Dim cmd As MySqlCommand
             Dim reader As MySqlDataReader
             Dim found As Boolean
-            sql = AppResources.GetString(14160) & DirectCast(condition, String) & AppResources.GetString(6854)
+            sql = AppResources.GetString(14160).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
             cmd = New MySqlCommand(sql, CType(conn, MySqlConnection))
+            cmd.Parameters.AddWithValue("@Key", DirectCast(condition, String))
             reader = cmd.ExecuteReader()
             found = reader.Read
             reader.Close()
@@ -322,7 +326,7 @@ Namespace AccountStore
                     assignments = assignments & AccountEntry.ColumnNames(i) & AppResources.GetString(11704) & AccountEntry.ColumnNames(i)
                 End If
             Next
-            sql = AppResources.GetString(14298) & assignments & AppResources.GetString(11754) & DirectCast(key, String) & AppResources.GetString(6854)
+            sql = AppResources.GetString(14298) & assignments & AppResources.GetString(11754).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
             params = New MySqlParameter(last - 1) {}
             For j = 1 To last
                 If AccountEntry.ColumnTypes(j) = AppResources.GetString(11668) Then
@@ -338,6 +342,7 @@ Namespace AccountStore
                 End If
             Next
             cmd = New MySqlCommand(sql, CType(conn, MySqlConnection))
+            cmd.Parameters.AddWithValue("@Key", DirectCast(key, String))
             If params IsNot Nothing Then
                 cmd.Parameters.AddRange(params)
             End If
@@ -355,8 +360,9 @@ Namespace AccountStore
         Public Shared Function AccountNameInUse(ByVal key As Object, ByVal conn As Object) As Boolean
             Dim sql As String
             Dim cmd As MySqlCommand
-            sql = AppResources.GetString(14336) & DirectCast(key, String) & AppResources.GetString(6854)
+            sql = AppResources.GetString(14336).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
             cmd = New MySqlCommand(sql, CType(conn, MySqlConnection))
+            cmd.Parameters.AddWithValue("@Key", DirectCast(key, String))
             If cmd.ExecuteNonQuery() > 0 Then
                 Return True
             Else

@@ -37,9 +37,10 @@ Namespace SalesData
 
         Public Shared Function CheckRecordExists(ByVal code As Object) As Boolean
             Dim conn As MySqlConnection = CType(AppConstants.DbConnection, ConnectionManager).GetMySqlConnection()
-            Dim sqlstr As String = AppResources.GetString(45144) & code & AppResources.GetString(6854)
+            Dim sqlstr As String = AppResources.GetString(45144).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
 
             Dim cmd As MySqlCommand = New MySqlCommand(sqlstr, conn)
+            cmd.Parameters.AddWithValue("@Key", CStr(code))
             Dim reader As MySqlDataReader = cmd.ExecuteReader
             Dim value As Boolean = reader.Read
             If value Then
@@ -54,9 +55,10 @@ Namespace SalesData
         Public Shared Function LoadBusinessRecord(ByVal key As Object) As OperatorRecord
             Dim value As New OperatorRecord
             Dim conn As MySqlConnection = CType(AppConstants.DbConnection, ConnectionManager).GetMySqlConnection()
-            Dim sqlstr As String = AppResources.GetString(45210) & key & AppResources.GetString(6854)
+            Dim sqlstr As String = AppResources.GetString(45210).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
 
             Dim cmd As MySqlCommand = New MySqlCommand(sqlstr, conn)
+            cmd.Parameters.AddWithValue("@Key", CStr(key))
             Dim reader As MySqlDataReader = cmd.ExecuteReader
 
             If reader.Read Then
@@ -101,9 +103,10 @@ Namespace SalesData
         End Function
 
         Public Shared Function DeleteRecord(ByVal key As Object) As Boolean
-            Dim val As String = AppResources.GetString(45524) & key & AppResources.GetString(6854)
+            Dim val As String = AppResources.GetString(45524).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
             Dim conn As MySqlConnection = CType(AppConstants.DbConnection, ConnectionManager).GetMySqlConnection()
             Dim cmd As MySqlCommand = New MySqlCommand(val, conn)
+            cmd.Parameters.AddWithValue("@Key", CStr(key))
 
             Dim cc As Integer = cmd.ExecuteNonQuery
             Return cc > 0
@@ -156,9 +159,10 @@ Namespace SalesData
         End Function
 
         Public Shared Function HasMatchingRow(ByVal key As Object, ByVal conn As Object) As Boolean
-            Dim sqlstr As String = AppResources.GetString(45682) & key & AppResources.GetString(6854)
+            Dim sqlstr As String = AppResources.GetString(45682).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
 
             Dim cmd As MySqlCommand = New MySqlCommand(sqlstr, CType(conn, MySqlConnection))
+            cmd.Parameters.AddWithValue("@Key", CStr(key))
             Dim reader As MySqlDataReader = cmd.ExecuteReader
             If reader.Read Then
                 reader.Close()
@@ -185,9 +189,10 @@ Namespace SalesData
                 End If
             Next
 
-            Dim sqlstr As String = AppResources.GetString(11402) & sql & AppResources.GetString(45754) & key & AppResources.GetString(6854)
+            Dim sqlstr As String = AppResources.GetString(11402) & sql & AppResources.GetString(45754).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
 
             Dim cmd As MySqlCommand = New MySqlCommand(sqlstr, CType(conn, MySqlConnection))
+            cmd.Parameters.AddWithValue("@Key", CStr(key))
             Dim reader As MySqlDataReader = cmd.ExecuteReader
             If reader.Read Then
                 For ck As Integer = 0 To last
@@ -215,9 +220,10 @@ Namespace SalesData
                 End If
             Next
 
-            Dim sqlstr As String = AppResources.GetString(11402) & sql & AppResources.GetString(45810) & key & AppResources.GetString(6854)
+            Dim sqlstr As String = AppResources.GetString(11402) & sql & AppResources.GetString(45810).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
 
             Dim cmd As MySqlCommand = New MySqlCommand(sqlstr, CType(conn, MySqlConnection))
+            cmd.Parameters.AddWithValue("@Key", CStr(key))
             Dim reader As MySqlDataReader = cmd.ExecuteReader
             If reader.Read Then
                 For ck As Integer = 0 To last
@@ -293,7 +299,7 @@ Namespace SalesData
                 End If
             Next
 
-            Dim rsql As String = AppResources.GetString(45906) & dbmc & AppResources.GetString(45950) & key & AppResources.GetString(6854)
+            Dim rsql As String = AppResources.GetString(45906) & dbmc & AppResources.GetString(45950).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
 
             Dim pamrs(last - 1) As MySqlParameter
             For R As Integer = 1 To last
@@ -311,6 +317,7 @@ Namespace SalesData
             Next
 
             Dim cmd As MySqlCommand = New MySqlCommand(rsql, CType(dest, MySqlConnection))
+            cmd.Parameters.AddWithValue("@Key", CStr(key))
             If pamrs IsNot Nothing Then
                 cmd.Parameters.AddRange(pamrs)
             End If
@@ -325,8 +332,9 @@ Namespace SalesData
         End Function
 
         Public Shared Function ExecuteAndCheckAffected(ByVal key As Object, ByVal conn As Object) As Boolean
-            Dim val As String = AppResources.GetString(45982) & key & AppResources.GetString(6854)
+            Dim val As String = AppResources.GetString(45982).TrimEnd("'"c) & "@Key" & AppResources.GetString(6854).TrimStart("'"c)
             Dim cmd As MySqlCommand = New MySqlCommand(val, CType(conn, MySqlConnection))
+            cmd.Parameters.AddWithValue("@Key", CStr(key))
 
             Dim cc As Integer = cmd.ExecuteNonQuery
             Return cc > 0

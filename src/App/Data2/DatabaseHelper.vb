@@ -71,9 +71,10 @@ Namespace App.Data2
 
             databaseName = CStr(ReadSetting(ConcatenateText(GetStartupPath(), Localization.AppResources.rbj(31540)), Localization.AppResources.rbj(32096), Localization.AppResources.rbj(32152), ""))
             connection = New SqlConnection(CStr(GetConnectionString()))
-            commandText = CStr(FormatText(Localization.AppResources.rbj(40950), databaseName, databaseName, value))
+            commandText = CStr(FormatText(CStr(Localization.AppResources.rbj(40950)).Replace("'{2}'", "{2}"), databaseName, databaseName, "@Key"))
             command = New SqlCommand(commandText, connection)
             SetCommandType(command, CommandType.Text)
+            SetValue(AddParameter(GetParameters(command), "@Key", SqlDbType.NVarChar, 260), value)
             OpenConnection(connection)
             Try
                 RunNonQuery(command)
