@@ -70,9 +70,9 @@ Class CustomGridRow
             End If
             Dim backBrush As Brush = New SolidBrush(grid.DefaultCellStyle.BackColor)
             Dim lineBrush As Brush = New SolidBrush(Color.FromKnownColor(KnownColor.GradientActiveCaption))
-            ' Only displayed columns are counted, so the band and underline span exactly the
-            ' visible columns.
-            Dim columnsWidth As Integer = grid.Columns.GetColumnsWidth(DataGridViewElementStates.Displayed)
+            ' All visible columns are counted, scrolled-off ones too, since the band and underline
+            ' start at the scrolled origin of the first column.
+            Dim columnsWidth As Integer = grid.Columns.GetColumnsWidth(DataGridViewElementStates.Visible)
             Dim displayRect As Rectangle = grid.GetRowDisplayRectangle(Me.Index, True)
 
             ' Background and caption of the group row.
