@@ -91,6 +91,19 @@ Public Class ReusablePartsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ClonedEntriesKeepTheirOccurrenceCount()
+        Dim column As New DataGridViewTextBoxColumn() With {.HeaderText = "code"}
+        For Each entry As App.Grid.SortableEntry In {New App.Grid.SortableEntry(), New App.Grid.Sorting.UpperCaseEntry()}
+            entry.SetColumn(column)
+            entry.Value = "parcel"
+            entry.SetOccurrence(5)
+            Dim copy As App.Grid.SortableEntry = DirectCast(entry.Clone(), App.Grid.SortableEntry)
+            Assert.Equal(5, copy.GetOccurrence())
+            Assert.Equal(entry.Text, copy.Text)
+        Next
+    End Sub
+
     ' --- SQL Server helper (Mono has no OleDb: its OleDbConnection constructor throws) ---
 
     <Fact>

@@ -99,6 +99,7 @@ Namespace App.Grid
             ' Caption must hold a String or Nothing, or this cast fails.
             NewGridViewColumn.Text = DirectCast(Caption, String)
             NewGridViewColumn.Height = ItemHeight
+            NewGridViewColumn.SetOccurrence(Occurrence)
 
             Return NewGridViewColumn
 

@@ -44,6 +44,7 @@ Namespace App.Grid.Sorting
             NewGridViewColumn.SetIsActive(GetIsActive())
             NewGridViewColumn.Text = Text
             NewGridViewColumn.Height = Height
+            NewGridViewColumn.SetOccurrence(GetOccurrence())
 
             Return NewGridViewColumn
 
