@@ -177,4 +177,17 @@ Public Class ReusablePartsTests
             Assert.Equal("YT5678", view.MainText)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TextSetByCodeIsReadAndKeptWhenTheBoxGetsFocus()
+        Using view As New Controls2.MainView()
+            view.FieldText = "waybill"
+            Raise(view.MyTextBox1, "OnGotFocus", EventArgs.Empty)
+            Raise(view.MyTextBox1, "OnLostFocus", EventArgs.Empty)
+            view.MainText = "ZT9012"
+            Assert.Equal("ZT9012", view.MainText)
+            Raise(view.MyTextBox1, "OnGotFocus", EventArgs.Empty)
+            Assert.Equal("ZT9012", view.MyTextBox1.Text)
+        End Using
+    End Sub
 End Class

@@ -263,11 +263,15 @@ Partial Friend Class CustomTextBox : Inherits TextBox
             End If
         End If
     End Sub
+    Private Sub CustomTextBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.TextChanged
+        ' Text set by code counts as input as well; only the hint written by this box does not.
+        mblnHasValidText = Len(Me.Text) > 0 And Not (mblnTips And Me.Text = mstrTipWords)
+    End Sub
     Private Sub CustomTextBox_HandleCreated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
         If Not mblnTips Then Return
-        ' At handle creation any text already set is replaced by the hint, but only when hints are
-        ' on and the hint is not empty.
-        If Len(mstrTipWords) > 0 Then
+        ' At handle creation the hint is shown when hints are on, the hint is not empty and no
+        ' input has been set yet.
+        If Len(mstrTipWords) > 0 And Not mblnHasValidText Then
             Me.Text = mstrTipWords
             Me.ForeColor = Drawing.Color.Silver
             mblnTipReady = True
