@@ -240,6 +240,7 @@ Class FadeButton
         If Me._state = Localization.AppResources.rbj(32836) Then
             Dim pressedBrush As New SolidBrush(Color.Silver)
             bufferGraphics.FillRectangle(pressedBrush, innerRect)
+            pressedBrush.Dispose()
             ' TopAlpha and BottomAlpha must stay between 96 and 255. The full fade offset of 96 is
             ' subtracted from them, and Color.FromArgb throws outside 0..255. The defaults go down
             ' to 192 − 96 = 96 and 255 − 96 = 159.
@@ -308,6 +309,12 @@ Class FadeButton
 
         Dim screenGraphics As Graphics = e.Graphics
         screenGraphics.DrawImage(bufferBitmap, 0, 0)
+        ' The timers repaint many times a second, so everything this paint created is released
+        ' here; the screen Graphics belongs to the caller.
+        For Each item As IDisposable In New IDisposable() {borderPen, backBrush, borderPath, textFormat, textPath, textBrush, gradientBrush, bottomBrush,
+                                                            outerGlowPen, outerGlowPath, middleGlowPen, middleGlowPath, innerGlowPen, innerGlowPath, bufferGraphics, bufferBitmap}
+            item.Dispose()
+        Next
     End Sub
 
     ''' <summary>
