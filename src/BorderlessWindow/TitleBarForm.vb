@@ -81,6 +81,7 @@ Partial Class TitleBarForm
         End With
         bk2.Dispose()
         pen1.Dispose()
+        brush2.Dispose()
     End Sub
     Private Sub PngButton1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PngButton1.MouseClick
         Me.Close()

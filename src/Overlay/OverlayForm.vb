@@ -159,6 +159,9 @@ Namespace Overlay
                 End If
                 NativeWindowMethods.cxy(IntPtr.Zero, hScreenDC)
                 NativeWindowMethods.cxz(hMemDC)
+                ' The GDI+ bitmap and its Graphics are made anew on each call, so they go too.
+                grphs.Dispose()
+                bmp.Dispose()
             End Try
         End Sub
 

@@ -212,6 +212,8 @@ Namespace RichTextEditor
                 ' Find Next is enabled only when there is text and a non-empty search term.
                 GetFindNextButton(Me).Enabled = GetEditor(Me).TextLength > 0 AndAlso Len(_boundSource) > 0
             End If
+            ' A dialog shown modally is only hidden when it closes.
+            dialog.Dispose()
             RaiseValueChanged(sender, e)
             UpdateSelectionState()
         End Sub

@@ -140,28 +140,32 @@ Friend Class ThemedPanel
 
         ' Any style other than Overflow paints the cross.
         showtriangle = _renderStyle = RenderStyle.Overflow
+        Dim foreBrush As New SolidBrush(ForeColor)
+        Dim forePen As New Pen(ForeColor)
         If showtriangle Then
-            e.Graphics.FillRectangle(New SolidBrush(ForeColor), Xstart, Ystart, 11, 2)
+            e.Graphics.FillRectangle(foreBrush, Xstart, Ystart, 11, 2)
             path.AddPolygon(DiscardButtonCoordinates)
             ' The bar covers rows Ystart and Ystart + 1, so starting the triangle at Ystart + 3
             ' leaves a one-pixel gap; the whole arrow is 9 pixels high.
             Scale.Translate(Xstart, Ystart + 3)
             ' Transform the GraphicsPath object according to the Matrix scale object:
             path.Transform(Scale)
-            e.Graphics.FillPolygon(New SolidBrush(ForeColor), path.PathPoints)
+            e.Graphics.FillPolygon(foreBrush, path.PathPoints)
         Else
             path.AddPolygon(MarkCoordinates)
             Scale.Translate(Xstart, Ystart)
             ' Transform the GraphicsPath object according to the Matrix scale object:
             path.Transform(Scale)
             ' The outline is drawn as well as the fill so the cross's edge pixels are covered too.
-            e.Graphics.DrawPolygon(New Pen(ForeColor), path.PathPoints)
-            e.Graphics.FillPolygon(New SolidBrush(ForeColor), path.PathPoints)
+            e.Graphics.DrawPolygon(forePen, path.PathPoints)
+            e.Graphics.FillPolygon(foreBrush, path.PathPoints)
         End If
 
-        ' Path and matrix are recreated on every paint, so each one is released here.
+        ' Path, matrix, brush and pen are recreated on every paint, so each one is released here.
         path.Dispose()
         Scale.Dispose()
+        foreBrush.Dispose()
+        forePen.Dispose()
     End Sub
 
     ''' <summary>
