@@ -130,11 +130,10 @@ Friend Class HoverButton
     Private Sub Button_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown, Panel2.MouseDown
         Me.BackgroundImage = Me.GetHoverImage()
 
-        ' diff is the screen position of the sender's top-left corner. For example, a press at
-        ' screen (500,300) with e at (20,10) gives (480,290), and a release at (650,310) then
-        ' measures (170,20), inside a 192×52 control.
-        diff.X = (MousePosition.X - e.X)
-        diff.Y = (MousePosition.Y - e.Y)
+        ' diff is the screen position of this control's top-left corner, also when the press lands
+        ' on Label1 or Panel2. For example, with the corner at screen (480,290) a release at
+        ' (650,310) measures (170,20), inside a 192×52 control.
+        diff = Me.PointToScreen(New Point(0, 0))
     End Sub
 
     Private Sub Button_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter, Label1.MouseEnter, Panel2.MouseEnter
