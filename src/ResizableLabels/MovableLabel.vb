@@ -36,7 +36,7 @@ Namespace ResizableLabels
         Private Sub MovableLabel_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove
             If GetMode() = DragState.None Then
                 ' 移动控件
-                isMoving = True
+                isMoving = Not isResizing
                 Dim newLocation As Point = New Point()
                 ' isResizing stays set for the rest of the drag, so a drag that began as a resize
                 ' never turns into a move, even when the cursor leaves the corner.
@@ -47,7 +47,7 @@ Namespace ResizableLabels
                 End If
             Else
                 ' 改变控件大小
-                isResizing = True
+                isResizing = Not isMoving
                 ' A drag that began as a move leaves isMoving set until the next MouseDown, so it
                 ' cannot turn into a resize halfway.
                 If e.Button = MouseButtons.Left And Not isMoving And isResizing Then
