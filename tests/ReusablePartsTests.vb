@@ -91,6 +91,19 @@ Public Class ReusablePartsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ClonedEntriesKeepTheirOccurrenceCount()
+        Dim column As New DataGridViewTextBoxColumn() With {.HeaderText = "code"}
+        For Each entry As App.Grid.SortableEntry In {New App.Grid.SortableEntry(), New App.Grid.Sorting.UpperCaseEntry()}
+            entry.SetColumn(column)
+            entry.Value = "parcel"
+            entry.SetOccurrence(5)
+            Dim copy As App.Grid.SortableEntry = DirectCast(entry.Clone(), App.Grid.SortableEntry)
+            Assert.Equal(5, copy.GetOccurrence())
+            Assert.Equal(entry.Text, copy.Text)
+        Next
+    End Sub
+
     ' --- SQL Server helper (Mono has no OleDb: its OleDbConnection constructor throws) ---
 
     <Fact>
@@ -162,6 +175,19 @@ Public Class ReusablePartsTests
             view.MyTextBox1.Text = "YT5678"
             Raise(view.MyTextBox1, "OnLostFocus", EventArgs.Empty)
             Assert.Equal("YT5678", view.MainText)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TextSetByCodeIsReadAndKeptWhenTheBoxGetsFocus()
+        Using view As New Controls2.MainView()
+            view.FieldText = "waybill"
+            Raise(view.MyTextBox1, "OnGotFocus", EventArgs.Empty)
+            Raise(view.MyTextBox1, "OnLostFocus", EventArgs.Empty)
+            view.MainText = "ZT9012"
+            Assert.Equal("ZT9012", view.MainText)
+            Raise(view.MyTextBox1, "OnGotFocus", EventArgs.Empty)
+            Assert.Equal("ZT9012", view.MyTextBox1.Text)
         End Using
     End Sub
 End Class
