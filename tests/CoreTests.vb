@@ -54,9 +54,11 @@ Public Class CoreTests
     Public Sub OrdersInsertReadUpdateDeleteOnTheSharedConnection()
         UseLocalDatabase()
         Dim number As String = Unique("B-")
-        Dim order As New az.OrderRecord With {.TianJiaRiQi = #3/4/2092 10:00:00 AM#, .DingDanHao = number, .BiaoMing = "one", .ZhangHao = "b-account", .DingDanZhuangTai = "new"}
+        Dim order As New az.OrderRecord With {.TianJiaRiQi = #3/4/2092 10:00:00 AM#, .DingDanHao = number, .BiaoMing = "one", .ZhangHao = number, .DingDanZhuangTai = "new"}
         Try
             Assert.True(App.Data.DataAccessHelper.InsertRecord(order))
+            ' Orders are found by their account number.
+            Assert.True(App.Data.DataAccessHelper.ExistsRecord(number))
 
             Dim table As DataTable = App.Data.DataAccessHelper.LoadTableBetweenDates(Picker(#3/4/2092#), Picker(#3/4/2092 11:59:59 PM#))
             Dim row As DataRow = table.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("dingdanhao")) = number)
@@ -69,6 +71,7 @@ Public Class CoreTests
             Assert.Equal("two", App.Data.DataAccessHelper.ReadOrderRecord(read.XuHao).BiaoMing)
             Assert.True(App.Data.DataAccessHelper.DeleteRecord(read.XuHao))
             Assert.False(App.Data.DataAccessHelper.DeleteRecord(read.XuHao))
+            Assert.False(App.Data.DataAccessHelper.ExistsRecord(number))
         Finally
             Scalar("delete from dingdan_main where dingdanhao=@p0", number)
         End Try

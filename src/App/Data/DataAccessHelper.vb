@@ -54,9 +54,9 @@ Namespace App.Data
         ''' <param name="ZhangHao">账号</param>
         Public Shared Function ExistsRecord(ByVal ZhangHao) As Boolean
             Dim myConnection As MySqlConnection = Messages.AppConstants.DbConnection.GetMySqlConnection()
-            Dim selSQL As String = "select * from dingdan_main where dingdanzhuangtai = @zhuangtai"
+            Dim selSQL As String = "select * from dingdan_main where zhanghao = @zh"
             Dim com As New MySqlCommand(selSQL, myConnection)
-            com.Parameters.AddWithValue("@zhuangtai", ZhangHao)
+            com.Parameters.AddWithValue("@zh", ZhangHao)
             ' ExecuteReader needs the connection already open. Each reader is closed before
             ' returning, because a MySQL connection allows only one open reader at a time.
             Dim RS As MySqlDataReader = com.ExecuteReader
