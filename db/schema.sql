@@ -14,9 +14,6 @@ CREATE TABLE IF NOT EXISTS TB_KuaiJian (
   WenTiShuoMing VARCHAR(255) NOT NULL DEFAULT '',
   ShouJianRenID INT NULL,
   LingQuRenID INT NULL,
-  -- the update of Warehouse/DatabaseGateway finds the row by the sequence number that the
-  -- insert writes to SiXuHao, and names it XuHao
-  XuHao INT AS (SiXuHao) VIRTUAL,
   KEY ix_kuaijian_danhao (DanHao),
   KEY ix_kuaijian_riqi (ChuKuRiQi)
 ) DEFAULT CHARSET=utf8mb4;

@@ -151,7 +151,7 @@ Namespace Warehouse
             Dim da As MySqlCommand
             Dim cs As MySqlConnection
             Dim rec As OutboundRecord = CType(KuaiJian, OutboundRecord)
-            Dim sql As String = "UPDATE TB_KuaiJian SET ChuKuRiQi=@ChuKuRiQi,DanHao=@DanHao,CangWei=@CangWei,ZhongLiang=@ZhongLiang,YeWuYuanXingMing=@YeWuYuanXingMing,YeWuYuanGongHao=@YeWuYuanGongHao,WenTiShuoMing=@WenTiShuoMing WHERE XuHao=@XuHao;"
+            Dim sql As String = "UPDATE TB_KuaiJian SET ChuKuRiQi=@ChuKuRiQi,DanHao=@DanHao,CangWei=@CangWei,ZhongLiang=@ZhongLiang,YeWuYuanXingMing=@YeWuYuanXingMing,YeWuYuanGongHao=@YeWuYuanGongHao,WenTiShuoMing=@WenTiShuoMing WHERE SiXuHao=@XuHao;"
             Dim CAN() As MySqlParameter = {New MySqlParameter("@XuHao", MySqlDbType.Int32),
                                            New MySqlParameter("@ChuKuRiQi", MySqlDbType.DateTime),
                                            New MySqlParameter("@DanHao", MySqlDbType.VarChar),
