@@ -43,6 +43,10 @@ Public Class ReusablePartsTests
         Assert.Equal("a,b,c", Column(resolver, 1))
         resolver.Sort2(New Sorting.SortComparer(0, ListSortDirection.Descending))
         Assert.Equal("100,10,9", Column(resolver, 0))
+
+        Dim empty As New DataBinding.Sources.DataSourceResolver(New List(Of Models.SortableItem)(), "")
+        Assert.Empty(CType(empty.ColumnNames, ArrayList))
+        Assert.Empty(CType(empty.Rows, ArrayList))
     End Sub
 
     Private Shared Function GroupedGrid(ByVal group As App.Grid.SortableEntry) As ch.GridControlHost

@@ -95,6 +95,8 @@ Friend Class DataSourceResolver
         Rows = New ArrayList
 
         Dim 数据源_ As IList = CType(数据, IList)
+        ' An empty list has no first item to take names from, so it gives no columns and no rows.
+        If 数据源_.Count = 0 Then Return
         Dim 标志 As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.GetProperty
         ' Column names come from the first item's type, and every item is then read through those
         ' property names.
