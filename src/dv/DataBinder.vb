@@ -30,7 +30,7 @@ Class DataBinder
 
         ' Example: ("db1","u","p","d","3306") gives "server=db1;port=3306;user
         ' id=u;password=p;database=d".
-        _mycnnstring = String.Format("server=" & _server & ";port=" & _serverport & ";user id=" & _user & ";password=" & _pass & ";" & ("database=" & _database))
+        _mycnnstring = "server=" & _server & ";port=" & _serverport & ";user id=" & _user & ";password=" & _pass & ";" & ("database=" & _database)
     End Sub
     Public Sub conect(ByVal settings As SettingsLoader)
         _server = settings.ServerAddress
@@ -41,7 +41,7 @@ Class DataBinder
         ' format.
         _serverport = settings.ProviderName
 
-        _mycnnstring = String.Format("server=" & _server & ";port=" & _serverport & ";user id=" & _user & ";password=" & _pass & ";" & ("database=" & _database))
+        _mycnnstring = "server=" & _server & ";port=" & _serverport & ";user id=" & _user & ";password=" & _pass & ";" & ("database=" & _database)
     End Sub
     Public Function open() As Boolean
         ' Each call replaces mycnn, so isOpen and cerrar only see the latest connection.
