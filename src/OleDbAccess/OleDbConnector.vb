@@ -28,10 +28,11 @@ Partial Class OleDbConnector
         connectionString = Localization.AppResources.rbj(42684) & CStr(databasePath) & Localization.AppResources.rbj(42778) & CStr(databasePassword) & Localization.AppResources.rbj(6854)
     End Sub
     ''' <summary>
-    ''' Call SetCredentials first. Every call replaces Connection with a new object, and any failure
-    ''' to open is returned as False with the exception discarded.
+    ''' Call SetCredentials first. Every call closes the earlier Connection and replaces it with a new
+    ''' object, and any failure to open is returned as False with the exception discarded.
     ''' </summary>
     Function Open2() As Boolean
+        If Connection IsNot Nothing Then CType(Connection, OleDbConnection).Dispose()
         Connection = New OleDbConnection(CStr(connectionString))
         Try
             CType(Connection, OleDbConnection).Open()
@@ -50,6 +51,7 @@ Partial Class OleDbConnector
         ' later Open2 still uses the SetCredentials values.
         Dim connStr As String = ""
         connStr = Localization.AppResources.rbj(42684) & path & Localization.AppResources.rbj(42778) & pwd & Localization.AppResources.rbj(6854)
+        If Connection IsNot Nothing Then CType(Connection, OleDbConnection).Dispose()
         Connection = New OleDbConnection(connStr)
         Try
             CType(Connection, OleDbConnection).Open()
