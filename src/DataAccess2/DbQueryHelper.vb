@@ -53,8 +53,9 @@ Class DbQueryHelper
     End Function
 
     ''' <summary>
-    ''' Opens its own connection and reports whether any row has this key. The reader is closed in
-    ''' both branches because the connection cannot run another command while a reader is open.
+    ''' Reports on the program's shared connection, which stays open, whether any row has this key.
+    ''' The reader is closed in both branches because the connection cannot run another command while
+    ''' a reader is open.
     ''' </summary>
     Public Shared Function RecordExists(ByVal BianHao As Object) As Boolean
         Dim SqlConn As MySql.Data.MySqlClient.MySqlConnection
@@ -520,8 +521,8 @@ Class DbQueryHelper
     End Function
 
     ''' <summary>
-    ''' Same delete as HasAffectedRows, but it runs on the caller's connection instead of opening
-    ''' its own.
+    ''' Same delete as HasAffectedRows, but it runs on the caller's connection instead of the shared
+    ''' one.
     ''' </summary>
     Public Shared Function CommandHasRows(ByVal BianHao As Object, ByVal SqlConn As Object) As Boolean
         Dim Sql As String
