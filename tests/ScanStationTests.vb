@@ -51,10 +51,13 @@ Public Class ScanStationTests
 
                 ' The second scan of the same waybill asks first, then updates its row.
                 form.customTextBox1.Text = "2.25"
+                MySqlConnection.ClearAllPools()
+                Dim pooled As Long = PooledConnectionId()
                 Using answer As Timer = AnswerWhenShown(Of App.Prompts.ConfirmDialog)(Sub(dialog) dialog.CommandLink1.PerformClick())
                     Scan(form.textBox3, bill)
                     Assert.True(CBool(answer.Tag))
                 End Using
+                Assert.Equal(pooled, PooledConnectionId())
                 Assert.Equal(1L, CLng(Scalar("select count(*) from TB_RuKu where DanHao=@p0", bill)))
                 Assert.Equal(2.25D, CDec(Scalar("select ZhongLiang from TB_RuKu where DanHao=@p0", bill)))
                 ' Both saves are listed, counted and logged.
@@ -62,6 +65,16 @@ Public Class ScanStationTests
                 Assert.Equal(bill, form.dataGridView1.Rows(1).Cells(1).Value)
                 Assert.Equal("2", form.label2.Text)
                 Assert.Equal(2L, CLng(Scalar("select count(*) from TB_CaoZuo where DanHao=@p0", bill)))
+
+                ' A third scan that the operator declines writes nothing.
+                form.customTextBox1.Text = "3"
+                Using answer As Timer = AnswerWhenShown(Of App.Prompts.ConfirmDialog)(Sub(dialog) dialog.CommandLink2.PerformClick())
+                    Scan(form.textBox3, bill)
+                    Assert.True(CBool(answer.Tag))
+                End Using
+                Assert.Equal(1L, CLng(Scalar("select count(*) from TB_RuKu where DanHao=@p0", bill)))
+                Assert.Equal(2.25D, CDec(Scalar("select ZhongLiang from TB_RuKu where DanHao=@p0", bill)))
+                Assert.Equal(2, form.dataGridView1.Rows.Count)
             End Using
         Finally
             Scalar("delete from TB_RuKu where DanHao=@p0", bill)
@@ -94,6 +107,15 @@ Public Class ScanStationTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The server's id of the connection that the pool hands out next. Right after ClearAllPools the
+    ''' pool holds only the one this opens, so a scan that closes its own connection again leaves
+    ''' the same id for the next call.
+    ''' </summary>
+    Private Shared Function PooledConnectionId() As Long
+        Return CLng(Scalar("select connection_id()"))
+    End Function
+
     <Fact>
     Public Sub OutboundScanIsRefusedWithoutAnInboundRecord()
         ' Under the hidden-text stand-in the verify flag equals its "on" text, so the check runs.
@@ -102,13 +124,44 @@ Public Class ScanStationTests
         Using form As New BarcodeForm()
             form.Show()
             form.ComboBox1.Text = "H operator"
+            MySqlConnection.ClearAllPools()
+            Dim pooled As Long = PooledConnectionId()
             Using answer As Timer = AnswerWhenShown(Of Dialogs.AboutDialog)(Sub(dialog) dialog.CommandLink1.PerformClick())
                 Scan(form.TextBox3, bill)
                 Assert.True(CBool(answer.Tag))
             End Using
+            Assert.Equal(pooled, PooledConnectionId())
             Assert.Equal(0L, CLng(Scalar("select count(*) from TB_KuaiJian where DanHao=@p0", bill)))
             Assert.Equal(0, form.DataGridView1.Rows.Count)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub OutboundScanOfAnEnteredParcelWritesNothingWhenDeclined()
+        Dim bill As String = Unique("HOUT")
+        Scalar("insert into TB_RuKu(RuKuRiQi,DanHao) values('2093-03-01',@p0)", bill)
+        Scalar("insert into TB_KuaiJian(SiXuHao,ChuKuRiQi,DanHao,ZhongLiang) values(1,'2093-03-02',@p0,1.5)", bill)
+        Try
+            UseLocalDatabase()
+            Using form As New BarcodeForm()
+                form.Show()
+                form.ComboBox1.Text = "H operator"
+                form.MyTextBox1.Text = "2.5"
+                MySqlConnection.ClearAllPools()
+                Dim pooled As Long = PooledConnectionId()
+                Using answer As Timer = AnswerWhenShown(Of App.Prompts.ConfirmDialog)(Sub(dialog) dialog.CommandLink2.PerformClick())
+                    Scan(form.TextBox3, bill)
+                    Assert.True(CBool(answer.Tag))
+                End Using
+                Assert.Equal(pooled, PooledConnectionId())
+                Assert.Equal(1L, CLng(Scalar("select count(*) from TB_KuaiJian where DanHao=@p0", bill)))
+                Assert.Equal(1.5D, CDec(Scalar("select ZhongLiang from TB_KuaiJian where DanHao=@p0", bill)))
+                Assert.Equal(0, form.DataGridView1.Rows.Count)
+            End Using
+        Finally
+            Scalar("delete from TB_RuKu where DanHao=@p0", bill)
+            Scalar("delete from TB_KuaiJian where DanHao=@p0", bill)
+        End Try
     End Sub
 
     <Fact>

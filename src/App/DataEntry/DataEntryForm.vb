@@ -142,15 +142,17 @@ Namespace App.DataEntry
                                             notSavedDialog.ShowDialog()
                                         End If
                                         ' This Return ends the confirmed path so the save below
-                                        ' does not run a second time for the same record. It also
-                                        ' leaves before HasPendingChanges(connection) at the end
-                                        ' of this branch.
+                                        ' does not run a second time for the same record. The
+                                        ' connection is closed first, as at the end of this branch.
+                                        HasPendingChanges(connection)
                                         Return
                                     End If
-                                    ' If the dialog is declined, control does not return. The box
-                                    ' is cleared and execution continues to the CheckEntryExists
-                                    ' save below.
+                                    ' If the dialog is declined, the box is cleared and nothing is
+                                    ' saved: the CheckEntryExists save below would write the
+                                    ' waybill a second time.
                                     GetThirdTextBox(Me).Text = ""
+                                    HasPendingChanges(connection)
+                                    Return
                                 End If
                             End If
                             If CheckEntryExists(record, GetPendingRecord(connection)) Then

@@ -152,12 +152,14 @@ Partial Friend Class BarcodeForm
                                 IsEepEnabled()
                                 message = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(24016), Localization.AppResources.GetString(3734))
                                 ShowFormDialog(message)
+                                CheckLzOgm(connection)
                                 Exit Sub
                             End If
                         End If
                         ' A parcel that already has an entry needs the operator's confirmation.
-                        ' Once confirmed, the record is written through CheckGhs, and the handler
-                        ' exits without reaching the regular CheckGhr save below.
+                        ' Once confirmed, the record is written through CheckGhs; declined, nothing
+                        ' is written. Either way the handler closes its connection and exits
+                        ' without reaching the regular CheckGhr save below.
                         If CheckGhp(GetOrderNo(outbound), GetLzValue(connection)) Then
                             IsEepEnabled()
                             confirm = New App.Prompts.ConfirmDialog(Localization.AppResources.GetString(24050), Localization.AppResources.GetString(9018))
@@ -177,9 +179,12 @@ Partial Friend Class BarcodeForm
                                     message = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23596), Localization.AppResources.GetString(3734))
                                     ShowFormDialog(message)
                                 End If
+                                CheckLzOgm(connection)
                                 Exit Sub
                             End If
                             SetTextBoxText(GetTextBoxThree(Me), "")
+                            CheckLzOgm(connection)
+                            Exit Sub
                         End If
                         If CheckGhr(outbound, GetLzValue(connection)) Then
                             IsEeoEnabled()
