@@ -26,7 +26,11 @@ Public Class WaybillReportTests
             second.Rows.Add(73, #1/4/2999#, "L2999B", 9.75D, "B-01", "Zhao", "E09", "late")
             Dim skipped As DataTable = table.Clone()
             skipped.Rows.Add(74, #1/5/2999#, "L2999SKIP", 0D, "", "", "", "")
-            Member(form, "myreadyarray").SetValue(form, New Object() {skipped, table, second})
+            ' A table whose operator number column holds numbers is written as well.
+            Dim numbered As DataTable = table.Clone()
+            numbered.Columns("YeWuYuanGongHao").DataType = GetType(Integer)
+            numbered.Rows.Add(75, #1/6/2999#, "L2999C", 2.5D, "C-01", "Sun", 2999010, "bent")
+            Member(form, "myreadyarray").SetValue(form, New Object() {skipped, table, second, numbered})
 
             ' Under the hidden-text stand-in the preview server cannot start, so the first showing
             ' ends in its exception; the second keeps the page.
@@ -37,7 +41,7 @@ Public Class WaybillReportTests
             Run(form, "GetCommendResault")
             Dim html As String = CStr(Member(form.WebBrowserEx1, "htmlContent").GetValue(form.WebBrowserEx1))
 
-            For Each row As DataRow In table.Rows.Cast(Of DataRow).Concat(second.Rows.Cast(Of DataRow))
+            For Each row As DataRow In table.Rows.Cast(Of DataRow).Concat(second.Rows.Cast(Of DataRow)).Concat(numbered.Rows.Cast(Of DataRow))
                 For Each cell As Object In row.ItemArray
                     Assert.Contains(CStr(cell), html)
                 Next

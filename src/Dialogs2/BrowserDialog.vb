@@ -105,12 +105,12 @@ Partial Friend Class BrowserDialog
                 For j As Integer = 0 To CType(myreadyarray(i), DataTable).Rows.Count - 1
                     msg &= AppResources.rbj(24614)
                     msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(0).ToString() & AppResources.rbj(24638)
-                    msg = msg + AppResources.rbj(24626) + CType(myreadyarray(i), DataTable).Rows(j)(1) + AppResources.rbj(24638)
-                    msg = msg + AppResources.rbj(24626) + CType(myreadyarray(i), DataTable).Rows(j)(2) + AppResources.rbj(24638)
+                    msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(1) & AppResources.rbj(24638)
+                    msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(2) & AppResources.rbj(24638)
                     msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(3).ToString() & AppResources.rbj(24638)
-                    msg = msg + AppResources.rbj(24626) + CType(myreadyarray(i), DataTable).Rows(j)(4) + AppResources.rbj(24638)
-                    msg = msg + AppResources.rbj(24626) + CType(myreadyarray(i), DataTable).Rows(j)(5) + AppResources.rbj(24638)
-                    msg = msg + AppResources.rbj(24626) + CType(myreadyarray(i), DataTable).Rows(j)(6) + AppResources.rbj(24638)
+                    msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(4) & AppResources.rbj(24638)
+                    msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(5) & AppResources.rbj(24638)
+                    msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(6) & AppResources.rbj(24638)
                     msg = msg & AppResources.rbj(24626) & CType(myreadyarray(i), DataTable).Rows(j)(7).ToString() & AppResources.rbj(24638)
                     msg &= AppResources.rbj(24652)
                 Next
