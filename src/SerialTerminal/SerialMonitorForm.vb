@@ -93,25 +93,27 @@ Partial Class SerialMonitorForm
     End Sub
 
     ''' <summary>
-    ''' Runs on a worker thread, so the read is marshalled to the UI thread with Invoke. It reads
-    ''' only while xunhuan is armed. Disarming here and stopping Timer1 in the read means only the
-    ''' first burst after arming is shown.
+    ''' Runs on a worker thread, so the read is handed to the UI thread with BeginInvoke: waiting
+    ''' for it with Invoke would hang a close of the port on the UI thread, which waits for this
+    ''' thread. It reads only while xunhuan is armed. Disarming at the end of the read and stopping
+    ''' Timer1 in it means only the first burst after arming is shown.
     ''' </summary>
     Public Sub OnDataReceived(sender As Object, e As SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         If xunhuan Then
-            Me.Invoke(New EventHandler(AddressOf ReadData))
-            xunhuan = False
+            Me.BeginInvoke(New EventHandler(AddressOf ReadData))
+        ElseIf SerialPort1.IsOpen Then
+            ' Data that arrives while nobody is waiting is dropped rather than shown by a later
+            ' read. An event still pending when the port was closed has nothing to drop.
+            SerialPort1.DiscardInBuffer()
         End If
-        ' Runs whether or not armed, so data that arrives while nobody is waiting is dropped
-        ' rather than shown by a later read.
-        SerialPort1.DiscardInBuffer()
     End Sub
 
     Private Sub ReadData(e As Object, o As EventArgs)
         Dim line As String
         Timer1.Enabled = False
         Try
-            If SerialPort1.BytesToRead > 0 Then
+            ' A read handed over just before the window closed its port finds it closed.
+            If SerialPort1.IsOpen AndAlso SerialPort1.BytesToRead > 0 Then
                 '判断是否读到数据
                 System.Threading.Thread.Sleep(100) '延时保证存储完整
                 line = SerialPort1.ReadExisting().ToString()
@@ -122,6 +124,7 @@ Partial Class SerialMonitorForm
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
+        xunhuan = False
     End Sub
 
     Private Function ParseReading(ByVal data As String) As String

@@ -120,21 +120,25 @@ Partial Class MainForm
 
     Public Sub OnDataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         If _isPortOpen Then
-            ' This handler runs on the serial port's thread, so the read is marshalled to the UI
-            ' thread. Clearing the flag lets only one reading through until OnConnectionLost sets
-            ' it again. Data arriving in between is discarded.
-            Me.Invoke(New EventHandler(AddressOf OnDataRead))
-            _isPortOpen = False
+            ' This handler runs on the serial port's thread, so the read is handed to the UI
+            ' thread with BeginInvoke: waiting for it with Invoke would hang the close routine,
+            ' whose Close waits for this thread. The read clears the flag when done, which lets
+            ' only one reading through until OnConnectionLost sets it again. Data arriving in
+            ' between is discarded.
+            Me.BeginInvoke(New EventHandler(AddressOf OnDataRead))
+        ElseIf GetDesignerTimer(Me).IsOpen Then
+            ' An event still pending when the close routine closed the port has nothing to discard.
+            GetDesignerTimer(Me).DiscardInBuffer()
         End If
-        GetDesignerTimer(Me).DiscardInBuffer()
     End Sub
 
     Private Sub OnDataRead(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim data As String
         Try
             ' The 100 ms wait lets the rest of the message arrive before ReadExisting. It runs on
-            ' the UI thread, so the window is frozen for that time.
-            If GetDesignerTimer(Me).BytesToRead > 0 Then
+            ' the UI thread, so the window is frozen for that time. A read handed over just before
+            ' the close routine finds the port closed.
+            If GetDesignerTimer(Me).IsOpen AndAlso GetDesignerTimer(Me).BytesToRead > 0 Then
                 System.Threading.Thread.Sleep(100)
                 data = CStr(GetDesignerTimer(Me).ReadExisting())
                 GetDesignerTimer(Me).DiscardInBuffer()
@@ -143,6 +147,7 @@ Partial Class MainForm
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        _isPortOpen = False
     End Sub
 
     Private Function ParseMessage(ByVal message As String) As String
