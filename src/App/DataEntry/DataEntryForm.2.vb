@@ -81,6 +81,7 @@ Namespace App.DataEntry
                         Case Localization.AppResources.rbj(23722)
                             Dim linePen As New Pen(GetBlackColor())
                             DrawLineSegment(GetPageGraphics(e), linePen, _importData.Records(i).StartPoint, _importData.Records(i).EndPoint)
+                            linePen.Dispose()
                         Case Localization.AppResources.rbj(23730)
                             Dim labelRect As New Rectangle(_importData.Records(i).Location, _importData.Records(i).Size)
                             DrawTextBlock(GetPageGraphics(e), _importData.Records(i).Text, _importData.Records(i).Font, textBrush, ToRectangleF(labelRect), textFormat)
@@ -116,6 +117,10 @@ Namespace App.DataEntry
                             End If
                     End Select
                 Next
+                textFormat.Dispose()
+                textBrush.Dispose()
+                outlinePen.Dispose()
+                pageBitmap.Dispose()
             Else
                 Dim dialog As New Global.Dialogs.AboutDialog(Localization.AppResources.rbj(23790), Localization.AppResources.rbj(3734))
                 ShowAsDialog(dialog)

@@ -117,6 +117,7 @@ Partial Class BarcodeForm
                 If kind = Localization.AppResources.GetString(23722) Then
                     linePen = New System.Drawing.Pen(Color.Black)
                     e.Graphics.DrawLine(linePen, _barcodeData.Records(index).StartPoint, _barcodeData.Records(index).EndPoint)
+                    linePen.Dispose()
                 ElseIf kind = Localization.AppResources.GetString(23730) Then
                     textRect = New Rectangle(_barcodeData.Records(index).Location, _barcodeData.Records(index).Size)
                     e.Graphics.DrawString(_barcodeData.Records(index).Text, _barcodeData.Records(index).Font, textBrush, textRect, textFormat)
@@ -150,6 +151,8 @@ Partial Class BarcodeForm
                     End If
                 End If
             Next
+            textFormat.Dispose()
+            textBrush.Dispose()
         Else
             dlg = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23790), Localization.AppResources.GetString(3734))
             dlg.ShowDialog()
