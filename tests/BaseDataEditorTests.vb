@@ -36,6 +36,7 @@ Public Class BaseDataEditorTests
         Dim code As String = "I-" & Guid.NewGuid().ToString("N").Substring(0, 12)
         Dim position As Func(Of Object) = Function() Scalar("select weizhi from sys_data_zhaopin where bianhao=@p0", code)
         Try
+            Scalar("insert into sys_data_zhaopin(weizhi,bianhao) values('I-shelf-gone',@p0)", code & "-gone")
             Using form As New RecordEditor.RecordEditorForm(), answers As New DialogAnswerer()
                 form.Show()
                 ' The load sets the grid from inside its worker; a save while that worker still runs
@@ -51,6 +52,10 @@ Public Class BaseDataEditorTests
                 ClickRow(form.DataGridView1, 1, code)
                 Assert.Equal("I-shelf-1", form.TextBox2.Text)
                 AssertLastRowSelectable(form.DataGridView1)
+                ' A row whose record was deleted elsewhere finds nothing and leaves the shown record
+                ' as the one to edit.
+                Scalar("delete from sys_data_zhaopin where bianhao=@p0", code & "-gone")
+                ClickRow(form.DataGridView1, 1, code & "-gone")
                 form.ToolStripButton2.PerformClick()
                 form.TextBox2.Text = "I-shelf-2"
                 form.ToolStripButton5.PerformClick()
@@ -61,7 +66,7 @@ Public Class BaseDataEditorTests
                 WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
             End Using
         Finally
-            Scalar("delete from sys_data_zhaopin where bianhao=@p0", code)
+            Scalar("delete from sys_data_zhaopin where bianhao in (@p0, @p1)", code, code & "-gone")
         End Try
     End Sub
 
@@ -71,6 +76,7 @@ Public Class BaseDataEditorTests
         Dim text As String = "I-problem-" & Guid.NewGuid().ToString("N").Substring(0, 12)
         Dim count As Func(Of String, Object) = Function(t) Scalar("select count(*) from sys_data_wenti where wentishuoming=@p0", t)
         Try
+            Scalar("insert into sys_data_wenti(wentishuoming) values(@p0)", text & "-gone")
             Using form As New EditorForms.ProblemEditor(), answers As New DialogAnswerer()
                 form.Show()
                 ' The load sets the grid from inside its worker; a save while that worker still runs
@@ -91,6 +97,8 @@ Public Class BaseDataEditorTests
                 ClickRow(form.DataGridView1, 0, text)
                 Assert.Equal(text, form.TextBox2.Text)
                 AssertLastRowSelectable(form.DataGridView1)
+                Scalar("delete from sys_data_wenti where wentishuoming=@p0", text & "-gone")
+                ClickRow(form.DataGridView1, 0, text & "-gone")
                 form.ToolStripButton2.PerformClick()
                 form.TextBox2.Text = text & "-2"
                 form.ToolStripButton5.PerformClick()
@@ -102,7 +110,7 @@ Public Class BaseDataEditorTests
                 WaitFor(Function() Not form.BackgroundWorker1.IsBusy)
             End Using
         Finally
-            Scalar("delete from sys_data_wenti where wentishuoming in (@p0, @p1)", text, text & "-2")
+            Scalar("delete from sys_data_wenti where wentishuoming in (@p0, @p1, @p2)", text, text & "-2", text & "-gone")
         End Try
     End Sub
     <Fact>

@@ -385,9 +385,11 @@ Partial Class ProblemEditor
 
                 rowWhat = CType(eb.mj.osu(wTiShuoMing1, wareLZ.GetMySqlConnection()), ea.ProblemRecord)
 
-                Me.wTi = rowWhat
-
+                ' wTi changes only on a hit, together with the text box, so an edit is keyed by
+                ' the description shown.
                 If rowWhat.WenTiShuoMing <> "" Then
+
+                    Me.wTi = rowWhat
 
                     Me.talkContent(rowWhat)
 

@@ -239,10 +239,10 @@ Class RecordEditorForm
                 ' Column 1 holds the code (bianhao) used to look the full record up again.
                 b = CStr(DataGridView1.Rows.Item(CInt(rowIndex)).Cells.Item(1).Value)
                 dg = DataAccess2.DbQueryHelper.MapRowToItem(b, ds.GetMySqlConnection())
-                ' currentItem is replaced even when the lookup finds nothing, while the text boxes
-                ' and buttons change only on a hit.
-                currentItem = dg
+                ' currentItem, the text boxes and the buttons change together and only on a hit, so
+                ' an edit is keyed by the record the text boxes show.
                 If dg.WeiZhi <> "" Then
+                    currentItem = dg
                     ShowRecord(dg)
                     LockTextBoxes()
                     ToolStripButton1.Enabled = True
