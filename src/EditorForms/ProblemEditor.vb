@@ -361,9 +361,8 @@ Partial Class ProblemEditor
     Private Sub dataGridView1_MouseClick( _
         ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
         Handles DataGridView1.MouseClick
+        Dim wareLZ As DataAccess.ConnectionManager = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
         Try
-
-            Dim wareLZ As DataAccess.ConnectionManager = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
 
             wareLZ.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
 
@@ -405,9 +404,10 @@ Partial Class ProblemEditor
 
             End If
 
-            wareLZ.IsOpen()
-
         Catch ex As Exception
+        Finally
+            ' Also after a click with no current cell or a failed lookup.
+            wareLZ.IsOpen()
         End Try
     End Sub
 

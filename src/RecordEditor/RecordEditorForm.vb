@@ -225,14 +225,14 @@ Class RecordEditorForm
         Next
     End Sub
     Private Sub DataGridView1_MouseClick(sender As Object, e As MouseEventArgs) Handles DataGridView1.MouseClick
+        Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
         Try
-            Dim ds = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
             ds.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
             Dim scon As Boolean = ds.TryOpen()
             If scon Then
                 Dim rowIndex As Long = -1
                 ' CurrentCell is Nothing when the click lands outside any cell. The resulting
-                ' exception is swallowed by the Catch.
+                ' exception is swallowed by the Catch, and Finally still closes the connection.
                 rowIndex = DataGridView1.CurrentCell.RowIndex
                 Dim dg As dy.ItemRecord = New dy.ItemRecord()
                 Dim b As String = ""
@@ -252,9 +252,10 @@ Class RecordEditorForm
                     ToolStripButton5.Enabled = False
                 End If
             End If
-            ds.IsOpen()
         Catch tk As Exception
             Return
+        Finally
+            ds.IsOpen()
         End Try
     End Sub
 End Class
