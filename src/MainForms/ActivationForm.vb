@@ -38,7 +38,7 @@ Namespace MainForms
                     Dim seed As Integer = CInt(current.Ticks Mod 2147483647L)
                     r = New Random(seed)
                 End If
-                x = r.Next(61) + 1
+                x = r.Next(sArray.Length)
                 If x > sArray.Length - 1 Then
                     x = sArray.Length - 1
                 End If

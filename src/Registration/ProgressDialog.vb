@@ -43,8 +43,8 @@ Partial Class ProgressDialog
                 Dim iRoot As Integer = CInt(dt.Ticks Mod CLng(Integer.MaxValue))
                 ran = New Random(iRoot)
             End If
-            ' Gives 1 to 61, clamped to the last list index, so element 0 is never picked.
-            index = ran.Next(61) + 1
+            ' Gives any list index alike, element 0 included.
+            index = ran.Next(VcodeArr.Length)
             Dim LastIndex As Integer = VcodeArr.Length - 1
             If index > LastIndex Then
                 index = LastIndex

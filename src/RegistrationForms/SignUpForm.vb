@@ -99,9 +99,9 @@ Partial Class SignUpForm
 				Dim Seed As Integer = CInt(NowTime.Ticks Mod 2147483647L)
 				rnd1 = New Random(Seed)
 			End If
-			' Next(61) + 1 yields 1 to 61; anything past the last of the 32 entries is clamped to
-			' it below.
-			Dim Index As Integer = rnd1.Next(61) + 1
+			' Next(ValueArr.Length) yields 0 to 31, each of the 32 entries alike; the clamp below
+			' never applies.
+			Dim Index As Integer = rnd1.Next(ValueArr.Length)
 			If Index > ValueArr.Length - 1 Then
 				Index = ValueArr.Length - 1
 			End If
