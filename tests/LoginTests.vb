@@ -118,4 +118,34 @@ Public Class LoginTests
             Assert.Equal("23456789abcdefghijkmnpqrstuvwxyz", String.Concat(drawn.Distinct().OrderBy(Function(c) c)))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub SignUpClosesTheConnectionItOpened()
+        ' A pool of one connection: one left open by the sign-up keeps the next open from getting any.
+        Dim settings As App.Settings.SettingsLoader = TestDatabase.LocalSettings()
+        settings.DatabaseName &= ";Max Pool Size=1;Connection Timeout=2"
+        Dim saved As App.Settings.SettingsLoader = Messages.AppConstants.DefaultSettings
+        Messages.AppConstants.DefaultSettings = settings
+        Try
+            Using form As New RegistrationForms.SignUpForm(), answers As New DialogAnswerer()
+                form.Show()
+                form.MyTextBox1.Text = "dsignup"
+                form.MyTextBox2.Text = "d@example.invalid"
+                form.MyTextBox3.Text = "secret"
+                form.MyTextBox4.Text = "secret"
+                form.MyTextBox5.Text = CStr(RegistrationForms.SignUpForm.CaptchaText)
+                Try
+                    form.CommandLink1.PerformClick()
+                Catch ex As MySql.Data.MySqlClient.MySqlException
+                    ' The account lookups' SQL is hidden text, so here a lookup throws.
+                End Try
+            End Using
+            Dim manager As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
+            manager.MySqlProvider.conect(settings)
+            Assert.True(manager.TryOpen())
+            manager.IsOpen()
+        Finally
+            Messages.AppConstants.DefaultSettings = saved
+        End Try
+    End Sub
 End Class

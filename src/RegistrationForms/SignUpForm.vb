@@ -20,58 +20,63 @@ Partial Class SignUpForm
 			If CStr(CaptchaText).ToLower = MyTextBox5.Text.Trim.ToLower Then
 				Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
 				conn.MySqlProvider.conect(Messages.AppConstants.DefaultSettings)
-				If conn.TryOpen() Then
-					Dim count As Long = 0
-					count = App.Accounts.AccountDatabase.GetRecordCount(Messages.AppConstants.RegisteredCode, conn.GetMySqlConnection())
-					' Three or more records stop the sign-up before the name and e-mail lookups
-					' run.
-					If count >= 3 Then
-						Dim limitDialog As New Dialogs.AboutDialog("", "")
-						limitDialog.TopMost = True
-						limitDialog.ShowDialog()
-						CaptchaText = GetRand(4)
-						Barcode(CStr(CaptchaText))
-					ElseIf App.Accounts.AccountDatabase.ValidateLogin(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim), conn.GetMySqlConnection()) Then
-						Dim userDialog As New Dialogs.AboutDialog("", "")
-						userDialog.TopMost = True
-						userDialog.ShowDialog()
-						CaptchaText = GetRand(4)
-						Barcode(CStr(CaptchaText))
-					ElseIf App.Accounts.AccountDatabase.CheckAccountStatus(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text.Trim, MyTextBox2.Text.Trim), conn.GetMySqlConnection()) Then
-						Dim emailDialog As New Dialogs.AboutDialog("", "")
-						emailDialog.TopMost = True
-						emailDialog.ShowDialog()
-						CaptchaText = GetRand(4)
-						Barcode(CStr(CaptchaText))
-					Else
-						Try
-							Dim userKey As String = CStr(aj.DataAccess2.edx(MyTextBox1.Text))
-							userKey = userKey.Replace(Localization.AppResources.rbj(10184), "")
-							Dim result As String = CStr(Servicephp.BSService.Module1.ws.add(MyTextBox1.Text & "" & userKey & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, MyTextBox1.Text)) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text, MyTextBox2.Text)) & "" & MyTextBox3.Text.Trim & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox3.Text, MyTextBox3.Text)) & "" & CStr(Messages.AppConstants.RegisteredCode) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, "")), ""))
-							Dim resultDialog As New Dialogs.AboutDialog(result, "")
-							resultDialog.TopMost = True
-							resultDialog.ShowDialog()
+				' Finally closes the connection on every branch, also when a lookup throws.
+				Try
+					If conn.TryOpen() Then
+						Dim count As Long = 0
+						count = App.Accounts.AccountDatabase.GetRecordCount(Messages.AppConstants.RegisteredCode, conn.GetMySqlConnection())
+						' Three or more records stop the sign-up before the name and e-mail lookups
+						' run.
+						If count >= 3 Then
+							Dim limitDialog As New Dialogs.AboutDialog("", "")
+							limitDialog.TopMost = True
+							limitDialog.ShowDialog()
 							CaptchaText = GetRand(4)
 							Barcode(CStr(CaptchaText))
-							If result = "" Then
+						ElseIf App.Accounts.AccountDatabase.ValidateLogin(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim), conn.GetMySqlConnection()) Then
+							Dim userDialog As New Dialogs.AboutDialog("", "")
+							userDialog.TopMost = True
+							userDialog.ShowDialog()
+							CaptchaText = GetRand(4)
+							Barcode(CStr(CaptchaText))
+						ElseIf App.Accounts.AccountDatabase.CheckAccountStatus(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text.Trim, MyTextBox2.Text.Trim), conn.GetMySqlConnection()) Then
+							Dim emailDialog As New Dialogs.AboutDialog("", "")
+							emailDialog.TopMost = True
+							emailDialog.ShowDialog()
+							CaptchaText = GetRand(4)
+							Barcode(CStr(CaptchaText))
+						Else
+							Try
+								Dim userKey As String = CStr(aj.DataAccess2.edx(MyTextBox1.Text))
+								userKey = userKey.Replace(Localization.AppResources.rbj(10184), "")
+								Dim result As String = CStr(Servicephp.BSService.Module1.ws.add(MyTextBox1.Text & "" & userKey & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, MyTextBox1.Text)) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text, MyTextBox2.Text)) & "" & MyTextBox3.Text.Trim & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox3.Text, MyTextBox3.Text)) & "" & CStr(Messages.AppConstants.RegisteredCode) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, "")), ""))
+								Dim resultDialog As New Dialogs.AboutDialog(result, "")
+								resultDialog.TopMost = True
+								resultDialog.ShowDialog()
+								CaptchaText = GetRand(4)
+								Barcode(CStr(CaptchaText))
+								If result = "" Then
+									Me.Close()
+								End If
+							Catch ex As Exception
+								' Any failure while sending closes the form instead of offering a
+								' retry.
+								Dim errorDialog As New Dialogs.AboutDialog("", "")
+								errorDialog.TopMost = True
+								errorDialog.ShowDialog()
 								Me.Close()
-							End If
-						Catch ex As Exception
-							' Any failure while sending closes the form instead of offering a
-							' retry.
-							Dim errorDialog As New Dialogs.AboutDialog("", "")
-							errorDialog.TopMost = True
-							errorDialog.ShowDialog()
-							Me.Close()
-						End Try
+							End Try
+						End If
+					Else
+						Dim connectDialog As New Dialogs.AboutDialog("", "")
+						connectDialog.TopMost = True
+						connectDialog.ShowDialog()
+						CaptchaText = GetRand(4)
+						Barcode(CStr(CaptchaText))
 					End If
-				Else
-					Dim connectDialog As New Dialogs.AboutDialog("", "")
-					connectDialog.TopMost = True
-					connectDialog.ShowDialog()
-					CaptchaText = GetRand(4)
-					Barcode(CStr(CaptchaText))
-				End If
+				Finally
+					conn.IsOpen()
+				End Try
 			Else
 				Dim captchaDialog As New Dialogs.AboutDialog("验证码错误.. ", "")
 				captchaDialog.TopMost = True
