@@ -84,6 +84,7 @@ Friend Class ConfirmDialog
             .DrawString(Me.Text, Me.Font, textBrush, New PointF(2, 8))
         End With
 
+        textBrush.Dispose()
         fillBrush.Dispose()
         borderPen.Dispose()
     End Sub
