@@ -76,6 +76,11 @@ Namespace MainForms
 
             Dim s As New System.IO.MemoryStream()
             codeImage.Save(s, System.Drawing.Imaging.ImageFormat.Jpeg)
+            g.Dispose()
+            codeFont.Dispose()
+            blackBrush.Dispose()
+            redBrush.Dispose()
+            If pictureBox2.Image IsNot Nothing Then pictureBox2.Image.Dispose()
             pictureBox2.Image = codeImage '显示验证码
         End Sub
 

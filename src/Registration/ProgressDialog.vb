@@ -82,6 +82,11 @@ Partial Class ProgressDialog
         Next
         Dim stream As New MemoryStream()
         CodeImage.Save(stream, ImageFormat.Jpeg) '生成图片到内存中  
+        g.Dispose()
+        myfont.Dispose()
+        textBrush.Dispose()
+        digitBrush.Dispose()
+        If Me.pictureBox2.Image IsNot Nothing Then Me.pictureBox2.Image.Dispose()
         Me.pictureBox2.Image = CodeImage
         '将指定内容输出到Picturebox中 
     End Sub

@@ -159,6 +159,11 @@ Partial Class SignUpForm
 		m = New IO.MemoryStream
 		oBitmap.Save(m, System.Drawing.Imaging.ImageFormat.Jpeg)
 
+		oGraphic.Dispose()
+		oFont.Dispose()
+		oBlack.Dispose()
+		oBrush.Dispose()
+		If pictureBox2.Image IsNot Nothing Then pictureBox2.Image.Dispose()
 		pictureBox2.Image = oBitmap
 	End Sub
 
