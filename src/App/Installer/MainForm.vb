@@ -128,8 +128,11 @@ Friend Class MainForm
                     End Try
                     CreateFolder(fileName)
                     fs = File.Create(fileName, buffer.Length - 1)
-                    fs.Write(buffer, 0, buffer.Length)
-                    fs.Close()
+                    Try
+                        fs.Write(buffer, 0, buffer.Length)
+                    Finally
+                        fs.Close()
+                    End Try
                     Label1.Text = ""
                     Timer2.Enabled = True
                     Timer2.Interval = 1000
