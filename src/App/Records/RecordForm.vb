@@ -194,17 +194,21 @@ Partial Class RecordForm
                     Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
                     conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                     conn.TryOpen()
-                    If bg.DateRangeCounter.DeleteRecord(Trim(orderNo), conn.GetMySqlConnection()) Then
-                        ' The row is taken out of the grid only after DeleteRecord returns True,
-                        ' so the grid matches the database without a reload.
-                        BsDataGridView1.DataGridView1.Rows.RemoveAt(CInt(rowIndex))
-                        Dim doneDialog As New Global.Dialogs.AboutDialog("", "")
-                        doneDialog.ShowDialog()
-                    Else
-                        Dim failDialog As New Global.Dialogs.AboutDialog("", "")
-                        failDialog.ShowDialog()
-                    End If
-                    conn.IsOpen()
+                    ' Finally closes the connection also when the delete throws.
+                    Try
+                        If bg.DateRangeCounter.DeleteRecord(Trim(orderNo), conn.GetMySqlConnection()) Then
+                            ' The row is taken out of the grid only after DeleteRecord returns True,
+                            ' so the grid matches the database without a reload.
+                            BsDataGridView1.DataGridView1.Rows.RemoveAt(CInt(rowIndex))
+                            Dim doneDialog As New Global.Dialogs.AboutDialog("", "")
+                            doneDialog.ShowDialog()
+                        Else
+                            Dim failDialog As New Global.Dialogs.AboutDialog("", "")
+                            failDialog.ShowDialog()
+                        End If
+                    Finally
+                        conn.IsOpen()
+                    End Try
                 End If
             End If
         Catch ex As Exception
