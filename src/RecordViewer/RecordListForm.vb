@@ -185,17 +185,21 @@ Partial Class RecordListForm
                     Dim conn As New ConnectionManager(dt.DataFactory.ItemKind.MySql)
                     conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                     conn.TryOpen()
-                    If DatabaseGateway.ExecuteQueryStatement(Trim(BillNo), conn.GetMySqlConnection()) Then
-                        ' The row is removed only when the database reports success. The grid is
-                        ' not reloaded.
-                        BsDataGridView1.DataGridView1.Rows.RemoveAt(RowIndex)
-                        Dim SuccessDialog As New AboutDialog("删除成功", "提示")
-                        SuccessDialog.ShowDialog()
-                    Else
-                        Dim FailDialog As New AboutDialog("删除失败", "提示")
-                        FailDialog.ShowDialog()
-                    End If
-                    conn.IsOpen()
+                    ' Finally closes the connection also when the delete throws.
+                    Try
+                        If DatabaseGateway.ExecuteQueryStatement(Trim(BillNo), conn.GetMySqlConnection()) Then
+                            ' The row is removed only when the database reports success. The grid is
+                            ' not reloaded.
+                            BsDataGridView1.DataGridView1.Rows.RemoveAt(RowIndex)
+                            Dim SuccessDialog As New AboutDialog("删除成功", "提示")
+                            SuccessDialog.ShowDialog()
+                        Else
+                            Dim FailDialog As New AboutDialog("删除失败", "提示")
+                            FailDialog.ShowDialog()
+                        End If
+                    Finally
+                        conn.IsOpen()
+                    End Try
                 End If
             End If
         Catch ex As Exception
