@@ -38,7 +38,7 @@ Namespace MainForms
                     Dim seed As Integer = CInt(current.Ticks Mod 2147483647L)
                     r = New Random(seed)
                 End If
-                x = r.Next(61) + 1
+                x = r.Next(sArray.Length)
                 If x > sArray.Length - 1 Then
                     x = sArray.Length - 1
                 End If
@@ -76,6 +76,11 @@ Namespace MainForms
 
             Dim s As New System.IO.MemoryStream()
             codeImage.Save(s, System.Drawing.Imaging.ImageFormat.Jpeg)
+            g.Dispose()
+            codeFont.Dispose()
+            blackBrush.Dispose()
+            redBrush.Dispose()
+            If pictureBox2.Image IsNot Nothing Then pictureBox2.Image.Dispose()
             pictureBox2.Image = codeImage '显示验证码
         End Sub
 

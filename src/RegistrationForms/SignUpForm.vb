@@ -20,58 +20,63 @@ Partial Class SignUpForm
 			If CStr(CaptchaText).ToLower = MyTextBox5.Text.Trim.ToLower Then
 				Dim conn As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
 				conn.MySqlProvider.conect(Messages.AppConstants.DefaultSettings)
-				If conn.TryOpen() Then
-					Dim count As Long = 0
-					count = App.Accounts.AccountDatabase.GetRecordCount(Messages.AppConstants.RegisteredCode, conn.GetMySqlConnection())
-					' Three or more records stop the sign-up before the name and e-mail lookups
-					' run.
-					If count >= 3 Then
-						Dim limitDialog As New Dialogs.AboutDialog("", "")
-						limitDialog.TopMost = True
-						limitDialog.ShowDialog()
-						CaptchaText = GetRand(4)
-						Barcode(CStr(CaptchaText))
-					ElseIf App.Accounts.AccountDatabase.ValidateLogin(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim), conn.GetMySqlConnection()) Then
-						Dim userDialog As New Dialogs.AboutDialog("", "")
-						userDialog.TopMost = True
-						userDialog.ShowDialog()
-						CaptchaText = GetRand(4)
-						Barcode(CStr(CaptchaText))
-					ElseIf App.Accounts.AccountDatabase.CheckAccountStatus(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text.Trim, MyTextBox2.Text.Trim), conn.GetMySqlConnection()) Then
-						Dim emailDialog As New Dialogs.AboutDialog("", "")
-						emailDialog.TopMost = True
-						emailDialog.ShowDialog()
-						CaptchaText = GetRand(4)
-						Barcode(CStr(CaptchaText))
-					Else
-						Try
-							Dim userKey As String = CStr(aj.DataAccess2.edx(MyTextBox1.Text))
-							userKey = userKey.Replace(Localization.AppResources.rbj(10184), "")
-							Dim result As String = CStr(Servicephp.BSService.Module1.ws.add(MyTextBox1.Text & "" & userKey & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, MyTextBox1.Text)) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text, MyTextBox2.Text)) & "" & MyTextBox3.Text.Trim & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox3.Text, MyTextBox3.Text)) & "" & CStr(Messages.AppConstants.RegisteredCode) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, "")), ""))
-							Dim resultDialog As New Dialogs.AboutDialog(result, "")
-							resultDialog.TopMost = True
-							resultDialog.ShowDialog()
+				' Finally closes the connection on every branch, also when a lookup throws.
+				Try
+					If conn.TryOpen() Then
+						Dim count As Long = 0
+						count = App.Accounts.AccountDatabase.GetRecordCount(Messages.AppConstants.RegisteredCode, conn.GetMySqlConnection())
+						' Three or more records stop the sign-up before the name and e-mail lookups
+						' run.
+						If count >= 3 Then
+							Dim limitDialog As New Dialogs.AboutDialog("", "")
+							limitDialog.TopMost = True
+							limitDialog.ShowDialog()
 							CaptchaText = GetRand(4)
 							Barcode(CStr(CaptchaText))
-							If result = "" Then
+						ElseIf App.Accounts.AccountDatabase.ValidateLogin(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim), conn.GetMySqlConnection()) Then
+							Dim userDialog As New Dialogs.AboutDialog("", "")
+							userDialog.TopMost = True
+							userDialog.ShowDialog()
+							CaptchaText = GetRand(4)
+							Barcode(CStr(CaptchaText))
+						ElseIf App.Accounts.AccountDatabase.CheckAccountStatus(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text.Trim, MyTextBox2.Text.Trim), conn.GetMySqlConnection()) Then
+							Dim emailDialog As New Dialogs.AboutDialog("", "")
+							emailDialog.TopMost = True
+							emailDialog.ShowDialog()
+							CaptchaText = GetRand(4)
+							Barcode(CStr(CaptchaText))
+						Else
+							Try
+								Dim userKey As String = CStr(aj.DataAccess2.edx(MyTextBox1.Text))
+								userKey = userKey.Replace(Localization.AppResources.rbj(10184), "")
+								Dim result As String = CStr(Servicephp.BSService.Module1.ws.add(MyTextBox1.Text & "" & userKey & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, MyTextBox1.Text)) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text, MyTextBox2.Text)) & "" & MyTextBox3.Text.Trim & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox3.Text, MyTextBox3.Text)) & "" & CStr(Messages.AppConstants.RegisteredCode) & "" & CStr(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text, "")), ""))
+								Dim resultDialog As New Dialogs.AboutDialog(result, "")
+								resultDialog.TopMost = True
+								resultDialog.ShowDialog()
+								CaptchaText = GetRand(4)
+								Barcode(CStr(CaptchaText))
+								If result = "" Then
+									Me.Close()
+								End If
+							Catch ex As Exception
+								' Any failure while sending closes the form instead of offering a
+								' retry.
+								Dim errorDialog As New Dialogs.AboutDialog("", "")
+								errorDialog.TopMost = True
+								errorDialog.ShowDialog()
 								Me.Close()
-							End If
-						Catch ex As Exception
-							' Any failure while sending closes the form instead of offering a
-							' retry.
-							Dim errorDialog As New Dialogs.AboutDialog("", "")
-							errorDialog.TopMost = True
-							errorDialog.ShowDialog()
-							Me.Close()
-						End Try
+							End Try
+						End If
+					Else
+						Dim connectDialog As New Dialogs.AboutDialog("", "")
+						connectDialog.TopMost = True
+						connectDialog.ShowDialog()
+						CaptchaText = GetRand(4)
+						Barcode(CStr(CaptchaText))
 					End If
-				Else
-					Dim connectDialog As New Dialogs.AboutDialog("", "")
-					connectDialog.TopMost = True
-					connectDialog.ShowDialog()
-					CaptchaText = GetRand(4)
-					Barcode(CStr(CaptchaText))
-				End If
+				Finally
+					conn.IsOpen()
+				End Try
 			Else
 				Dim captchaDialog As New Dialogs.AboutDialog("验证码错误.. ", "")
 				captchaDialog.TopMost = True
@@ -99,9 +104,9 @@ Partial Class SignUpForm
 				Dim Seed As Integer = CInt(NowTime.Ticks Mod 2147483647L)
 				rnd1 = New Random(Seed)
 			End If
-			' Next(61) + 1 yields 1 to 61; anything past the last of the 32 entries is clamped to
-			' it below.
-			Dim Index As Integer = rnd1.Next(61) + 1
+			' Next(ValueArr.Length) yields 0 to 31, each of the 32 entries alike; the clamp below
+			' never applies.
+			Dim Index As Integer = rnd1.Next(ValueArr.Length)
 			If Index > ValueArr.Length - 1 Then
 				Index = ValueArr.Length - 1
 			End If
@@ -154,6 +159,11 @@ Partial Class SignUpForm
 		m = New IO.MemoryStream
 		oBitmap.Save(m, System.Drawing.Imaging.ImageFormat.Jpeg)
 
+		oGraphic.Dispose()
+		oFont.Dispose()
+		oBlack.Dispose()
+		oBrush.Dispose()
+		If pictureBox2.Image IsNot Nothing Then pictureBox2.Image.Dispose()
 		pictureBox2.Image = oBitmap
 	End Sub
 
