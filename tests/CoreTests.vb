@@ -173,7 +173,7 @@ Public Class CoreTests
         Try
             Native.Ini.IniFileAccess.WriteValue(file, "BarcodeType", "Name3", "B third")
             Native.Ini.IniFileAccess.WriteValue(file, "BarcodeType", "Printer", "B printer")
-            Messages.AppConstants.ShowAppNotice()
+            Messages.AppConstants.LoadBarcodeTypeNames()
             Assert.Equal("B third", Messages.AppConstants.BarcodeTypeNames.Name3)
             Assert.Equal("B printer", Messages.AppConstants.BarcodeTypeNames.PrinterName)
         Finally
@@ -186,7 +186,7 @@ Public Class CoreTests
         Dim secret As String = Messages.AppConstants.ConcatenateValues("账号 b-42", "key")
         Assert.NotEqual("账号 b-42", secret)
         Assert.Equal(secret, Messages.AppConstants.ConcatenateValues("账号 b-42", "key"))
-        Assert.Equal("账号 b-42", Messages.AppConstants.dnd(secret, "key"))
-        Assert.Equal("", Messages.AppConstants.dnd("", "key"))
+        Assert.Equal("账号 b-42", Messages.AppConstants.DecryptValue(secret, "key"))
+        Assert.Equal("", Messages.AppConstants.DecryptValue("", "key"))
     End Sub
 End Class

@@ -149,7 +149,7 @@ Public Class MainWindowTests
             Dim parse As Func(Of String, String) = Function(frame) CStr(Invoke(GetType(App.Main.MainForm), main, "ParseMessage", frame))
             ' "0012.50" reversed: the 7-character part gives the weight, also kept as the reading.
             Assert.Equal("12.5", parse("=05.2100=05.2100"))
-            Assert.Equal("12.5", Messages.AppConstants.Value)
+            Assert.Equal("12.5", Messages.AppConstants.ScaleReading)
             ' A part of another length gives the "no reading" answer.
             Assert.Equal(Localization.AppResources.GetString(3946), parse("=05.21"))
         End Using

@@ -171,7 +171,7 @@ Public Class ScanStationTests
             form.checkBox2.Checked = True
             Assert.True(form.refreshTimer.Enabled)
             Assert.Equal(100, form.refreshTimer.Interval)
-            Messages.AppConstants.Value = "3.75"
+            Messages.AppConstants.ScaleReading = "3.75"
             Raise(GetType(Timer), form.refreshTimer, "OnTick", EventArgs.Empty)
             Assert.Equal("3.75", form.customTextBox1.Text)
             form.checkBox2.Checked = False
@@ -187,7 +187,7 @@ Public Class ScanStationTests
         ' is "", so DrawLabel's first kind (a line) takes each element and the barcode kind is not
         ' reached. Checked: DrawLabel paints the template's page area white, draws the element's
         ' line and leaves the rest of the page alone.
-        Dim template As New Messages.AppConstants.FormState With {.PageSize = New Size(200, 100)}
+        Dim template As New Messages.AppConstants.LabelTemplate With {.PageSize = New Size(200, 100)}
         ReDim template.Records(1)
         template.Records(1).Kind = ""
         template.Records(1).StartPoint = New Point(0, 50)

@@ -55,12 +55,12 @@ Public Class SettingsDialogTests
     <Fact>
     Public Sub ScaleWeightIsTakenOnlyFromASevenCharacterPartOfTheReversedFrame()
         Using form As New SerialTerminal.SerialMonitorForm()
-            Messages.AppConstants.Value = "old"
+            Messages.AppConstants.ScaleReading = "old"
             Assert.Equal("", CallPrivate(form, "ParseReading", "5.21=0.3=x"))
             Assert.Equal("", CallPrivate(form, "ParseReading", "=05.21000"))
-            Assert.Equal("old", Messages.AppConstants.Value)
+            Assert.Equal("old", Messages.AppConstants.ScaleReading)
             Assert.Equal("12.5", CallPrivate(form, "ParseReading", "05.2100="))
-            Assert.Equal("12.5", Messages.AppConstants.Value)
+            Assert.Equal("12.5", Messages.AppConstants.ScaleReading)
         End Using
     End Sub
 

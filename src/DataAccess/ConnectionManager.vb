@@ -61,18 +61,18 @@ Partial Class ConnectionManager
     ''' </summary>
     Sub LoadSettings()
         ' Only MySqlProvider receives these settings; the SQL Server and Access providers are not
-        ' configured here. Each value is read first and then passed through dnd with the same
+        ' configured here. Each value is read first and then passed through DecryptValue with the same
         ' second argument, so conect gets the processed values.
         contractNo = Localization.AppResources.rbj(41576)
         serverIp = Localization.AppResources.rbj(41996)
         databaseName = Localization.AppResources.rbj(42128)
         loginName = Localization.AppResources.rbj(42292)
         loginPassword = Localization.AppResources.rbj(42488)
-        contractNo = Messages.AppConstants.dnd(contractNo, Localization.AppResources.rbj(14878))
-        serverIp = Messages.AppConstants.dnd(serverIp, Localization.AppResources.rbj(14878))
-        databaseName = Messages.AppConstants.dnd(databaseName, Localization.AppResources.rbj(14878))
-        loginPassword = Messages.AppConstants.dnd(loginPassword, Localization.AppResources.rbj(14878))
-        loginName = Messages.AppConstants.dnd(loginName, Localization.AppResources.rbj(14878))
+        contractNo = Messages.AppConstants.DecryptValue(contractNo, Localization.AppResources.rbj(14878))
+        serverIp = Messages.AppConstants.DecryptValue(serverIp, Localization.AppResources.rbj(14878))
+        databaseName = Messages.AppConstants.DecryptValue(databaseName, Localization.AppResources.rbj(14878))
+        loginPassword = Messages.AppConstants.DecryptValue(loginPassword, Localization.AppResources.rbj(14878))
+        loginName = Messages.AppConstants.DecryptValue(loginName, Localization.AppResources.rbj(14878))
         CType(MySqlProvider, dv.DataBinder).conect(CStr(contractNo), CStr(serverIp), CStr(databaseName), CStr(loginName), CStr(loginPassword))
     End Sub
 

@@ -27,7 +27,7 @@ Class LoginForm
                 If isboundry Then
                     ' This must be set before Close, or FormClosing would cancel the close.
                     isreason = True
-                    Messages.AppConstants.dnp("The account is not exit")
+                    Messages.AppConstants.WriteDebugMessage("The account is not exit")
                     Me.Close()
                 Else
                     Label3.Text = Localization.AppResources.rbj(47392)
@@ -60,7 +60,7 @@ Class LoginForm
             Dim iso As Boolean = Messages.AppConstants.ConcatenateValues(Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd
             If iso Then
                 isreason = True
-                Messages.AppConstants.dnp("The account is not exit")
+                Messages.AppConstants.WriteDebugMessage("The account is not exit")
                 Me.Close()
             Else
                 Label3.Text = Localization.AppResources.rbj(47392)

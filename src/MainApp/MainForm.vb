@@ -6,7 +6,7 @@ Partial Class MainForm
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
 
-        Messages.AppConstants.ShowAppNotice()
+        Messages.AppConstants.LoadBarcodeTypeNames()
         LoadPrinters()
         MyTextBox1.Text = Messages.AppConstants.BarcodeTypeNames.Name1
         MyTextBox2.Text = Messages.AppConstants.BarcodeTypeNames.Name2
@@ -32,7 +32,7 @@ Partial Class MainForm
         IniFileAccess.WriteValue(Application.StartupPath & "\Settings.ini", "BarcodeType", "Printer", MyComboBox1.Text)
         ' This is called only after all six writes. Load makes the same call before reading
         ' BarcodeTypeNames.
-        Messages.AppConstants.ShowAppNotice()
+        Messages.AppConstants.LoadBarcodeTypeNames()
 
         Dim dialog As New Dialogs.AboutDialog("保存成功", "提示")
         dialog.ShowDialog()

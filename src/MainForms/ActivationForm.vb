@@ -139,7 +139,7 @@ Namespace MainForms
                 End If
             Catch ex As Exception
             End Try
-            AppConstants.dmz()
+            AppConstants.LoadIniSettings()
             Timer1.Enabled = True
         End Sub
 

@@ -30,7 +30,7 @@ Namespace Messages
         ''' <summary>
         ''' The connection that the setup dialog configures and tests.
         ''' </summary>
-        Public Shared dmi As New DataAccess.ConnectionManager()
+        Public Shared SetupConnection As New DataAccess.ConnectionManager()
 #End Region
 
 #Region "Identity"
@@ -62,7 +62,7 @@ Namespace Messages
         ''' <summary>
         ''' The last scale reading.
         ''' </summary>
-        Public Shared Value As String = ""
+        Public Shared ScaleReading As String = ""
 #End Region
 
 #Region "INI-backed settings"
@@ -86,7 +86,7 @@ Namespace Messages
         Public Shared EntryMode As String = ""
         Public Shared VerifyItemFlag As String = ""
 
-        Public Shared Sub ShowAppNotice()
+        Public Shared Sub LoadBarcodeTypeNames()
             Dim file As String = Application.StartupPath & "\Settings.ini"
             BarcodeTypeNames.Name1 = Native.Ini.IniFileAccess.ReadValue(file, "BarcodeType", "Name1", "")
             BarcodeTypeNames.Name2 = Native.Ini.IniFileAccess.ReadValue(file, "BarcodeType", "Name2", "")
@@ -99,7 +99,7 @@ Namespace Messages
         ''' <summary>
         ''' Reloads the settings that App.Configuration.SettingsForm writes.
         ''' </summary>
-        Public Shared Sub ResetDataSource()
+        Public Shared Sub LoadScanStationSettings()
             Dim file As String = Application.StartupPath & Localization.AppResources.GetString(3770)
             Dim section As String = Localization.AppResources.GetString(6430)
             OperatorCodeLength = CInt(Val(Native.Ini.IniFileAccess.ReadValue(file, section, Localization.AppResources.GetString(6446), "")))
@@ -112,9 +112,9 @@ Namespace Messages
         ''' <summary>
         ''' Loads every INI-backed setting at start.
         ''' </summary>
-        Public Shared Sub dmz()
-            ShowAppNotice()
-            ResetDataSource()
+        Public Shared Sub LoadIniSettings()
+            LoadBarcodeTypeNames()
+            LoadScanStationSettings()
         End Sub
 #End Region
 
@@ -140,7 +140,7 @@ Namespace Messages
         ''' <summary>
         ''' A label template: the page size and its elements from index 1.
         ''' </summary>
-        Public Structure FormState
+        Public Structure LabelTemplate
             Public PageSize As Size
             Public Records() As TemplateElement
         End Structure
@@ -157,7 +157,7 @@ Namespace Messages
         ''' <summary>
         ''' Decrypts what ConcatenateValues gave for the same key; an empty value stays empty.
         ''' </summary>
-        Public Shared Function dnd(ByVal value As String, ByVal key As String) As String
+        Public Shared Function DecryptValue(ByVal value As String, ByVal key As String) As String
             If value = "" Then
                 Return ""
             End If
@@ -182,7 +182,7 @@ Namespace Messages
             Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & "\Settings.ini", "Machine", "Code", code)
         End Sub
 
-        Public Shared Sub dnp(ByVal message As String)
+        Public Shared Sub WriteDebugMessage(ByVal message As String)
             Debug.WriteLine(message)
         End Sub
 #End Region

@@ -141,7 +141,7 @@ Partial Class SerialMonitorForm
                     ' characters long. Anything else falls through to the fallback return.
                     If st(i).Length = 7 Then
                         value = Val(st(i))
-                        Messages.AppConstants.Value = value.ToString()
+                        Messages.AppConstants.ScaleReading = value.ToString()
                         value = Val(st(i))
                         Return value.ToString()
                     End If

@@ -32,7 +32,7 @@ Partial Friend Class SettingsForm
         TextBox1.Text = textBox1Setting
         TextBox2.Text = textBox2Setting
         ' This runs before ShowValues and the EntryMode and VerifyItemFlag checks, which read Messages.AppConstants.
-        Messages.AppConstants.ResetDataSource()
+        Messages.AppConstants.LoadScanStationSettings()
         ShowValues()
         If Messages.AppConstants.EntryMode = Localization.AppResources.GetString(3548) Then
             CheckBox3.Checked = True
@@ -136,7 +136,7 @@ Partial Friend Class SettingsForm
         Native.Ini.IniFileAccess.WriteValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(6578), CStr(IIf(CheckBox4.Checked, Localization.AppResources.GetString(3548), Localization.AppResources.GetString(3946))))
         ' This follows the writes, so later reads of Messages.AppConstants come after the new values are
         ' in the file.
-        Messages.AppConstants.ResetDataSource()
+        Messages.AppConstants.LoadScanStationSettings()
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click

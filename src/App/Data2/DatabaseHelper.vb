@@ -160,7 +160,7 @@ Namespace App.Data2
         End Function
 
         Friend Shared Function GetResource(ByVal value As Object, ByVal key As Object) As Object
-            Return Messages.AppConstants.dnd(value, key)
+            Return Messages.AppConstants.DecryptValue(value, key)
         End Function
 
         Friend Shared Function ConcatenateAll(ByVal parts As Object) As Object

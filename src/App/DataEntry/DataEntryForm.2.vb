@@ -166,7 +166,7 @@ Namespace App.DataEntry
         End Function
 
         Private Sub SetStatusText(ByVal sender As Object, ByVal e As EventArgs) Handles refreshTimer.Tick
-            SetTextBoxText(GetNameTextBox(Me), FormatValue(ParseNumber(Messages.AppConstants.Value), Localization.AppResources.rbj(23862)))
+            SetTextBoxText(GetNameTextBox(Me), FormatValue(ParseNumber(Messages.AppConstants.ScaleReading), Localization.AppResources.rbj(23862)))
         End Sub
 
         Private Sub OnSettingChanged(ByVal sender As Object, ByVal e As EventArgs) Handles checkBox2.CheckedChanged

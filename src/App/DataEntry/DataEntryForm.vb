@@ -9,7 +9,7 @@ Namespace App.DataEntry
         Friend WithEvents refreshTimer As System.Windows.Forms.Timer
 
         Private _currentPage As Long
-        Private _importData As Messages.AppConstants.FormState
+        Private _importData As Messages.AppConstants.LabelTemplate
         Private _importData2 As Object = New SideSingleTemplate.MDImportData()
         Private _barcodeGenerator As Object
 

@@ -200,7 +200,7 @@ Partial Class BarcodeForm
     End Function
 
     Private Sub OnSettingsChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        MyTextBox1.Text = Format(ParseNumber(Messages.AppConstants.Value), Localization.AppResources.GetString(23862))
+        MyTextBox1.Text = Format(ParseNumber(Messages.AppConstants.ScaleReading), Localization.AppResources.GetString(23862))
     End Sub
 
     Private Sub OnProgressTick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged

@@ -19,7 +19,7 @@ Partial Friend Class BarcodeForm
     Private _lastRecordId As Long
     Private _currentOffset As Long
     Private _lastMousePosition As System.Drawing.Point
-    Private _barcodeData As Messages.AppConstants.FormState
+    Private _barcodeData As Messages.AppConstants.LabelTemplate
     Private _importData As Object = New SideSingleTemplate.MDImportData()
     Private _pageIndex As Long = 0
     Private _currentRecord2 As Object = New OutboundData.OutboundRecord()

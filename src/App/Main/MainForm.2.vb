@@ -142,7 +142,7 @@ Partial Class MainForm
                 System.Threading.Thread.Sleep(100)
                 data = CStr(GetDesignerTimer(Me).ReadExisting())
                 GetDesignerTimer(Me).DiscardInBuffer()
-                Messages.AppConstants.Value = ParseMessage(data)
+                Messages.AppConstants.ScaleReading = ParseMessage(data)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -167,7 +167,7 @@ Partial Class MainForm
                         ' Val reads only the leading number: a part starting "12.50" gives 12.5,
                         ' returned as "12.5". A part starting with a letter gives 0.
                         value = Val(parts(index))
-                        Messages.AppConstants.Value = value.ToString()
+                        Messages.AppConstants.ScaleReading = value.ToString()
                         value = Val(parts(index))
                         Return value.ToString()
                     End If

@@ -348,7 +348,7 @@ Namespace App.Main
         End Function
 
         Private Shared Sub ReleaseObject(ByVal message As String)
-            Messages.AppConstants.dnp(message)
+            Messages.AppConstants.WriteDebugMessage(message)
         End Sub
 
         Private Shared Sub EndApplication()

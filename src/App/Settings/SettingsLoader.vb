@@ -42,7 +42,7 @@ Namespace App.Settings
         End Sub
 
         Friend Shared Function GetResourceValue(ByVal key As Object, ByVal section As Object) As Object
-            Return Messages.AppConstants.dnd(key, section)
+            Return Messages.AppConstants.DecryptValue(key, section)
         End Function
 
         Friend Shared Function GetLength(ByVal value As Object) As Integer

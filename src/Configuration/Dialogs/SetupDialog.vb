@@ -11,13 +11,13 @@ Friend Class SetupDialog
         Me.TextBox2.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "sjr", "")
         Me.TextBox3.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "phone", "")
         Me.TextBox5.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "yundanhao", "")
-        ' The weight value is read through dnd and written through ConcatenateValues, both with resource 32184;
+        ' The weight value is read through DecryptValue and written through ConcatenateValues, both with resource 32184;
         ' change the two calls together or saved values will not load back.
-        Me.TextBox4.Text = Messages.AppConstants.dnd(Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "weight", ""), Localization.AppResources.rbj(32184))
+        Me.TextBox4.Text = Messages.AppConstants.DecryptValue(Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "weight", ""), Localization.AppResources.rbj(32184))
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Ok = CType(Messages.AppConstants.dmi, DataAccess.ConnectionManager).TryOpen()
+        Ok = CType(Messages.AppConstants.SetupConnection, DataAccess.ConnectionManager).TryOpen()
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
@@ -52,11 +52,11 @@ Friend Class SetupDialog
             ' handler report failure.
             Ok = False
             Try
-                CType(Messages.AppConstants.dmi, DataAccess.ConnectionManager).IsOpen()
+                CType(Messages.AppConstants.SetupConnection, DataAccess.ConnectionManager).IsOpen()
             Catch ex As Exception
             End Try
             ' The data layer gets the weight as typed; only the INI copy goes through ConcatenateValues.
-            CType(CType(Messages.AppConstants.dmi, DataAccess.ConnectionManager).SqlProvider, dw.ReportSender).conect(Trim(Me.TextBox1.Text), Trim(Me.TextBox2.Text), Trim(Me.TextBox3.Text), Trim(Me.TextBox4.Text), Trim(Me.TextBox5.Text))
+            CType(CType(Messages.AppConstants.SetupConnection, DataAccess.ConnectionManager).SqlProvider, dw.ReportSender).conect(Trim(Me.TextBox1.Text), Trim(Me.TextBox2.Text), Trim(Me.TextBox3.Text), Trim(Me.TextBox4.Text), Trim(Me.TextBox5.Text))
             BackgroundWorker1.WorkerReportsProgress = True
             BackgroundWorker1.WorkerSupportsCancellation = True
             ' RunWorkerAsync throws while the worker is busy, so repeat clicks during a test start
@@ -71,7 +71,7 @@ Friend Class SetupDialog
 
     Private Sub CommandLink2_Click(sender As Object, e As EventArgs) Handles CommandLink2.Click
         If validator1.Validate() = True Then
-            CType(CType(Messages.AppConstants.dmi, DataAccess.ConnectionManager).SqlProvider, dw.ReportSender).conect(Trim(Me.TextBox1.Text), Trim(Me.TextBox2.Text), Trim(Me.TextBox3.Text), Trim(Me.TextBox4.Text), Trim(Me.TextBox5.Text))
+            CType(CType(Messages.AppConstants.SetupConnection, DataAccess.ConnectionManager).SqlProvider, dw.ReportSender).conect(Trim(Me.TextBox1.Text), Trim(Me.TextBox2.Text), Trim(Me.TextBox3.Text), Trim(Me.TextBox4.Text), Trim(Me.TextBox5.Text))
             ' This path saves without testing the connection.
             WriteInputLog()
             Dim kjfk As New Global.Dialogs.AboutDialog(Localization.AppResources.rbj(32236), "提示信息")
