@@ -35,8 +35,8 @@ Public Class AccountDialogTests
 
     <Fact>
     Public Sub ChangePasswordRefusesANewPasswordThatDiffersFromItsConfirmation()
-        Using dialog As New Registration.ProgressDialog()
-            Dim validator As Itboy.Components.Validator = CType(GetType(Registration.ProgressDialog).GetProperty("validator1", Hidden).GetValue(dialog), Itboy.Components.Validator)
+        Using dialog As New Registration.ChangePasswordDialog()
+            Dim validator As Itboy.Components.Validator = CType(GetType(Registration.ChangePasswordDialog).GetProperty("validator1", Hidden).GetValue(dialog), Itboy.Components.Validator)
             dialog.MyTextBox1.Text = "old-pass"
             dialog.MyTextBox3.Text = "new-pass"
             dialog.MyTextBox4.Text = "new-pazz"

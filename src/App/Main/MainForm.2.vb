@@ -195,7 +195,7 @@ Partial Class MainForm
     End Sub
 
     Private Sub OnOpenDialogThree(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 修改密码ToolStripMenuItem.Click
-        Dim dialog As New Registration.ProgressDialog()
+        Dim dialog As New Registration.ChangePasswordDialog()
         dialog.ShowDialog()
     End Sub
 

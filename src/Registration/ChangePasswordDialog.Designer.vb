@@ -2,7 +2,7 @@ Imports Localization
 
 Namespace Registration
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class ProgressDialog
+Partial Class ChangePasswordDialog
     Inherits BorderlessWindow.TitleBarForm
 
     'Form 重写 Dispose，以清理组件列表。
@@ -199,7 +199,7 @@ Partial Class ProgressDialog
         Me.MyTextBox5.Size = New System.Drawing.Size(111, 29)
         Me.MyTextBox5.TabIndex = 3
         '
-        'ProgressDialog
+        'ChangePasswordDialog
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font

@@ -6,7 +6,7 @@ Imports Servicephp.ServiceReference1
 Imports Localization
 
 Namespace Registration
-Partial Class ProgressDialog
+Partial Class ChangePasswordDialog
     Inherits BorderlessWindow.TitleBarForm
     ''' <summary>
     ''' Shared holder for the captcha text on display; it is replaced on load, on image click and
@@ -14,7 +14,7 @@ Partial Class ProgressDialog
     ''' </summary>
     Public Shared GeneratedCode As Object = ""
 
-    Private Sub ProgressDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ChangePasswordDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.WindowBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         GeneratedCode = GetVerifyCode(4)
         GetImage(CStr(GeneratedCode))
