@@ -7,10 +7,10 @@ Partial Class SignUpForm
 	''' </summary>
 	Public Shared CaptchaText As Object = ""
 
-	Private Sub TextBox1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+	Private Sub SignUpForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 		WindowBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
 		CaptchaText = GetRand(4)
-		Barcode(CStr(CaptchaText))
+		DrawCaptchaImage(CStr(CaptchaText))
 	End Sub
 
 	Private Sub CommandLink1_Click(sender As Object, e As EventArgs) Handles CommandLink1.Click
@@ -32,19 +32,19 @@ Partial Class SignUpForm
 							limitDialog.TopMost = True
 							limitDialog.ShowDialog()
 							CaptchaText = GetRand(4)
-							Barcode(CStr(CaptchaText))
+							DrawCaptchaImage(CStr(CaptchaText))
 						ElseIf App.Accounts.AccountDatabase.ValidateLogin(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim), conn.GetMySqlConnection()) Then
 							Dim userDialog As New Dialogs.AboutDialog("", "")
 							userDialog.TopMost = True
 							userDialog.ShowDialog()
 							CaptchaText = GetRand(4)
-							Barcode(CStr(CaptchaText))
+							DrawCaptchaImage(CStr(CaptchaText))
 						ElseIf App.Accounts.AccountDatabase.CheckAccountStatus(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text.Trim, MyTextBox2.Text.Trim), conn.GetMySqlConnection()) Then
 							Dim emailDialog As New Dialogs.AboutDialog("", "")
 							emailDialog.TopMost = True
 							emailDialog.ShowDialog()
 							CaptchaText = GetRand(4)
-							Barcode(CStr(CaptchaText))
+							DrawCaptchaImage(CStr(CaptchaText))
 						Else
 							Try
 								Dim userKey As String = CStr(aj.DataAccess2.edx(MyTextBox1.Text))
@@ -54,7 +54,7 @@ Partial Class SignUpForm
 								resultDialog.TopMost = True
 								resultDialog.ShowDialog()
 								CaptchaText = GetRand(4)
-								Barcode(CStr(CaptchaText))
+								DrawCaptchaImage(CStr(CaptchaText))
 								If result = "" Then
 									Me.Close()
 								End If
@@ -72,7 +72,7 @@ Partial Class SignUpForm
 						connectDialog.TopMost = True
 						connectDialog.ShowDialog()
 						CaptchaText = GetRand(4)
-						Barcode(CStr(CaptchaText))
+						DrawCaptchaImage(CStr(CaptchaText))
 					End If
 				Finally
 					conn.IsOpen()
@@ -82,7 +82,7 @@ Partial Class SignUpForm
 				captchaDialog.TopMost = True
 				captchaDialog.ShowDialog()
 				CaptchaText = GetRand(4)
-				Barcode(CStr(CaptchaText))
+				DrawCaptchaImage(CStr(CaptchaText))
 			End If
 		End If
 	End Sub
@@ -125,7 +125,7 @@ Partial Class SignUpForm
 		Return CodeStr
 	End Function
 
-	Private Sub Barcode(ByVal str As String)
+	Private Sub DrawCaptchaImage(ByVal str As String)
 		Dim iWidth As Integer
 		Dim oBitmap As Bitmap
 		Dim oGraphic As Graphics
@@ -169,7 +169,7 @@ Partial Class SignUpForm
 
 	Private Sub pictureBox2_Click(sender As Object, e As EventArgs) Handles pictureBox2.Click
 		CaptchaText = GetRand(4)
-		Barcode(CStr(CaptchaText))
+		DrawCaptchaImage(CStr(CaptchaText))
 	End Sub
 
 End Class
