@@ -22,7 +22,7 @@ Friend Class MainForm
     Private totalByte As Long = 0
     Private DbIfo As ImportPackage
     Private upData As UPDataStructure.ImportData = New UPDataStructure.ImportData()
-    Private state As StartupState
+    Private state As UpdatePackagePart
 
     Declare Function ReleaseCapture Lib "user32" Alias "ReleaseCapture" () As Boolean
     Declare Function SendMessage Lib "user32" Alias "SendMessage" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
@@ -67,13 +67,13 @@ Friend Class MainForm
     End Structure
 
     '窗体关闭
-    Private Sub exitform(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MainForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Timer3.Enabled = False
         Timer1.Enabled = False
         Timer2.Enabled = False
     End Sub
     '窗体加载
-    Private Sub dbbak_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         DbIfo._files = New FileEntry(0) {}
         DBCONN.MySqlProvider.conect(AppConstants.DefaultSettings)
@@ -96,8 +96,8 @@ Friend Class MainForm
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        state = New StartupState()
-        state = LoadImportData("", CStr(chunkIndex))
+        state = New UpdatePackagePart()
+        state = LoadPackagePart("", CStr(chunkIndex))
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
@@ -105,8 +105,8 @@ Friend Class MainForm
         Dim offset As Long
         Dim i As Integer
         Dim dialog As AboutDialog
-        If state.Label <> "" Then
-            chunks(CInt(chunkIndex))._data = CType(state.Owner, Byte())
+        If state.Name <> "" Then
+            chunks(CInt(chunkIndex))._data = CType(state.PartData, Byte())
             totalByte = totalByte + chunks(CInt(chunkIndex))._data.Length
             Label1.Text = "" & chunkIndex.ToString() & ""
             ProgressBar1.Value = CInt(chunkIndex)
@@ -151,14 +151,14 @@ Friend Class MainForm
         End If
     End Sub
 
-    Public Function LoadImportData(ByVal packageName As String, ByVal partId As String) As StartupState
-        Dim record As StartupState
+    Public Function LoadPackagePart(ByVal packageName As String, ByVal partId As String) As UpdatePackagePart
+        Dim record As UpdatePackagePart
         Dim retBoolean As Boolean
         Dim _MySqlConnection As MySqlConnection
         Dim strsql As String
         Dim MySqlComm As MySqlCommand
         Dim ReaderTable As MySqlDataReader
-        record = New StartupState()
+        record = New UpdatePackagePart()
         retBoolean = DBCONN.IsConnected()
         If (retBoolean) Then
             _MySqlConnection = DBCONN.GetMySqlConnection()
@@ -166,12 +166,12 @@ Friend Class MainForm
             MySqlComm = New MySqlCommand(strsql, _MySqlConnection)
             ReaderTable = MySqlComm.ExecuteReader
             If (ReaderTable.Read() = True) Then
-                record.ElapsedTicks = CLng(ReaderTable.GetValue(0))
-                record.Label = CStr(ReaderTable.GetValue(1))
-                record.Offset = CLng(ReaderTable.GetValue(2))
+                record.Number = CLng(ReaderTable.GetValue(0))
+                record.Name = CStr(ReaderTable.GetValue(1))
+                record.Size = CLng(ReaderTable.GetValue(2))
                 record.Title = CStr(ReaderTable.GetValue(3))
-                record.Owner = CType(ReaderTable.GetValue(4), Byte())
-                record.Caption = CStr(ReaderTable.GetValue(5))
+                record.PartData = CType(ReaderTable.GetValue(4), Byte())
+                record.ReleaseNotes = CStr(ReaderTable.GetValue(5))
             Else
                 ReaderTable.Close()
                 Return record
@@ -238,11 +238,11 @@ Friend Class MainForm
     End Sub
 
     Private Sub Timer3_Tick(sender As Object, e As EventArgs) Handles Timer3.Tick
-        Dim info As StartupState
+        Dim info As UpdatePackagePart
         Timer3.Enabled = False
-        info = New StartupState()
-        info = LoadImportData("", "")
-        MyTextBox1.Text = info.Caption
+        info = New UpdatePackagePart()
+        info = LoadPackagePart("", "")
+        MyTextBox1.Text = info.ReleaseNotes
         Timer1.Enabled = True
         Timer1.Interval = 100
     End Sub
@@ -291,15 +291,15 @@ Friend Class MainForm
     End Sub
 
     Private Sub BackgroundWorker3_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker3.RunWorkerCompleted
-        Dim info As StartupState
+        Dim info As UpdatePackagePart
         If connected Then
             If noUpdate Then
                 Label1.Text = ""
             Else
                 Label1.Text = ""
-                info = New StartupState()
-                info = LoadImportData("", "")
-                MyTextBox1.Text = info.Caption
+                info = New UpdatePackagePart()
+                info = LoadPackagePart("", "")
+                MyTextBox1.Text = info.ReleaseNotes
                 CommandLink1.Enabled = True
                 DBCONN.IsOpen()
             End If

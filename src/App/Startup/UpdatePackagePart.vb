@@ -3,12 +3,12 @@ Namespace App.Startup
     ''' One row of the online updater's package table: its number, name, size, title, the bytes
     ''' of one part of the package, and the release notes.
     ''' </summary>
-    Friend Structure StartupState
-        Public ElapsedTicks As Long
-        Public Label As String
-        Public Offset As Long
+    Friend Structure UpdatePackagePart
+        Public Number As Long
+        Public Name As String
+        Public Size As Long
         Public Title As String
-        Public Owner As Byte()
-        Public Caption As String
+        Public PartData As Byte()
+        Public ReleaseNotes As String
     End Structure
 End Namespace
