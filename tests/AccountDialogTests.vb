@@ -1,6 +1,6 @@
 
 ''' <summary>
-''' Issue K: the account dialogs (lock screen, change password, renewal order).
+''' The account dialogs (lock screen, change password, renewal order).
 ''' </summary>
 Public Class AccountDialogTests
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance

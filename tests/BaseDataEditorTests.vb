@@ -1,6 +1,6 @@
 
 ''' <summary>
-''' Issue I: the base-data editors driven through their own buttons against the local MariaDB.
+''' The base-data editors driven through their own buttons against the local MariaDB.
 ''' Message and confirmation dialogs are answered OK as they appear. Rows use unique keys and are
 ''' removed through the editors themselves.
 ''' </summary>

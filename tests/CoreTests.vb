@@ -1,7 +1,7 @@
 Imports MySql.Data.MySqlClient
 
 ''' <summary>
-''' Issue B: the shared core (connections, data access, INI, cipher) against the local MariaDB.
+''' The shared core (connections, data access, INI, cipher) against the local MariaDB.
 ''' Rows use unique keys and far-future dates and are removed at the end.
 ''' </summary>
 Public Class CoreTests

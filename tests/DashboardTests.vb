@@ -1,7 +1,7 @@
 Imports MySql.Data.MySqlClient
 
 ''' <summary>
-''' Issue F: the dashboard's two day counts, bg.DateRangeCounter and the paged grid, against the
+''' The dashboard's two day counts, bg.DateRangeCounter and the paged grid, against the
 ''' local MariaDB. Rows carry the prefix "FG-" and dates in the year 2613, and are removed at the end.
 ''' </summary>
 Public Class DashboardTests

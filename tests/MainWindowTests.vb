@@ -1,6 +1,6 @@
 
 ''' <summary>
-''' Issue E: the main window (App.Main.MainForm) and its tab host (Controls3.OrderSession).
+''' The main window (App.Main.MainForm) and its tab host (Controls3.OrderSession).
 ''' </summary>
 Public Class MainWindowTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public

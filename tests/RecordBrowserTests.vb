@@ -1,7 +1,7 @@
 Imports System.Runtime.Serialization
 
 ''' <summary>
-''' Issue G: the record browsers' side lists and delete against the local MariaDB. Rows carry the
+''' The record browsers' side lists and delete against the local MariaDB. Rows carry the
 ''' prefix "FG-" and dates in the year 2613, and are removed at the end.
 ''' </summary>
 Public Class RecordBrowserTests

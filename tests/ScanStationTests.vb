@@ -4,7 +4,7 @@ Imports App.DataEntry
 Imports App.DataEntry2
 
 ''' <summary>
-''' Issue H: the inbound (DataEntryForm) and outbound (BarcodeForm) scan stations, driven through
+''' The inbound (DataEntryForm) and outbound (BarcodeForm) scan stations, driven through
 ''' their controls against the local MariaDB. Waybills and codes are unique per run, dates lie in
 ''' 2093, and the rows are removed at the end.
 ''' </summary>
