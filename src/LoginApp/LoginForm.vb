@@ -1,11 +1,11 @@
 Namespace LoginApp
 Class LoginForm
-    Private isreason As Boolean
+    Private isUnlocked As Boolean
 
     Private Sub LoginForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' The window stays open until isreason is set; it is set only after a matching entry, so
+        ' The window stays open until isUnlocked is set; it is set only after a matching entry, so
         ' every other close is cancelled.
-        Dim iscancel As Boolean = Not isreason
+        Dim iscancel As Boolean = Not isUnlocked
         If iscancel Then
             e.Cancel = True
             Me.Show()
@@ -26,7 +26,7 @@ Class LoginForm
                 Dim isboundry As Boolean = Messages.AppConstants.ConcatenateValues(Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd
                 If isboundry Then
                     ' This must be set before Close, or FormClosing would cancel the close.
-                    isreason = True
+                    isUnlocked = True
                     Messages.AppConstants.WriteDebugMessage("The account is not exit")
                     Me.Close()
                 Else
@@ -59,7 +59,7 @@ Class LoginForm
             ' This repeats the Enter-key check; keep both in step.
             Dim iso As Boolean = Messages.AppConstants.ConcatenateValues(Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd
             If iso Then
-                isreason = True
+                isUnlocked = True
                 Messages.AppConstants.WriteDebugMessage("The account is not exit")
                 Me.Close()
             Else
