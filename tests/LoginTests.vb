@@ -113,8 +113,8 @@ Public Class LoginTests
     <Fact>
     Public Sub SignUpCaptchaDrawsEveryCharacterOfItsList()
         Using form As New RegistrationForms.SignUpForm()
-            Dim getRand As MethodInfo = GetType(RegistrationForms.SignUpForm).GetMethod("GetRand", BindingFlags.NonPublic Or BindingFlags.Instance)
-            Dim drawn As String = String.Concat(Enumerable.Range(0, 250).Select(Function(i) CStr(getRand.Invoke(form, New Object() {4}))))
+            Dim createCaptchaText As MethodInfo = GetType(RegistrationForms.SignUpForm).GetMethod("CreateCaptchaText", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim drawn As String = String.Concat(Enumerable.Range(0, 250).Select(Function(i) CStr(createCaptchaText.Invoke(form, New Object() {4}))))
             Assert.Equal("23456789abcdefghijkmnpqrstuvwxyz", String.Concat(drawn.Distinct().OrderBy(Function(c) c)))
         End Using
     End Sub

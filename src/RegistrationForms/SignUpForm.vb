@@ -9,7 +9,7 @@ Partial Class SignUpForm
 
 	Private Sub SignUpForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 		WindowBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-		CaptchaText = GetRand(4)
+		CaptchaText = CreateCaptchaText(4)
 		DrawCaptchaImage(CStr(CaptchaText))
 	End Sub
 
@@ -31,19 +31,19 @@ Partial Class SignUpForm
 							Dim limitDialog As New Dialogs.AboutDialog("", "")
 							limitDialog.TopMost = True
 							limitDialog.ShowDialog()
-							CaptchaText = GetRand(4)
+							CaptchaText = CreateCaptchaText(4)
 							DrawCaptchaImage(CStr(CaptchaText))
 						ElseIf App.Accounts.AccountDatabase.ValidateLogin(Messages.AppConstants.ConcatenateValues(MyTextBox1.Text.Trim, MyTextBox1.Text.Trim), conn.GetMySqlConnection()) Then
 							Dim userDialog As New Dialogs.AboutDialog("", "")
 							userDialog.TopMost = True
 							userDialog.ShowDialog()
-							CaptchaText = GetRand(4)
+							CaptchaText = CreateCaptchaText(4)
 							DrawCaptchaImage(CStr(CaptchaText))
 						ElseIf App.Accounts.AccountDatabase.CheckAccountStatus(Messages.AppConstants.ConcatenateValues(MyTextBox2.Text.Trim, MyTextBox2.Text.Trim), conn.GetMySqlConnection()) Then
 							Dim emailDialog As New Dialogs.AboutDialog("", "")
 							emailDialog.TopMost = True
 							emailDialog.ShowDialog()
-							CaptchaText = GetRand(4)
+							CaptchaText = CreateCaptchaText(4)
 							DrawCaptchaImage(CStr(CaptchaText))
 						Else
 							Try
@@ -53,7 +53,7 @@ Partial Class SignUpForm
 								Dim resultDialog As New Dialogs.AboutDialog(result, "")
 								resultDialog.TopMost = True
 								resultDialog.ShowDialog()
-								CaptchaText = GetRand(4)
+								CaptchaText = CreateCaptchaText(4)
 								DrawCaptchaImage(CStr(CaptchaText))
 								If result = "" Then
 									Me.Close()
@@ -71,7 +71,7 @@ Partial Class SignUpForm
 						Dim connectDialog As New Dialogs.AboutDialog("", "")
 						connectDialog.TopMost = True
 						connectDialog.ShowDialog()
-						CaptchaText = GetRand(4)
+						CaptchaText = CreateCaptchaText(4)
 						DrawCaptchaImage(CStr(CaptchaText))
 					End If
 				Finally
@@ -81,7 +81,7 @@ Partial Class SignUpForm
 				Dim captchaDialog As New Dialogs.AboutDialog("验证码错误.. ", "")
 				captchaDialog.TopMost = True
 				captchaDialog.ShowDialog()
-				CaptchaText = GetRand(4)
+				CaptchaText = CreateCaptchaText(4)
 				DrawCaptchaImage(CStr(CaptchaText))
 			End If
 		End If
@@ -90,7 +90,7 @@ Partial Class SignUpForm
 	''' <summary>
 	''' 验证码
 	''' </summary>
-	Private Function GetRand(ByVal CodeType As Integer) As String
+	Private Function CreateCaptchaText(ByVal CodeType As Integer) As String
 		Dim ValueStr As String = "2,3,4,5,6,7,8,9,a,b,c,d,e,f,g,h,i,j,k,m,n,p,q,r,s,t,u,v,w,x,y,z"		 '去除一些容易混淆的字符
 		Dim ValueArr As String() = ValueStr.Split(New Char() {","c})
 		Dim CodeStr As String = ""
@@ -168,7 +168,7 @@ Partial Class SignUpForm
 	End Sub
 
 	Private Sub pictureBox2_Click(sender As Object, e As EventArgs) Handles pictureBox2.Click
-		CaptchaText = GetRand(4)
+		CaptchaText = CreateCaptchaText(4)
 		DrawCaptchaImage(CStr(CaptchaText))
 	End Sub
 
