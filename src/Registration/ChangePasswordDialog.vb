@@ -26,9 +26,9 @@ Partial Class ChangePasswordDialog
     ''' <returns>验证码字符串</returns>  
     ''' 特别说明:不区分大小写  
     Private Function GetVerifyCode(ByVal VcodeNum As Integer) As String
-        Dim ReVclue As String
+        Dim code As String
         Dim VcodeArr As String() = AppResources.GetString(9866).Split(New Char() {","c})
-        ReVclue = ""
+        code = ""
         Dim lastValue As Integer = -1
         Dim flag As Boolean
         Dim ran As New Random()
@@ -52,13 +52,13 @@ Partial Class ChangePasswordDialog
             '与上一个相同时去掉上一个字符
             If lastValue = index Then
                 i -= 1
-                ReVclue = Strings.Left(ReVclue, i)
+                code = Strings.Left(code, i)
             End If
             lastValue = index
-            ReVclue += VcodeArr(index)
+            code += VcodeArr(index)
             i += 1
         End While
-        Return ReVclue
+        Return code
     End Function
 
     Private Sub GetImage(ByVal strs As String) '将传递的验证码产生为图片
