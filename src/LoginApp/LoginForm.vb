@@ -5,8 +5,7 @@ Class LoginForm
     Private Sub LoginForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The window stays open until isUnlocked is set; it is set only after a matching entry, so
         ' every other close is cancelled.
-        Dim iscancel As Boolean = Not isUnlocked
-        If iscancel Then
+        If Not isUnlocked Then
             e.Cancel = True
             Me.Show()
         End If
@@ -21,10 +20,8 @@ Class LoginForm
     Private Sub MyTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyTextBox1.KeyPress
         If e.KeyChar = ChrW(13) Then
             ' Empty text skips the check, but Enter is still consumed below.
-            Dim isento As Boolean = (MyTextBox1.Text <> "")
-            If isento Then
-                Dim isboundry As Boolean = Messages.AppConstants.ConcatenateValues(Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd
-                If isboundry Then
+            If MyTextBox1.Text <> "" Then
+                If Messages.AppConstants.ConcatenateValues(Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd Then
                     ' This must be set before Close, or FormClosing would cancel the close.
                     isUnlocked = True
                     Messages.AppConstants.WriteDebugMessage("The account is not exit")
@@ -54,11 +51,9 @@ Class LoginForm
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Dim isn As Boolean = MyTextBox1.Text <> ""
-        If isn Then
+        If MyTextBox1.Text <> "" Then
             ' This repeats the Enter-key check; keep both in step.
-            Dim iso As Boolean = Messages.AppConstants.ConcatenateValues(Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd
-            If iso Then
+            If Messages.AppConstants.ConcatenateValues(Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim()), Messages.AppConstants.ResolveSetting(MyTextBox1.Text.Trim())) = Messages.AppConstants.dmd Then
                 isUnlocked = True
                 Messages.AppConstants.WriteDebugMessage("The account is not exit")
                 Me.Close()
