@@ -30,14 +30,12 @@ Partial Class ChangePasswordDialog
         Dim VcodeArr As String() = AppResources.GetString(9866).Split(New Char() {","c})
         code = ""
         Dim lastValue As Integer = -1
-        Dim flag As Boolean
         Dim ran As New Random()
         Dim i As Integer = 0
         Dim index As Integer
         While i < 4
-            flag = lastValue <> -1
             '如果不是第一次取(-1)，则重新设置随机数种子
-            If flag Then
+            If lastValue <> -1 Then
                 Dim dt As DateTime = DateTime.Now
                 ' Reseeding from clock ticks; the modulo keeps the seed inside Integer range.
                 Dim iRoot As Integer = CInt(dt.Ticks Mod CLng(Integer.MaxValue))
@@ -100,9 +98,8 @@ Partial Class ChangePasswordDialog
     '提交修改
     Private Sub CommandLink1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CommandLink1.Click
         '验证填写
-        Dim result As Boolean = Me.validator1.Validate()
 
-        If result = True Then
+        If Me.validator1.Validate() Then
 
             ' The typed code is trimmed and compared case-insensitively.
             If CStr(GeneratedCode).ToLower() = Me.MyTextBox5.Text.Trim().ToLower() Then
