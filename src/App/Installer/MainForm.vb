@@ -20,7 +20,7 @@ Friend Class MainForm
     Private connected As Boolean = False
     Private chunks As FileChunk() = New FileChunk(100) {}
     Private totalByte As Long = 0
-    Private DbIfo As ImportPackage
+    Private packageInfo As ImportPackage
     Private upData As UPDataStructure.ImportData = New UPDataStructure.ImportData()
     Private state As UpdatePackagePart
 
@@ -75,7 +75,7 @@ Friend Class MainForm
     '窗体加载
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        DbIfo._files = New FileEntry(0) {}
+        packageInfo._files = New FileEntry(0) {}
         DBCONN.MySqlProvider.conect(AppConstants.DefaultSettings)
         BackgroundWorker3.WorkerReportsProgress = True
         BackgroundWorker3.WorkerSupportsCancellation = True
