@@ -106,7 +106,7 @@ Friend Class MainForm
         Dim i As Integer
         Dim dialog As AboutDialog
         If state.Name <> "" Then
-            chunks(CInt(chunkIndex))._data = CType(state.PartData, Byte())
+            chunks(CInt(chunkIndex))._data = state.PartData
             totalByte = totalByte + chunks(CInt(chunkIndex))._data.Length
             Label1.Text = "" & chunkIndex.ToString() & ""
             ProgressBar1.Value = CInt(chunkIndex)
