@@ -130,7 +130,7 @@ Public Class BaseDataEditorTests
             ' A second click selects the page made by the first.
             setup.CommandLink2.PerformClick()
             Assert.Same(setup._secondView, setup.TabControl1.SelectedPage)
-            Assert.Equal(3, setup.TabControl1.rjd.Count)
+            Assert.Equal(3, setup.TabControl1.Pages.Count)
             WaitFor(Function() Not CType(setup._secondModel, RecordEditor.RecordEditorForm).BackgroundWorker1.IsBusy AndAlso Not CType(setup._thirdModel, EditorForms.ProblemEditor).BackgroundWorker1.IsBusy)
         End Using
     End Sub

@@ -40,15 +40,15 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub TabHostSelectsPagesAndItsCloseButtonClosesTheForm()
-        Using host As New Form() With {.Size = New Size(600, 400)}, session As New Controls3.OrderSession() With {.Dock = DockStyle.Fill, .ris = True}
+        Using host As New Form() With {.Size = New Size(600, 400)}, session As New Controls3.OrderSession() With {.Dock = DockStyle.Fill, .BoldSelectedText = True}
             host.Controls.Add(session)
             host.Show()
             Dim first As New Form() With {.Text = "first"}, second As New Form() With {.Text = "second"}
-            Dim page1 As k.PrintJob = session.rjd.bfd(first)
-            Dim page2 As k.PrintJob = session.rjd.bfd(second)
+            Dim page1 As k.PrintJob = session.Pages.AddForm(first)
+            Dim page2 As k.PrintJob = session.Pages.AddForm(second)
             Assert.Same(page2, session.SelectedPage)
             Assert.True(second.Visible)
-            session.rjd.bff(page1)
+            session.Pages.SelectPage(page1)
             Assert.Same(page1, session.SelectedPage)
             Assert.False(page2.Visible)
 
@@ -57,7 +57,7 @@ Public Class MainWindowTests
             Invoke(GetType(Control), session, "OnMouseDown", at)
             Invoke(GetType(Control), session, "OnMouseUp", at)
             Assert.True(first.IsDisposed)
-            Assert.Equal(1, session.rjd.Count)
+            Assert.Equal(1, session.Pages.Count)
             Assert.Same(page2, session.SelectedPage)
         End Using
     End Sub
@@ -76,10 +76,10 @@ Public Class MainWindowTests
                 New KeyValuePair(Of Type, Action())(GetType(Dialogs2.BrowserDialog), {Sub() main.走件流程ToolStripMenuItem.PerformClick(), Sub() main.ToolStripButton1.PerformClick()}),
                 New KeyValuePair(Of Type, Action())(GetType(WC_PrintTemplate.打印模板), {Sub() main.打印模板ToolStripMenuItem.PerformClick()})}
             For Each item In items
-                Dim count As Integer = tabs.rjd.Count
+                Dim count As Integer = tabs.Pages.Count
                 For Each open As Action In item.Value
                     open()
-                    Assert.Equal(count + 1, tabs.rjd.Count)
+                    Assert.Equal(count + 1, tabs.Pages.Count)
                     Assert.IsType(item.Key, tabs.SelectedPage.Form)
                 Next
             Next
@@ -88,18 +88,18 @@ Public Class MainWindowTests
             ' that constructor and opens no tab.
             Dim stock As Exception = Assert.Throws(Of MissingMemberException)(Sub() main.库存记录ToolStripMenuItem.PerformClick())
             Assert.Contains("bp.MainForm..ctor", stock.StackTrace)
-            Assert.Equal(items.Count, tabs.rjd.Count)
+            Assert.Equal(items.Count, tabs.Pages.Count)
             ' A second click selects the tab opened earlier.
             For Each item In items
                 item.Value(0)()
                 Assert.IsType(item.Key, tabs.SelectedPage.Form)
             Next
-            Assert.Equal(items.Count, tabs.rjd.Count)
+            Assert.Equal(items.Count, tabs.Pages.Count)
 
             ' The template's tab closed, the next click builds a new one.
             Dim template As Form = tabs.SelectedPage.Form
             template.Close()
-            Assert.Equal(items.Count - 1, tabs.rjd.Count)
+            Assert.Equal(items.Count - 1, tabs.Pages.Count)
             main.打印模板ToolStripMenuItem.PerformClick()
             Assert.IsType(Of WC_PrintTemplate.打印模板)(tabs.SelectedPage.Form)
             Assert.NotSame(template, tabs.SelectedPage.Form)

@@ -4,7 +4,7 @@ Imports System.Drawing.Drawing2D
 Namespace Controls3
     ''' <summary>
     ''' The tab host of the main window and of the base-data window. Each form added through
-    ''' rjd.bfd becomes a k.PrintJob page under a tab in the strip at the top. A click on a tab
+    ''' Pages.AddForm becomes a k.PrintJob page under a tab in the strip at the top. A click on a tab
     ''' selects its page; a click on a tab's close button closes its form, and the page of a closed
     ''' form goes away.
     ''' </summary>
@@ -21,7 +21,7 @@ Namespace Controls3
         End Enum
 
         ''' <summary>
-        ''' Raised through PaintTab for each tab before it is drawn: rjq is the tab's height, rjr its
+        ''' Raised through PaintTab for each tab before it is drawn: TabHeight is the tab's height, Points its
         ''' outline in the tab's own coordinates (bottom-left, two top-left corner points, two
         ''' top-right corner points, bottom-right). A handler may move the points.
         ''' </summary>
@@ -29,12 +29,12 @@ Namespace Controls3
             Inherits EventArgs
 
             Public Sub New(ByVal height As Integer, ByVal outline As Point())
-                rjq = height
-                rjr = outline
+                TabHeight = height
+                Points = outline
             End Sub
 
-            Public ReadOnly Property rjq As Integer
-            Public ReadOnly Property rjr As Point()
+            Public ReadOnly Property TabHeight As Integer
+            Public ReadOnly Property Points As Point()
         End Class
 
         ''' <summary>
@@ -52,21 +52,21 @@ Namespace Controls3
             ''' <summary>
             ''' Adds form as a new page, shows it there and selects the page.
             ''' </summary>
-            Public Function bfd(ByVal form As Form) As k.PrintJob
+            Public Function AddForm(ByVal form As Form) As k.PrintJob
                 Dim page As New k.PrintJob(form)
                 Add(page)
                 AddHandler form.Disposed, Sub(sender, e)
                                               If Remove(page) AndAlso Not page.Disposing Then page.Dispose()
                                           End Sub
                 form.Show()
-                bff(page)
+                SelectPage(page)
                 Return page
             End Function
 
             ''' <summary>
             ''' Selects page.
             ''' </summary>
-            Public Sub bff(ByVal page As k.PrintJob)
+            Public Sub SelectPage(ByVal page As k.PrintJob)
                 _owner.SelectPage(page)
             End Sub
 
@@ -101,78 +101,78 @@ Namespace Controls3
         Public Event PaintTab As EventHandler(Of SessionItem)
 
         Public Sub New()
-            rjd = New PageCollection(Me)
+            Pages = New PageCollection(Me)
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.SupportsTransparentBackColor, True)
         End Sub
 
         ''' <summary>
         ''' The pages.
         ''' </summary>
-        Public ReadOnly Property rjd As PageCollection
+        Public ReadOnly Property Pages As PageCollection
 
 #Region "Appearance"
         ''' <summary>Strip background, top and bottom of its gradient.</summary>
-        Public Property rja As Color = SystemColors.Control
-        Public Property rjb As Color = SystemColors.Control
+        Public Property StripTopColor As Color = SystemColors.Control
+        Public Property StripBottomColor As Color = SystemColors.Control
         ''' <summary>The line under the strip.</summary>
-        Public Property rjc As Color = SystemColors.ControlDark
+        Public Property StripLineColor As Color = SystemColors.ControlDark
         ''' <summary>Strip background image, drawn over the gradient.</summary>
-        Public Property rjf As Image
+        Public Property StripImage As Image
         ''' <summary>Back colour of the page area.</summary>
-        Public Property rik As Color = SystemColors.Control
+        Public Property PageBackColor As Color = SystemColors.Control
         ''' <summary>Caption colour of the selected tab (the others use ForeColor).</summary>
-        Public Property ril As Color = SystemColors.ControlText
+        Public Property SelectedTextColor As Color = SystemColors.ControlText
         ''' <summary>Selected tab: gradient top, bottom, outline.</summary>
-        Public Property rhh As Color = SystemColors.Window
-        Public Property rhi As Color = SystemColors.Window
-        Public Property rhj As Color = SystemColors.ControlDark
-        ''' <summary>Tab under the mouse (when rjh): gradient top, bottom, outline.</summary>
-        Public Property rhl As Color = SystemColors.ControlLightLight
-        Public Property rhm As Color = SystemColors.ControlLight
-        Public Property rhn As Color = SystemColors.ControlDark
+        Public Property SelectedTopColor As Color = SystemColors.Window
+        Public Property SelectedBottomColor As Color = SystemColors.Window
+        Public Property SelectedBorderColor As Color = SystemColors.ControlDark
+        ''' <summary>Tab under the mouse (when HotTracking): gradient top, bottom, outline.</summary>
+        Public Property HotTopColor As Color = SystemColors.ControlLightLight
+        Public Property HotBottomColor As Color = SystemColors.ControlLight
+        Public Property HotBorderColor As Color = SystemColors.ControlDark
         ''' <summary>Other tabs: gradient top, bottom, outline.</summary>
-        Public Property rhp As Color = SystemColors.ControlLight
-        Public Property rhq As Color = SystemColors.Control
-        Public Property rhr As Color = SystemColors.ControlDark
+        Public Property TabTopColor As Color = SystemColors.ControlLight
+        Public Property TabBottomColor As Color = SystemColors.Control
+        Public Property TabBorderColor As Color = SystemColors.ControlDark
         ''' <summary>Close buttons shown on the tabs.</summary>
-        Public Property rhg As Boolean = True
+        Public Property ShowCloseButtons As Boolean = True
         ''' <summary>Close button images: normal, under the mouse, pressed (none: a cross is drawn).</summary>
-        Public Property rht As Image
-        Public Property rhu As Image
-        Public Property rhv As Image
+        Public Property CloseImage As Image
+        Public Property CloseHotImage As Image
+        Public Property ClosePressedImage As Image
         ''' <summary>Close button back colours: normal, under the mouse, pressed; and its outline.</summary>
-        Public Property rig As Color = Color.Transparent
-        Public Property rih As Color = SystemColors.ControlLight
-        Public Property rii As Color = SystemColors.ControlDark
-        Public Property rij As Color = Color.Transparent
+        Public Property CloseBackColor As Color = Color.Transparent
+        Public Property CloseHotBackColor As Color = SystemColors.ControlLight
+        Public Property ClosePressedBackColor As Color = SystemColors.ControlDark
+        Public Property CloseBorderColor As Color = Color.Transparent
         ''' <summary>Cross colours of the close button: normal, under the mouse, pressed.</summary>
-        Public Property rix As Color = SystemColors.ControlDarkDark
-        Public Property riy As Color = SystemColors.ControlText
-        Public Property riz As Color = SystemColors.ControlText
-        ''' <summary>Page area border (drawn when rji) and its colour.</summary>
-        Public Property rji As Boolean
-        Public Property riw As Color = SystemColors.ControlDark
+        Public Property CloseCrossColor As Color = SystemColors.ControlDarkDark
+        Public Property CloseHotCrossColor As Color = SystemColors.ControlText
+        Public Property ClosePressedCrossColor As Color = SystemColors.ControlText
+        ''' <summary>Page area border (drawn when ShowPageBorder) and its colour.</summary>
+        Public Property ShowPageBorder As Boolean
+        Public Property PageBorderColor As Color = SystemColors.ControlDark
         ''' <summary>Tab under the mouse drawn in its own colours.</summary>
-        Public Property rjh As Boolean = True
-        ''' <summary>The hosted form's icon drawn on its tab, at size rhx (empty: 16 x 16).</summary>
-        Public Property rhw As Boolean
-        Public Property rhx As Size
+        Public Property HotTracking As Boolean = True
+        ''' <summary>The hosted form's icon drawn on its tab, at size TabIconSize (empty: 16 x 16).</summary>
+        Public Property ShowIcons As Boolean
+        Public Property TabIconSize As Size
         ''' <summary>Selected caption bold.</summary>
-        Public Property ris As Boolean
+        Public Property BoldSelectedText As Boolean
         ''' <summary>Captions centred (else left-aligned).</summary>
-        Public Property rit As Boolean
-        Public Property rjg As TabStyle = TabStyle.Rounded
+        Public Property CenterText As Boolean
+        Public Property TabShape As TabStyle = TabStyle.Rounded
         ''' <summary>Tab outline width.</summary>
-        Public Property rid As Integer = 1
+        Public Property TabBorderWidth As Integer = 1
         ''' <summary>Close button size.</summary>
-        Public Property rib As Integer = 15
+        Public Property CloseButtonSize As Integer = 15
         ''' <summary>Space between tabs (negative: they overlap).</summary>
-        Public Property ric As Integer
+        Public Property TabSpacing As Integer
         ''' <summary>Indent of the first tab.</summary>
-        Public Property rif As Integer = 4
+        Public Property FirstTabIndent As Integer = 4
         ''' <summary>Smallest and largest tab width.</summary>
-        Public Property rim As Integer = 80
-        Public Property rin As Integer = 180
+        Public Property MinimumTabWidth As Integer = 80
+        Public Property MaximumTabWidth As Integer = 180
 #End Region
 
         ''' <summary>
@@ -185,9 +185,9 @@ Namespace Controls3
         End Property
 
         Private Sub SelectPage(ByVal page As k.PrintJob)
-            If Not rjd.Contains(page) Then Return
+            If Not Pages.Contains(page) Then Return
             _selected = page
-            For Each item As k.PrintJob In rjd
+            For Each item As k.PrintJob In Pages
                 item.Visible = item Is page
             Next
             Invalidate()
@@ -195,7 +195,7 @@ Namespace Controls3
 
         Private ReadOnly Property StripHeight As Integer
             Get
-                Return Math.Max(Font.Height, rib) + 10
+                Return Math.Max(Font.Height, CloseButtonSize) + 10
             End Get
         End Property
 
@@ -207,44 +207,44 @@ Namespace Controls3
 
         Private ReadOnly Property IconSize As Size
             Get
-                Return If(rhx.IsEmpty, New Size(16, 16), rhx)
+                Return If(TabIconSize.IsEmpty, New Size(16, 16), TabIconSize)
             End Get
         End Property
 
         Private Function TabWidth(ByVal page As k.PrintJob) As Integer
             Dim width As Integer = TextRenderer.MeasureText(page.Text, Font).Width + 16
-            If rhg Then width += rib + 4
-            If rhw Then width += IconSize.Width + 4
-            Return Math.Max(rim, Math.Min(rin, width))
+            If ShowCloseButtons Then width += CloseButtonSize + 4
+            If ShowIcons Then width += IconSize.Width + 4
+            Return Math.Max(MinimumTabWidth, Math.Min(MaximumTabWidth, width))
         End Function
 
         Friend Function TabBounds(ByVal index As Integer) As Rectangle
-            Dim x As Integer = rif
+            Dim x As Integer = FirstTabIndent
             For i As Integer = 0 To index - 1
-                x += TabWidth(rjd(i)) + ric
+                x += TabWidth(Pages(i)) + TabSpacing
             Next
-            Return New Rectangle(x, 2, TabWidth(rjd(index)), StripHeight - 2)
+            Return New Rectangle(x, 2, TabWidth(Pages(index)), StripHeight - 2)
         End Function
 
         Friend Function CloseBounds(ByVal index As Integer) As Rectangle
             Dim tab As Rectangle = TabBounds(index)
-            Return New Rectangle(tab.Right - rib - 6, tab.Top + (tab.Height - rib) \ 2, rib, rib)
+            Return New Rectangle(tab.Right - CloseButtonSize - 6, tab.Top + (tab.Height - CloseButtonSize) \ 2, CloseButtonSize, CloseButtonSize)
         End Function
 
         ''' <summary>
         ''' The tab at a point; the selected tab lies over its neighbours.
         ''' </summary>
         Private Function TabAt(ByVal point As Point) As Integer
-            Dim selected As Integer = rjd.IndexOf(_selected)
+            Dim selected As Integer = Pages.IndexOf(_selected)
             If selected >= 0 AndAlso TabBounds(selected).Contains(point) Then Return selected
-            For i As Integer = 0 To rjd.Count - 1
+            For i As Integer = 0 To Pages.Count - 1
                 If TabBounds(i).Contains(point) Then Return i
             Next
             Return -1
         End Function
 
         Private Function Outline(ByVal width As Integer, ByVal height As Integer) As Point()
-            Select Case rjg
+            Select Case TabShape
                 Case TabStyle.Rounded
                     Return {New Point(0, height), New Point(0, 3), New Point(3, 0), New Point(width - 4, 0), New Point(width - 1, 3), New Point(width - 1, height)}
                 Case TabStyle.Slanted
@@ -257,7 +257,7 @@ Namespace Controls3
 
         Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)
             MyBase.OnLayout(e)
-            For Each page As k.PrintJob In rjd
+            For Each page As k.PrintJob In Pages
                 page.Bounds = PageBounds
             Next
         End Sub
@@ -274,74 +274,74 @@ Namespace Controls3
             Dim g As Graphics = e.Graphics
             g.SmoothingMode = SmoothingMode.AntiAlias
             Dim strip As New Rectangle(0, 0, Width, StripHeight)
-            Using brush As New LinearGradientBrush(strip, rja, rjb, LinearGradientMode.Vertical)
+            Using brush As New LinearGradientBrush(strip, StripTopColor, StripBottomColor, LinearGradientMode.Vertical)
                 g.FillRectangle(brush, strip)
             End Using
-            If rjf IsNot Nothing Then g.DrawImage(rjf, strip)
+            If StripImage IsNot Nothing Then g.DrawImage(StripImage, strip)
             Dim area As Rectangle = PageBounds
-            Using brush As New SolidBrush(rik)
+            Using brush As New SolidBrush(PageBackColor)
                 g.FillRectangle(brush, area)
             End Using
-            If rji Then
-                Using pen As New Pen(riw)
+            If ShowPageBorder Then
+                Using pen As New Pen(PageBorderColor)
                     g.DrawRectangle(pen, area.X, area.Y, area.Width - 1, area.Height - 1)
                 End Using
             End If
-            Using pen As New Pen(rjc)
+            Using pen As New Pen(StripLineColor)
                 g.DrawLine(pen, 0, strip.Bottom - 1, Width, strip.Bottom - 1)
             End Using
-            For i As Integer = 0 To rjd.Count - 1
-                If rjd(i) IsNot _selected Then DrawTab(g, i)
+            For i As Integer = 0 To Pages.Count - 1
+                If Pages(i) IsNot _selected Then DrawTab(g, i)
             Next
-            If _selected IsNot Nothing Then DrawTab(g, rjd.IndexOf(_selected))
+            If _selected IsNot Nothing Then DrawTab(g, Pages.IndexOf(_selected))
         End Sub
 
         Private Sub DrawTab(ByVal g As Graphics, ByVal index As Integer)
-            Dim page As k.PrintJob = rjd(index)
+            Dim page As k.PrintJob = Pages(index)
             Dim bounds As Rectangle = TabBounds(index)
             Dim selected As Boolean = page Is _selected
             Dim colors As Color()
             If selected Then
-                colors = {rhh, rhi, rhj}
-            ElseIf rjh AndAlso index = _hotIndex Then
-                colors = {rhl, rhm, rhn}
+                colors = {SelectedTopColor, SelectedBottomColor, SelectedBorderColor}
+            ElseIf HotTracking AndAlso index = _hotIndex Then
+                colors = {HotTopColor, HotBottomColor, HotBorderColor}
             Else
-                colors = {rhp, rhq, rhr}
+                colors = {TabTopColor, TabBottomColor, TabBorderColor}
             End If
             Dim args As New SessionItem(bounds.Height, Outline(bounds.Width, bounds.Height))
             RaiseEvent PaintTab(Me, args)
-            Dim points As Point() = args.rjr.Select(Function(p) New Point(p.X + bounds.X, p.Y + bounds.Y)).ToArray()
+            Dim points As Point() = args.Points.Select(Function(p) New Point(p.X + bounds.X, p.Y + bounds.Y)).ToArray()
             Using brush As New LinearGradientBrush(bounds, colors(0), colors(1), LinearGradientMode.Vertical)
                 g.FillPolygon(brush, points)
             End Using
-            Using pen As New Pen(colors(2), rid)
+            Using pen As New Pen(colors(2), TabBorderWidth)
                 g.DrawLines(pen, points)
             End Using
 
-            Dim text As New Rectangle(bounds.X + 8, bounds.Y, bounds.Width - 16 - If(rhg, rib + 4, 0), bounds.Height)
-            If rhw AndAlso page.Form.Icon IsNot Nothing Then
+            Dim text As New Rectangle(bounds.X + 8, bounds.Y, bounds.Width - 16 - If(ShowCloseButtons, CloseButtonSize + 4, 0), bounds.Height)
+            If ShowIcons AndAlso page.Form.Icon IsNot Nothing Then
                 g.DrawIcon(page.Form.Icon, New Rectangle(text.X, bounds.Y + (bounds.Height - IconSize.Height) \ 2, IconSize.Width, IconSize.Height))
                 text.X += IconSize.Width + 4
                 text.Width -= IconSize.Width + 4
             End If
-            Dim caption As Font = If(selected AndAlso ris, New Font(Font.Name, Font.Size, FontStyle.Bold), Font)
-            TextRenderer.DrawText(g, page.Text, caption, text, If(selected, ril, ForeColor), If(rit, TextFormatFlags.HorizontalCenter, TextFormatFlags.Left) Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis)
+            Dim caption As Font = If(selected AndAlso BoldSelectedText, New Font(Font.Name, Font.Size, FontStyle.Bold), Font)
+            TextRenderer.DrawText(g, page.Text, caption, text, If(selected, SelectedTextColor, ForeColor), If(CenterText, TextFormatFlags.HorizontalCenter, TextFormatFlags.Left) Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis)
             If caption IsNot Font Then caption.Dispose()
 
-            If rhg Then
+            If ShowCloseButtons Then
                 Dim button As Rectangle = CloseBounds(index)
                 Dim state As Integer = If(index = _pressedClose, 2, If(index = _hotClose, 1, 0))
-                Using brush As New SolidBrush({rig, rih, rii}(state))
+                Using brush As New SolidBrush({CloseBackColor, CloseHotBackColor, ClosePressedBackColor}(state))
                     g.FillRectangle(brush, button)
                 End Using
-                Using pen As New Pen(rij)
+                Using pen As New Pen(CloseBorderColor)
                     g.DrawRectangle(pen, button)
                 End Using
-                Dim image As Image = {rht, rhu, rhv}(state)
+                Dim image As Image = {CloseImage, CloseHotImage, ClosePressedImage}(state)
                 If image IsNot Nothing Then
                     g.DrawImage(image, button)
                 Else
-                    Using pen As New Pen({rix, riy, riz}(state), 1.5F)
+                    Using pen As New Pen({CloseCrossColor, CloseHotCrossColor, ClosePressedCrossColor}(state), 1.5F)
                         g.DrawLine(pen, button.Left + 4, button.Top + 4, button.Right - 4, button.Bottom - 4)
                         g.DrawLine(pen, button.Right - 4, button.Top + 4, button.Left + 4, button.Bottom - 4)
                     End Using
@@ -352,7 +352,7 @@ Namespace Controls3
         Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
             MyBase.OnMouseMove(e)
             Dim index As Integer = TabAt(e.Location)
-            Dim close As Integer = If(rhg AndAlso index >= 0 AndAlso CloseBounds(index).Contains(e.Location), index, -1)
+            Dim close As Integer = If(ShowCloseButtons AndAlso index >= 0 AndAlso CloseBounds(index).Contains(e.Location), index, -1)
             If index <> _hotIndex OrElse close <> _hotClose Then
                 _hotIndex = index
                 _hotClose = close
@@ -373,11 +373,11 @@ Namespace Controls3
             If e.Button <> MouseButtons.Left Then Return
             Dim index As Integer = TabAt(e.Location)
             If index < 0 Then Return
-            If rhg AndAlso CloseBounds(index).Contains(e.Location) Then
+            If ShowCloseButtons AndAlso CloseBounds(index).Contains(e.Location) Then
                 _pressedClose = index
                 Invalidate()
             Else
-                rjd.bff(rjd(index))
+                Pages.SelectPage(Pages(index))
             End If
         End Sub
 
@@ -389,8 +389,8 @@ Namespace Controls3
             Dim index As Integer = _pressedClose
             _pressedClose = -1
             Invalidate()
-            If index >= 0 AndAlso index < rjd.Count AndAlso CloseBounds(index).Contains(e.Location) Then
-                rjd(index).Form.Close()
+            If index >= 0 AndAlso index < Pages.Count AndAlso CloseBounds(index).Contains(e.Location) Then
+                Pages(index).Form.Close()
             End If
         End Sub
     End Class

@@ -31,28 +31,28 @@ Partial Class SetupForm
                 ' caller sets these public fields before the form loads.
                 If Not _firstSelected Then
                     _firstModel = New ee.SettingsModel()
-                    _firstView = Me.TabControl1.rjd.bfd(_firstModel)
-                    ' The flag is set only after bfd returns, so if bfd throws, the next click
+                    _firstView = Me.TabControl1.Pages.AddForm(_firstModel)
+                    ' The flag is set only after AddForm returns, so if AddForm throws, the next click
                     ' tries to create the page again.
                     _firstSelected = True
                 Else
-                    Me.TabControl1.rjd.bff(_firstView)
+                    Me.TabControl1.Pages.SelectPage(_firstView)
                 End If
             Case 2
                 If Not _secondSelected Then
                     _secondModel = New RecordEditor.RecordEditorForm()
-                    _secondView = Me.TabControl1.rjd.bfd(_secondModel)
+                    _secondView = Me.TabControl1.Pages.AddForm(_secondModel)
                     _secondSelected = True
                 Else
-                    Me.TabControl1.rjd.bff(_secondView)
+                    Me.TabControl1.Pages.SelectPage(_secondView)
                 End If
             Case 3
                 If Not _thirdSelected Then
                     _thirdModel = New EditorForms.ProblemEditor()
-                    _thirdView = Me.TabControl1.rjd.bfd(_thirdModel)
+                    _thirdView = Me.TabControl1.Pages.AddForm(_thirdModel)
                     _thirdSelected = True
                 Else
-                    Me.TabControl1.rjd.bff(_thirdView)
+                    Me.TabControl1.Pages.SelectPage(_thirdView)
                 End If
         End Select
     End Sub
@@ -64,30 +64,30 @@ Partial Class SetupForm
     Private Sub CommandLink1_Click(sender As Object, e As EventArgs) Handles CommandLink1.Click
         If Not _firstSelected Then
             _firstModel = New ee.SettingsModel()
-            _firstView = Me.TabControl1.rjd.bfd(_firstModel)
+            _firstView = Me.TabControl1.Pages.AddForm(_firstModel)
             _firstSelected = True
         Else
-            Me.TabControl1.rjd.bff(_firstView)
+            Me.TabControl1.Pages.SelectPage(_firstView)
         End If
     End Sub
 
     Private Sub CommandLink2_Click(sender As Object, e As EventArgs) Handles CommandLink2.Click
         If Not _secondSelected Then
             _secondModel = New RecordEditor.RecordEditorForm()
-            _secondView = Me.TabControl1.rjd.bfd(_secondModel)
+            _secondView = Me.TabControl1.Pages.AddForm(_secondModel)
             _secondSelected = True
         Else
-            Me.TabControl1.rjd.bff(_secondView)
+            Me.TabControl1.Pages.SelectPage(_secondView)
         End If
     End Sub
 
     Private Sub CommandLink3_Click(sender As Object, e As EventArgs) Handles CommandLink3.Click
         If Not _thirdSelected Then
             _thirdModel = New EditorForms.ProblemEditor()
-            _thirdView = Me.TabControl1.rjd.bfd(_thirdModel)
+            _thirdView = Me.TabControl1.Pages.AddForm(_thirdModel)
             _thirdSelected = True
         Else
-            Me.TabControl1.rjd.bff(_thirdView)
+            Me.TabControl1.Pages.SelectPage(_thirdView)
         End If
     End Sub
 End Class

@@ -217,25 +217,25 @@ Namespace App.Main
         End Function
 
         Private Shared Function GetRjdValue(ByVal tabs As Controls3.OrderSession) As Controls3.OrderSession.PageCollection
-            Return tabs.rjd
+            Return tabs.Pages
         End Function
 
         Private Shared Function GetRjqValue(ByVal e As Controls3.OrderSession.SessionItem) As Integer
-            Return e.rjq
+            Return e.TabHeight
         End Function
 
         Private Shared Function GetRjrValue(ByVal e As Controls3.OrderSession.SessionItem) As System.Drawing.Point()
-            Return e.rjr
+            Return e.Points
         End Function
 
         ''' <summary>Adds a form as a new tab and returns its page.</summary>
         Private Shared Function BindForm(ByVal pages As Controls3.OrderSession.PageCollection, ByVal form As Form) As k.PrintJob
-            Return pages.bfd(form)
+            Return pages.AddForm(form)
         End Function
 
         ''' <summary>Selects an existing tab.</summary>
         Private Shared Sub BindWindow(ByVal pages As Controls3.OrderSession.PageCollection, ByVal page As k.PrintJob)
-            pages.bff(page)
+            pages.SelectPage(page)
         End Sub
 
         Private Shared Sub SetTimerEnabled(ByVal timer As System.Windows.Forms.Timer, ByVal value As Boolean)
