@@ -1,6 +1,6 @@
 
 ''' <summary>
-''' Issue E: the main window (App.Main.MainForm) and its tab host (Controls3.OrderSession).
+''' Issue E: the main window (App.Main.MainForm) and its tab host (TabHosts.FormTabHost).
 ''' </summary>
 Public Class MainWindowTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
@@ -40,7 +40,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub TabHostSelectsPagesAndItsCloseButtonClosesTheForm()
-        Using host As New Form() With {.Size = New Size(600, 400)}, session As New Controls3.OrderSession() With {.Dock = DockStyle.Fill, .BoldSelectedText = True}
+        Using host As New Form() With {.Size = New Size(600, 400)}, session As New TabHosts.FormTabHost() With {.Dock = DockStyle.Fill, .BoldSelectedText = True}
             host.Controls.Add(session)
             host.Show()
             Dim first As New Form() With {.Text = "first"}, second As New Form() With {.Text = "second"}
@@ -66,7 +66,7 @@ Public Class MainWindowTests
     Public Sub EveryWorkItemOpensItsFormOnceAsATabAndThenSelectsIt()
         UseLocalDatabase()
         Using main As New App.Main.MainForm()
-            Dim tabs As Controls3.OrderSession = main.TabControl1
+            Dim tabs As TabHosts.FormTabHost = main.TabControl1
             ' Each work form with every menu item, button and key that reaches it.
             Dim items As New List(Of KeyValuePair(Of Type, Action())) From {
                 New KeyValuePair(Of Type, Action())(GetType(App.DataEntry.DataEntryForm), {Sub() main.入库扫描ToolStripMenuItem.PerformClick(), Sub() Click(main.BsImgButton1), Sub() Press(main, Keys.F1)}),

@@ -31,7 +31,7 @@ Partial Class SetupForm
         Me.Label1 = New System.Windows.Forms.Label()
         Me.CommandLink1 = New dp.CommandLinkButton()
         Me.MtSplitter2 = New Global.App.Splitters.DottedSplitter()
-        Me.TabControl1 = New Controls3.OrderSession()
+        Me.TabControl1 = New TabHosts.FormTabHost()
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -158,7 +158,7 @@ Partial Class SetupForm
         Me.TabControl1.CloseHotBackColor = System.Drawing.Color.Transparent
         Me.TabControl1.CloseBorderColor = System.Drawing.Color.Transparent
         Me.TabControl1.ShowCloseButtons = True
-        Me.TabControl1.TabShape = CType(2, Controls3.OrderSession.TabStyle)
+        Me.TabControl1.TabShape = CType(2, TabHosts.FormTabHost.TabStyle)
         Me.TabControl1.SelectedTopColor = System.Drawing.Color.White
         Me.TabControl1.HotTopColor = System.Drawing.Color.White
         Me.TabControl1.TabTopColor = System.Drawing.Color.White
@@ -212,6 +212,6 @@ Partial Class SetupForm
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents CommandLink2 As dp.CommandLinkButton
     Friend WithEvents MtSplitter2 As Global.App.Splitters.DottedSplitter
-    Friend WithEvents TabControl1 As Controls3.OrderSession
+    Friend WithEvents TabControl1 As TabHosts.FormTabHost
 End Class
 End Namespace

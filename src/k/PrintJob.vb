@@ -1,6 +1,6 @@
 Namespace k
     ''' <summary>
-    ''' One tab page of a Controls3.OrderSession: holds one form, without its border, filling the
+    ''' One tab page of a TabHosts.FormTabHost: holds one form, without its border, filling the
     ''' page. The page's Text is the form's caption and follows it.
     ''' </summary>
     Public Class PrintJob

@@ -40,7 +40,7 @@ Partial Class MainForm
         Me.BsImgButton1 = New HoverButtonControls.HoverButton()
         Me.BsImgButton2 = New HoverButtonControls.HoverButton()
         Me.MtSplitter1 = New App.Splitters.DottedSplitter()
-        Me.TabControl1 = New Controls3.OrderSession()
+        Me.TabControl1 = New TabHosts.FormTabHost()
         Me.Timer1 = New System.Windows.Forms.Timer(CType(Me._components, System.ComponentModel.IContainer))
         Me.Timer2 = New System.Windows.Forms.Timer(CType(Me._components, System.ComponentModel.IContainer))
         Me.Timer3 = New System.Windows.Forms.Timer(CType(Me._components, System.ComponentModel.IContainer))
@@ -205,7 +205,7 @@ Partial Class MainForm
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents NaviBar1 As BS.NavigationBar.NaviBar
     Friend WithEvents MtSplitter1 As App.Splitters.DottedSplitter
-    Friend WithEvents TabControl1 As Controls3.OrderSession
+    Friend WithEvents TabControl1 As TabHosts.FormTabHost
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents NaviBand1 As BS.NavigationBar.NaviBand

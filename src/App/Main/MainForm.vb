@@ -70,7 +70,7 @@ Namespace App.Main
             End If
         End Sub
 
-        Private Sub DrawTabArrow(ByVal sender As Object, ByVal e As Controls3.OrderSession.SessionItem) Handles TabControl1.PaintTab
+        Private Sub DrawTabArrow(ByVal sender As Object, ByVal e As TabHosts.FormTabHost.TabPaintEventArgs) Handles TabControl1.PaintTab
             ' Moves points 1 and 2 of the tab arrow to either side of the x value from
             ' GetRjqValue. For x = 50 they become (48,2) and (52,0); other points keep their
             ' values.
@@ -212,29 +212,29 @@ Namespace App.Main
             Return form.ToolStripStatusLabel2
         End Function
 
-        Private Shared Function GetTabControl(ByVal form As MainForm) As Controls3.OrderSession
+        Private Shared Function GetTabControl(ByVal form As MainForm) As TabHosts.FormTabHost
             Return form.TabControl1
         End Function
 
-        Private Shared Function GetRjdValue(ByVal tabs As Controls3.OrderSession) As Controls3.OrderSession.PageCollection
+        Private Shared Function GetRjdValue(ByVal tabs As TabHosts.FormTabHost) As TabHosts.FormTabHost.PageCollection
             Return tabs.Pages
         End Function
 
-        Private Shared Function GetRjqValue(ByVal e As Controls3.OrderSession.SessionItem) As Integer
+        Private Shared Function GetRjqValue(ByVal e As TabHosts.FormTabHost.TabPaintEventArgs) As Integer
             Return e.TabHeight
         End Function
 
-        Private Shared Function GetRjrValue(ByVal e As Controls3.OrderSession.SessionItem) As System.Drawing.Point()
+        Private Shared Function GetRjrValue(ByVal e As TabHosts.FormTabHost.TabPaintEventArgs) As System.Drawing.Point()
             Return e.Points
         End Function
 
         ''' <summary>Adds a form as a new tab and returns its page.</summary>
-        Private Shared Function BindForm(ByVal pages As Controls3.OrderSession.PageCollection, ByVal form As Form) As k.PrintJob
+        Private Shared Function BindForm(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal form As Form) As k.PrintJob
             Return pages.AddForm(form)
         End Function
 
         ''' <summary>Selects an existing tab.</summary>
-        Private Shared Sub BindWindow(ByVal pages As Controls3.OrderSession.PageCollection, ByVal page As k.PrintJob)
+        Private Shared Sub BindWindow(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal page As k.PrintJob)
             pages.SelectPage(page)
         End Sub
 

@@ -1,14 +1,14 @@
 Imports System.Collections.ObjectModel
 Imports System.Drawing.Drawing2D
 
-Namespace Controls3
+Namespace TabHosts
     ''' <summary>
     ''' The tab host of the main window and of the base-data window. Each form added through
     ''' Pages.AddForm becomes a k.PrintJob page under a tab in the strip at the top. A click on a tab
     ''' selects its page; a click on a tab's close button closes its form, and the page of a closed
     ''' form goes away.
     ''' </summary>
-    Public Class OrderSession
+    Public Class FormTabHost
         Inherits Control
 
         ''' <summary>
@@ -25,7 +25,7 @@ Namespace Controls3
         ''' outline in the tab's own coordinates (bottom-left, two top-left corner points, two
         ''' top-right corner points, bottom-right). A handler may move the points.
         ''' </summary>
-        Public Class SessionItem
+        Public Class TabPaintEventArgs
             Inherits EventArgs
 
             Public Sub New(ByVal height As Integer, ByVal outline As Point())
@@ -38,14 +38,14 @@ Namespace Controls3
         End Class
 
         ''' <summary>
-        ''' The pages in tab order; each one is also a child control of the OrderSession.
+        ''' The pages in tab order; each one is also a child control of the FormTabHost.
         ''' </summary>
         Public Class PageCollection
             Inherits Collection(Of k.PrintJob)
 
-            Private ReadOnly _owner As OrderSession
+            Private ReadOnly _owner As FormTabHost
 
-            Friend Sub New(ByVal owner As OrderSession)
+            Friend Sub New(ByVal owner As FormTabHost)
                 _owner = owner
             End Sub
 
@@ -98,7 +98,7 @@ Namespace Controls3
         Private _hotClose As Integer = -1
         Private _pressedClose As Integer = -1
 
-        Public Event PaintTab As EventHandler(Of SessionItem)
+        Public Event PaintTab As EventHandler(Of TabPaintEventArgs)
 
         Public Sub New()
             Pages = New PageCollection(Me)
@@ -308,7 +308,7 @@ Namespace Controls3
             Else
                 colors = {TabTopColor, TabBottomColor, TabBorderColor}
             End If
-            Dim args As New SessionItem(bounds.Height, Outline(bounds.Width, bounds.Height))
+            Dim args As New TabPaintEventArgs(bounds.Height, Outline(bounds.Width, bounds.Height))
             RaiseEvent PaintTab(Me, args)
             Dim points As Point() = args.Points.Select(Function(p) New Point(p.X + bounds.X, p.Y + bounds.Y)).ToArray()
             Using brush As New LinearGradientBrush(bounds, colors(0), colors(1), LinearGradientMode.Vertical)
