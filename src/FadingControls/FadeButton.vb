@@ -78,7 +78,7 @@ Class FadeButton
 
     Public Sub New()
         AppServices.AppBootstrap.rdt()
-        lpf(Me)
+        InitializeButton(Me)
         InitializeComponent()
     End Sub
 
@@ -320,7 +320,7 @@ Class FadeButton
     ''' <summary>
     ''' Start-up hook; the designer part and the fields set everything the button needs.
     ''' </summary>
-    Private Sub lpf(ByVal button As FadeButton)
+    Private Sub InitializeButton(ByVal button As FadeButton)
     End Sub
 End Class
 End Namespace

@@ -3,7 +3,7 @@ Partial Friend Class HoverPanel
     Inherits System.Windows.Forms.Panel
 
     Public Sub New()
-        mba(Me)
+        InitializePanel(Me)
 
         SetStyle(System.Windows.Forms.ControlStyles.DoubleBuffer, True)
 
@@ -55,7 +55,7 @@ Partial Friend Class HoverPanel
     ''' <summary>
     ''' Start-up hook; the constructor sets the panel's styles itself.
     ''' </summary>
-    Private Sub mba(ByVal panel As HoverPanel)
+    Private Sub InitializePanel(ByVal panel As HoverPanel)
     End Sub
 End Class
 End Namespace

@@ -1,6 +1,6 @@
 Imports System.Drawing.Drawing2D
 Imports System.Runtime.InteropServices
-Imports y
+Imports LayeredWindows
 
 Namespace Overlay
 
@@ -9,7 +9,7 @@ Namespace Overlay
         Private t As Form
 
         Public Sub New(ByVal t As v.DesignerFormBase)
-            csb(Me)
+            InitializeOverlay(Me)
             Me.t = t
             InitializeComponent()
             Me.TopMost = t.TopMost
@@ -92,11 +92,11 @@ Namespace Overlay
         End Sub
 
         Private Sub SetClickThroughStyle()
-            Dim exStyle As Integer = NativeWindowMethods.cxt(Me.Handle, -20)
+            Dim exStyle As Integer = NativeWindowMethods.GetWindowLong(Me.Handle, -20)
             ' Index -20 is the extended style. The style read above is kept, with WS_EX_LAYERED
             ' (&H80000) and WS_EX_TRANSPARENT (&H20), which lets mouse input fall through to the
             ' windows below.
-            Dim result As Integer = NativeWindowMethods.cxu(Me.Handle, -20, exStyle Or &H80020)
+            Dim result As Integer = NativeWindowMethods.SetWindowLong(Me.Handle, -20, exStyle Or &H80020)
         End Sub
 
         Public Sub RenderLayeredBitmap()
@@ -121,7 +121,7 @@ Namespace Overlay
             grphs = Graphics.FromImage(bmp)
             grphs.SmoothingMode = SmoothingMode.HighQuality
             grphs.PixelOffsetMode = PixelOffsetMode.HighQuality
-            r.RenderHost.crb(grphs, Resources.ImageAssets.GetBitmap60(), Me.ClientRectangle, Rectangle.FromLTRB(rect.X, rect.Y, rect.Width, rect.Height), 1, 1)
+            Rendering.NineSliceRenderer.DrawNineSlice(grphs, Resources.ImageAssets.GetBitmap60(), Me.ClientRectangle, Rectangle.FromLTRB(rect.X, rect.Y, rect.Width, rect.Height), 1, 1)
 
             ' The layered update needs a 32-bit bitmap with alpha, and any other format is
             ' rejected before any device contexts are taken.
@@ -132,10 +132,10 @@ Namespace Overlay
 
             oldBits = IntPtr.Zero
             '获取屏幕的设备上下文
-            hScreenDC = NativeWindowMethods.cxw(IntPtr.Zero)
+            hScreenDC = NativeWindowMethods.GetDC(IntPtr.Zero)
             hBitmap = IntPtr.Zero
             '建立一个与屏幕设备上下文兼容的内存设备上下文
-            hMemDC = NativeWindowMethods.cxv(hScreenDC)
+            hMemDC = NativeWindowMethods.CreateCompatibleDC(hScreenDC)
             Try
                 Dim topLoc As New NativeWindowMethods.NativePoint(Me.Left, Me.Top)
                 topSize = New NativeWindowMethods.NativeSize(Me.Width, Me.Height)
@@ -143,29 +143,29 @@ Namespace Overlay
                 srcLoc = New NativeWindowMethods.NativePoint(0, 0)
                 hBitmap = bmp.GetHbitmap(Color.FromArgb(0))
                 '选择新的GDI+位图图象进入设备上下文
-                oldBits = NativeWindowMethods.cxx(hMemDC, hBitmap)
-                pBlend.cym = 0
-                pBlend.cyo = Byte.Parse("255")
-                pBlend.cyp = 1
-                pBlend.cyn = 0
-                NativeWindowMethods.cyb(Me.Handle, hScreenDC, topLoc, topSize, hMemDC, srcLoc, 0, pBlend, 2)
+                oldBits = NativeWindowMethods.SelectObject(hMemDC, hBitmap)
+                pBlend.BlendOp = 0
+                pBlend.SourceConstantAlpha = Byte.Parse("255")
+                pBlend.AlphaFormat = 1
+                pBlend.BlendFlags = 0
+                NativeWindowMethods.UpdateLayeredWindow(Me.Handle, hScreenDC, topLoc, topSize, hMemDC, srcLoc, 0, pBlend, 2)
             Finally
                 ' The previous object goes back into the memory DC before the bitmap is freed,
                 ' because a bitmap still selected into a DC cannot be deleted. This cleanup runs
                 ' even if the update throws.
                 If hBitmap <> IntPtr.Zero Then
-                    NativeWindowMethods.cxx(hMemDC, oldBits)
-                    NativeWindowMethods.cya(hBitmap)
+                    NativeWindowMethods.SelectObject(hMemDC, oldBits)
+                    NativeWindowMethods.DeleteObject(hBitmap)
                 End If
-                NativeWindowMethods.cxy(IntPtr.Zero, hScreenDC)
-                NativeWindowMethods.cxz(hMemDC)
+                NativeWindowMethods.ReleaseDC(IntPtr.Zero, hScreenDC)
+                NativeWindowMethods.DeleteDC(hMemDC)
                 ' The GDI+ bitmap and its Graphics are made anew on each call, so they go too.
                 grphs.Dispose()
                 bmp.Dispose()
             End Try
         End Sub
 
-        Private Shared Sub csb(ByVal form As OverlayForm)
+        Private Shared Sub InitializeOverlay(ByVal form As OverlayForm)
         End Sub
 
         Private Sub FrmShadow_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -174,15 +174,15 @@ Namespace Overlay
         Partial Friend Class StyleHelper
 
             Public Sub New()
-                cui(Me)
+                InitializeHelper(Me)
             End Sub
 
-            Private Shared Sub cui(ByVal helper As StyleHelper)
+            Private Shared Sub InitializeHelper(ByVal helper As StyleHelper)
             End Sub
 
             Public Shared Sub AddLayeredStyles(ByVal frm As Object)
-                Dim style As Integer = NativeWindowMethods.cxt(CType(New HandleRef(frm, DirectCast(frm, Control).Handle), IntPtr), -16)
-                NativeWindowMethods.cxu(CType(New HandleRef(frm, DirectCast(frm, Control).Handle), IntPtr), -16, style Or &H80000 Or &H20000)
+                Dim style As Integer = NativeWindowMethods.GetWindowLong(CType(New HandleRef(frm, DirectCast(frm, Control).Handle), IntPtr), -16)
+                NativeWindowMethods.SetWindowLong(CType(New HandleRef(frm, DirectCast(frm, Control).Handle), IntPtr), -16, style Or &H80000 Or &H20000)
             End Sub
 
         End Class

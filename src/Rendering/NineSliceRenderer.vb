@@ -1,14 +1,14 @@
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Imaging
 
-Namespace r
-    Friend NotInheritable Class RenderHost
+Namespace Rendering
+    Friend NotInheritable Class NineSliceRenderer
         ''' <summary>
         ''' Draws frame index (1-based) of an image made of count frames side by side into dest,
         ''' nine-slice: the corners keep their size, the borders of widths margins.Left, .Top, .Right
         ''' and .Bottom stretch along one side, the middle stretches both ways.
         ''' </summary>
-        Public Shared Sub crb(ByVal g As Graphics, ByVal image As Image, ByVal dest As Rectangle, ByVal margins As Rectangle, ByVal index As Integer, ByVal count As Integer)
+        Public Shared Sub DrawNineSlice(ByVal g As Graphics, ByVal image As Image, ByVal dest As Rectangle, ByVal margins As Rectangle, ByVal index As Integer, ByVal count As Integer)
             Dim frameWidth As Integer = image.Width \ count
             Dim frameLeft As Integer = (index - 1) * frameWidth
             Dim srcX As Integer() = {frameLeft, frameLeft + margins.Left, frameLeft + frameWidth - margins.Right, frameLeft + frameWidth}
