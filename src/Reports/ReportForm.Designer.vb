@@ -56,7 +56,7 @@ Partial Class ReportForm
         Me.CommandLink1 = New dp.CommandLinkButton()
         Me.CommandLink4 = New dp.CommandLinkButton()
         Me.CommandLink3 = New dp.CommandLinkButton()
-        Me.LoadingCircle1 = New cs.ItemPicker()
+        Me.LoadingCircle1 = New LoadingCircles.LoadingCircle()
         Me.Panel1.SuspendLayout()
         Me.Panel3.SuspendLayout()
         Me.TableLayoutPanel1.SuspendLayout()
@@ -417,17 +417,17 @@ Partial Class ReportForm
         '
         'LoadingCircle1
         '
-        Me.LoadingCircle1.rlc = False
-        Me.LoadingCircle1.rky = System.Drawing.Color.DarkGray
-        Me.LoadingCircle1.rla = 5
+        Me.LoadingCircle1.Active = False
+        Me.LoadingCircle1.SpokeColor = System.Drawing.Color.DarkGray
+        Me.LoadingCircle1.InnerCircleRadius = 5
         Me.LoadingCircle1.Location = New System.Drawing.Point(87, 6)
         Me.LoadingCircle1.Name = "LoadingCircle1"
-        Me.LoadingCircle1.rlb = 12
-        Me.LoadingCircle1.rkz = 11
-        Me.LoadingCircle1.rle = 100
+        Me.LoadingCircle1.SpokeCount = 12
+        Me.LoadingCircle1.OuterCircleRadius = 11
+        Me.LoadingCircle1.RotationSpeed = 100
         Me.LoadingCircle1.Size = New System.Drawing.Size(28, 25)
-        Me.LoadingCircle1.rld = 2
-        Me.LoadingCircle1.rlf = cs.ItemPicker.ContentMode.LargeMetro
+        Me.LoadingCircle1.SpokeThickness = 2
+        Me.LoadingCircle1.StylePreset = LoadingCircles.LoadingCircle.StylePresets.LargeMetro
         Me.LoadingCircle1.TabIndex = 3
         Me.LoadingCircle1.Text = "LoadingCircle1"
         '
@@ -494,7 +494,7 @@ Partial Class ReportForm
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
-    Friend WithEvents LoadingCircle1 As cs.ItemPicker
+    Friend WithEvents LoadingCircle1 As LoadingCircles.LoadingCircle
     Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
 End Class
 End Namespace

@@ -58,10 +58,10 @@ Partial Class ReportForm
     Private Sub LinkLabel1_DoubleClick()
 
         LoadingCircle1.Visible = True
-        LoadingCircle1.rla = 10
-        LoadingCircle1.rlb = 10
-        LoadingCircle1.rkz = 20
-        LoadingCircle1.rlc = True
+        LoadingCircle1.InnerCircleRadius = 10
+        LoadingCircle1.SpokeCount = 10
+        LoadingCircle1.OuterCircleRadius = 20
+        LoadingCircle1.Active = True
         Dim KHPD As Date = CDate(Format(AppConstants.ServerTime, AppResources.rbj(3216)))
         day = CDate(CStr(KHPD) & AppResources.rbj(3240))
         week = CDate(CStr(KHPD) & AppResources.rbj(3262))
@@ -131,7 +131,7 @@ Partial Class ReportForm
         CommandLink1.Heading = AppResources.rbj(3202) & data3(1).TotalValue.ToString() & AppResources.rbj(3208)
         CommandLink2.Heading = AppResources.rbj(3202) & data3(2).TotalValue.ToString() & AppResources.rbj(3208)
         LinkLabel2.Enabled = True
-        LoadingCircle1.rlc = False
+        LoadingCircle1.Active = False
         LoadingCircle1.Visible = False
 
     End Sub

@@ -9,7 +9,7 @@ Namespace App.Forms
     Friend WithEvents _secondLabel As System.Windows.Forms.Label
     Friend WithEvents _firstLabel As System.Windows.Forms.Label
     Friend WithEvents _linkLabel As System.Windows.Forms.LinkLabel
-    Friend WithEvents _firstLoadingCircle As cs.ItemPicker
+    Friend WithEvents _firstLoadingCircle As LoadingCircles.LoadingCircle
     Friend WithEvents _firstSplitter As Global.App.Splitters.DottedSplitter
     Friend WithEvents _secondPanel As System.Windows.Forms.Panel
     Friend WithEvents _secondSplitter As Global.App.Splitters.DottedSplitter
@@ -30,7 +30,7 @@ Namespace App.Forms
     Friend WithEvents _toolTip As System.Windows.Forms.ToolTip
     Friend WithEvents _customPanel As Global.HoverPanels.HoverPanel
     Friend WithEvents _sixthLabel As System.Windows.Forms.Label
-    Friend WithEvents _secondLoadingCircle As cs.ItemPicker
+    Friend WithEvents _secondLoadingCircle As LoadingCircles.LoadingCircle
     Friend WithEvents _seventhLabel As System.Windows.Forms.Label
     Friend WithEvents _eighthLabel As System.Windows.Forms.Label
     Private _dataSource As Object = New aw.AccountEntry()
@@ -63,7 +63,7 @@ Namespace App.Forms
         Me._secondLabel = New System.Windows.Forms.Label()
         Me._firstLabel = New System.Windows.Forms.Label()
         Me._linkLabel = New System.Windows.Forms.LinkLabel()
-        Me._firstLoadingCircle = New cs.ItemPicker()
+        Me._firstLoadingCircle = New LoadingCircles.LoadingCircle()
         Me._firstSplitter = New Global.App.Splitters.DottedSplitter()
         Me._secondPanel = New System.Windows.Forms.Panel()
         Me._secondSplitter = New Global.App.Splitters.DottedSplitter()
@@ -84,7 +84,7 @@ Namespace App.Forms
         Me._toolTip = New System.Windows.Forms.ToolTip(CType(Me._pendingHandle, System.ComponentModel.IContainer))
         Me._customPanel = New Global.HoverPanels.HoverPanel()
         Me._sixthLabel = New System.Windows.Forms.Label()
-        Me._secondLoadingCircle = New cs.ItemPicker()
+        Me._secondLoadingCircle = New LoadingCircles.LoadingCircle()
         Me._seventhLabel = New System.Windows.Forms.Label()
         Me._eighthLabel = New System.Windows.Forms.Label()
         Me._firstPanel.SuspendLayout()
@@ -116,8 +116,8 @@ Namespace App.Forms
         Me._firstLoadingCircle.Location = New System.Drawing.Point(300, 8)
         Me._firstLoadingCircle.Name = "_firstLoadingCircle"
         Me._firstLoadingCircle.Size = New System.Drawing.Size(40, 40)
-        Me._firstLoadingCircle.rlf = cs.ItemPicker.ContentMode.LargeMetro
-        Me._firstLoadingCircle.rlc = True
+        Me._firstLoadingCircle.StylePreset = LoadingCircles.LoadingCircle.StylePresets.LargeMetro
+        Me._firstLoadingCircle.Active = True
         '
         '_firstSplitter
         '
@@ -221,7 +221,7 @@ Namespace App.Forms
         Me._secondLoadingCircle.Location = New System.Drawing.Point(10, 10)
         Me._secondLoadingCircle.Name = "_secondLoadingCircle"
         Me._secondLoadingCircle.Size = New System.Drawing.Size(40, 40)
-        Me._secondLoadingCircle.rlf = cs.ItemPicker.ContentMode.LargeMetro
+        Me._secondLoadingCircle.StylePreset = LoadingCircles.LoadingCircle.StylePresets.LargeMetro
         '
         'MainForm
         '

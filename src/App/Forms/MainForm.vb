@@ -289,11 +289,11 @@ Namespace App.Forms
             Return form._loadWorker
         End Function
 
-        Private Shared Function GetPrimarySpinner(ByVal form As MainForm) As cs.ItemPicker
+        Private Shared Function GetPrimarySpinner(ByVal form As MainForm) As LoadingCircles.LoadingCircle
             Return form._firstLoadingCircle
         End Function
 
-        Private Shared Function GetSecondarySpinner(ByVal form As MainForm) As cs.ItemPicker
+        Private Shared Function GetSecondarySpinner(ByVal form As MainForm) As LoadingCircles.LoadingCircle
             Return form._secondLoadingCircle
         End Function
 
@@ -409,8 +409,8 @@ Namespace App.Forms
             control.Visible = value
         End Sub
 
-        Private Shared Sub SetSpinnerRunning(ByVal spinner As cs.ItemPicker, ByVal value As Boolean)
-            spinner.rlc = value
+        Private Shared Sub SetSpinnerRunning(ByVal spinner As LoadingCircles.LoadingCircle, ByVal value As Boolean)
+            spinner.Active = value
         End Sub
 
         Private Shared Sub SetLabelText(ByVal label As Label, ByVal text As String)

@@ -1,15 +1,15 @@
 Imports System.Drawing.Drawing2D
 
-Namespace cs
+Namespace LoadingCircles
 ''' <summary>
-''' Spinning busy indicator: rlb spokes, rld pixels thick, running from radius rla out to rkz
-''' around the centre in colour rky. While rlc is on, the bright spoke moves on one place every
-''' rle milliseconds and the spokes behind it fade. rlf applies a style preset.
+''' Spinning busy indicator: SpokeCount spokes, SpokeThickness pixels thick, running from radius InnerCircleRadius out to OuterCircleRadius
+''' around the centre in colour SpokeColor. While Active is on, the bright spoke moves on one place every
+''' RotationSpeed milliseconds and the spokes behind it fade. StylePreset applies a style preset.
 ''' </summary>
-Friend Class ItemPicker
+Friend Class LoadingCircle
     Inherits Control
 
-    Public Enum ContentMode
+    Public Enum StylePresets
         LargeMetro
     End Enum
 
@@ -20,7 +20,7 @@ Friend Class ItemPicker
     Private mSpokeCount As Integer = 12
     Private mOuterRadius As Integer = 11
     Private mThickness As Integer = 2
-    Private mMode As ContentMode = ContentMode.LargeMetro
+    Private mMode As StylePresets = StylePresets.LargeMetro
 
     Public Sub New()
         Me.SetStyle(ControlStyles.SupportsTransparentBackColor Or ControlStyles.UserPaint Or _
@@ -30,7 +30,7 @@ Friend Class ItemPicker
     End Sub
 
     ''' <summary>On: the spokes turn.</summary>
-    Public Property rlc() As Boolean
+    Public Property Active() As Boolean
         Get
             Return spinTimer.Enabled
         End Get
@@ -41,7 +41,7 @@ Friend Class ItemPicker
     End Property
 
     ''' <summary>Spoke colour.</summary>
-    Public Property rky() As Color
+    Public Property SpokeColor() As Color
         Get
             Return mColor
         End Get
@@ -52,7 +52,7 @@ Friend Class ItemPicker
     End Property
 
     ''' <summary>Inner radius.</summary>
-    Public Property rla() As Integer
+    Public Property InnerCircleRadius() As Integer
         Get
             Return mInnerRadius
         End Get
@@ -63,7 +63,7 @@ Friend Class ItemPicker
     End Property
 
     ''' <summary>Number of spokes.</summary>
-    Public Property rlb() As Integer
+    Public Property SpokeCount() As Integer
         Get
             Return mSpokeCount
         End Get
@@ -75,7 +75,7 @@ Friend Class ItemPicker
     End Property
 
     ''' <summary>Outer radius.</summary>
-    Public Property rkz() As Integer
+    Public Property OuterCircleRadius() As Integer
         Get
             Return mOuterRadius
         End Get
@@ -86,7 +86,7 @@ Friend Class ItemPicker
     End Property
 
     ''' <summary>Milliseconds per step.</summary>
-    Public Property rle() As Integer
+    Public Property RotationSpeed() As Integer
         Get
             Return spinTimer.Interval
         End Get
@@ -96,7 +96,7 @@ Friend Class ItemPicker
     End Property
 
     ''' <summary>Spoke thickness.</summary>
-    Public Property rld() As Integer
+    Public Property SpokeThickness() As Integer
         Get
             Return mThickness
         End Get
@@ -107,13 +107,13 @@ Friend Class ItemPicker
     End Property
 
     ''' <summary>Style preset; LargeMetro is 12 spokes 2 thick from radius 5 to 11.</summary>
-    Public Property rlf() As ContentMode
+    Public Property StylePreset() As StylePresets
         Get
             Return mMode
         End Get
-        Set(ByVal value As ContentMode)
+        Set(ByVal value As StylePresets)
             mMode = value
-            If value = ContentMode.LargeMetro Then
+            If value = StylePresets.LargeMetro Then
                 mInnerRadius = 5
                 mOuterRadius = 11
                 mSpokeCount = 12
