@@ -11,7 +11,7 @@ Partial Friend Class RichTextEditor2
         _maxFontSize = 72
         _applyOnLeave = True
         _applyOnChange = False
-        _isEnabledC = True
+        _toolStripVisible = True
         _bulletsEnabled = True
         _insertPicturesEnabled = True
     End Sub
@@ -395,10 +395,10 @@ Partial Friend Class RichTextEditor2
         '
         'Dialogs
         '
-        SetFontDialogShowColor(GetPrimaryStub(Me), True)
-        SetFileDialogDefaultExt(GetSecondaryStub(Me), AppResources.rbj(36198))
-        SetFileDialogFileName(GetSecondaryStub(Me), AppResources.rbj(36208))
-        SetFileDialogDefaultExt(GetTertiaryStub(Me), AppResources.rbj(36198))
+        SetFontDialogShowColor(GetFontDialog(Me), True)
+        SetFileDialogDefaultExt(GetOpenFileDialog(Me), AppResources.rbj(36198))
+        SetFileDialogFileName(GetOpenFileDialog(Me), AppResources.rbj(36208))
+        SetFileDialogDefaultExt(GetSaveFileDialog(Me), AppResources.rbj(36198))
         '
         'ContextMenuStrip
         '

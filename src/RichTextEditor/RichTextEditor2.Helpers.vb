@@ -293,16 +293,16 @@ Partial Friend Class RichTextEditor2
     Private Shared Function GetToolStripTextBox(ByVal c As RichTextEditor2) As ToolStripTextBox
         Return c.ToolStripTextBox1
     End Function
-    Private Shared Function GetPrimaryStub(ByVal c As RichTextEditor2) As FontDialog
+    Private Shared Function GetFontDialog(ByVal c As RichTextEditor2) As FontDialog
         Return c.FontDialog1
     End Function
-    Private Shared Function GetPanelData(ByVal c As RichTextEditor2) As ColorDialog
+    Private Shared Function GetColorDialog(ByVal c As RichTextEditor2) As ColorDialog
         Return c.ColorDialog1
     End Function
-    Private Shared Function GetSecondaryStub(ByVal c As RichTextEditor2) As OpenFileDialog
+    Private Shared Function GetOpenFileDialog(ByVal c As RichTextEditor2) As OpenFileDialog
         Return c.OpenFileDialog1
     End Function
-    Private Shared Function GetTertiaryStub(ByVal c As RichTextEditor2) As SaveFileDialog
+    Private Shared Function GetSaveFileDialog(ByVal c As RichTextEditor2) As SaveFileDialog
         Return c.SaveFileDialog1
     End Function
     Private Shared Function GetContextMenuStrip(ByVal c As RichTextEditor2) As ContextMenuStrip

@@ -62,21 +62,21 @@ Partial Friend Class RichTextEditor2
     <Browsable(True), Category("Behavior"), Description("Show or hide toolstrip bar")> _
     Public Property ToolStripVisible() As Boolean
         Get
-            Return Me._isEnabledC
+            Return Me._toolStripVisible
         End Get
         Set(ByVal value As Boolean)
-            Me._isEnabledC = value
-            Me.ToolStrip1.Visible = Me._isEnabledC
+            Me._toolStripVisible = value
+            Me.ToolStrip1.Visible = Me._toolStripVisible
         End Set
     End Property
 
     <Browsable(True), Description("Enable or disable spell-checking"), Category("Behavior")> _
     Public Property SpellCheckEnabled() As Boolean
         Get
-            Return Me._isEnabledD
+            Return Me._spellCheckEnabled
         End Get
         Set(ByVal value As Boolean)
-            Me._isEnabledD = value
+            Me._spellCheckEnabled = value
         End Set
     End Property
 
@@ -167,7 +167,7 @@ Partial Friend Class RichTextEditor2
         End Set
     End Property
 
-    Private Sub UpdateSizeSafely(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton1.Click
+    Private Sub ApplyIndent(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton1.Click
         Try
             ' Val reads only the leading number and gives 0 for text without one, and CInt rounds,
             ' so "12.7px" gives 13. Overflow or any other error is swallowed and the indent stays

@@ -29,7 +29,7 @@ Namespace RichTextEditor
         ''' typed text and caret are saved and restored so that applying the size does not disturb
         ''' what the user is typing.
         ''' </summary>
-        Private Sub OnFontFamilyChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FontSizeComboBox.TextChanged
+        Private Sub OnFontSizeTextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FontSizeComboBox.TextChanged
             Dim canUpdate As Boolean = Not _pendingUpdate
             If Not canUpdate Then Return
             Dim comboBox As ToolStripComboBox = GetFontSizeComboBox(Me)
@@ -194,23 +194,23 @@ Namespace RichTextEditor
 
         Private Sub FindText(ByVal sender As Object, ByVal e As EventArgs)
             Dim position As Integer = -1
-            Dim dialog As New FindDialogs.FindDialog(CStr(_boundSource), _findOptions)
+            Dim dialog As New FindDialogs.FindDialog(CStr(_searchText), _findOptions)
             If dialog.ShowDialog() = DialogResult.OK Then
-                _boundSource = GetSearchValue(dialog)
+                _searchText = GetSearchValue(dialog)
                 _findOptions = GetSearchFindOptions(dialog)
                 ' Without Reverse, the search runs from the caret to the end of the text (-1).
                 ' With Reverse, it runs from the start of the text up to the caret.
                 If (_findOptions And RichTextBoxFinds.Reverse) = 0 Then
-                    position = GetEditor(Me).Find(_boundSource, GetEditor(Me).SelectionStart, -1, _findOptions)
+                    position = GetEditor(Me).Find(_searchText, GetEditor(Me).SelectionStart, -1, _findOptions)
                 Else
-                    position = GetEditor(Me).Find(_boundSource, 0, GetEditor(Me).SelectionStart, _findOptions)
+                    position = GetEditor(Me).Find(_searchText, 0, GetEditor(Me).SelectionStart, _findOptions)
                 End If
                 If position = -1 Then
                     Beep()
                     MsgBox(Localization.AppResources.rbj(38068))
                 End If
                 ' Find Next is enabled only when there is text and a non-empty search term.
-                GetFindNextButton(Me).Enabled = GetEditor(Me).TextLength > 0 AndAlso Len(_boundSource) > 0
+                GetFindNextButton(Me).Enabled = GetEditor(Me).TextLength > 0 AndAlso Len(_searchText) > 0
             End If
             ' A dialog shown modally is only hidden when it closes.
             dialog.Dispose()
@@ -224,7 +224,7 @@ Namespace RichTextEditor
 
         Private Sub FindNext(ByVal sender As Object, ByVal e As EventArgs)
             Dim position As Integer = -1
-            If String.IsNullOrEmpty(_boundSource) Then
+            If String.IsNullOrEmpty(_searchText) Then
                 Beep()
             Else
                 If (_findOptions And RichTextBoxFinds.Reverse) = 0 Then
@@ -232,14 +232,14 @@ Namespace RichTextEditor
                     ' not found again. The guard keeps that start inside the text: with a length
                     ' of 10 and a 3-character term, searching is allowed while SelectionStart is 7
                     ' or less, starting from 8.
-                    If GetEditor(Me).SelectionStart <= GetEditor(Me).TextLength - Len(_boundSource) Then
-                        position = GetEditor(Me).Find(_boundSource, GetEditor(Me).SelectionStart + 1, -1, _findOptions)
+                    If GetEditor(Me).SelectionStart <= GetEditor(Me).TextLength - Len(_searchText) Then
+                        position = GetEditor(Me).Find(_searchText, GetEditor(Me).SelectionStart + 1, -1, _findOptions)
                     End If
                 Else
                     ' Reverse search ends one character before the caret. Since the term is not
                     ' empty, this guard keeps that end at 0 or more.
-                    If GetEditor(Me).SelectionStart >= Len(_boundSource) Then
-                        position = GetEditor(Me).Find(_boundSource, 0, GetEditor(Me).SelectionStart - 1, _findOptions)
+                    If GetEditor(Me).SelectionStart >= Len(_searchText) Then
+                        position = GetEditor(Me).Find(_searchText, 0, GetEditor(Me).SelectionStart - 1, _findOptions)
                     End If
                 End If
                 If position = -1 Then

@@ -2,13 +2,13 @@ Namespace RichTextEditor
     Partial Friend Class RichTextEditor2
         Inherits System.Windows.Forms.UserControl
 
-        Private _boundSource As Object
+        Private _searchText As Object
         Private _pendingUpdate As Boolean
         Private _applyOnLeave As Boolean
         Private _applyOnChange As Boolean
         Private _allowColorInFontDialog As Boolean
-        Private _isEnabledC As Boolean
-        Private _isEnabledD As Boolean
+        Private _toolStripVisible As Boolean
+        Private _spellCheckEnabled As Boolean
         Private _bulletsEnabled As Boolean
         Public Event ValueChanged As EventHandler
 
@@ -16,7 +16,7 @@ Namespace RichTextEditor
             ' The toolbar keeps its own height and the editor fills the rest, e.g. a control 300
             ' high with a 25-high toolbar puts the editor at y=25 with height 275. Without the
             ' toolbar the editor fills the whole control.
-            Dim isEnabled As Boolean = _isEnabledC
+            Dim isEnabled As Boolean = _toolStripVisible
             If isEnabled Then
                 SetControlBounds(GetToolStrip(Me), 0, 0, GetControlWidth(Me), GetControlHeight(GetToolStrip(Me)))
                 SetControlBounds(GetEditor(Me), 0, GetControlHeight(GetToolStrip(Me)), GetControlWidth(Me), GetControlHeight(Me) - GetControlHeight(GetToolStrip(Me)))
@@ -27,7 +27,7 @@ Namespace RichTextEditor
 
         Private Sub InitializeValidation(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
             ' With this mode, a cancelled validation keeps focus inside the control, as
-            ' HandleFormClosing does when the font name cannot be applied.
+            ' OnFontNameValidating does when the font name cannot be applied.
             SetUserControlAutoValidate(Me, AutoValidate.EnablePreventFocusChange)
             RaiseValueChanged(sender, e)
             FocusControl(GetEditor(Me))
@@ -144,12 +144,12 @@ Namespace RichTextEditor
         '编辑菜单状态
         Private Sub RaiseValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RichTextBox1.TextChanged
             Dim hasText As Boolean = GetEditorTextLength(GetEditor(Me)) > 0
-            ' The search menu also depends on _isEnabledD, unlike the find items.
-            SetItemEnabled(GetSearchMenu(Me), hasText AndAlso _isEnabledD)
+            ' The search menu also depends on _spellCheckEnabled, unlike the find items.
+            SetItemEnabled(GetSearchMenu(Me), hasText AndAlso _spellCheckEnabled)
             SetItemEnabled(GetFindButton(Me), hasText)
             SetItemEnabled(GetFindMenu(Me), hasText)
-            ' Find-next needs both editor text and a non-empty _boundSource.
-            Dim canFindNext As Boolean = hasText AndAlso GetStringLength(_boundSource) > 0
+            ' Find-next needs both editor text and a non-empty _searchText.
+            Dim canFindNext As Boolean = hasText AndAlso GetStringLength(_searchText) > 0
             SetItemEnabled(GetFindNextButton(Me), canFindNext)
             SetItemEnabled(GetFindNextMenu(Me), canFindNext)
             ApplyTextFormatting(sender, e)
@@ -162,45 +162,45 @@ Namespace RichTextEditor
         End Sub
 #End Region
 
-        Private Sub OnFirstCommand(ByVal sender As Object, ByVal e As EventArgs) Handles CopyToolStripMenuItem.Click, CopyToolStripButton.Click
+        Private Sub OnCopyClick(ByVal sender As Object, ByVal e As EventArgs) Handles CopyToolStripMenuItem.Click, CopyToolStripButton.Click
             CopyEditorText(GetEditor(Me))
         End Sub
 
-        Private Sub OnSecondCommand(ByVal sender As Object, ByVal e As EventArgs) Handles SelectAllToolStripMenuItem.Click
+        Private Sub OnSelectAllClick(ByVal sender As Object, ByVal e As EventArgs) Handles SelectAllToolStripMenuItem.Click
             SelectAllText(GetEditor(Me))
         End Sub
 
-        Private Sub OnThirdCommand(ByVal sender As Object, ByVal e As EventArgs) Handles CutToolStripMenuItem.Click, CutToolStripButton.Click
+        Private Sub OnCutClick(ByVal sender As Object, ByVal e As EventArgs) Handles CutToolStripMenuItem.Click, CutToolStripButton.Click
             CutEditorText(GetEditor(Me))
         End Sub
 
-        Private Sub OnFourthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles PasteToolStripMenuItem.Click, PasteToolStripButton.Click
+        Private Sub OnPasteClick(ByVal sender As Object, ByVal e As EventArgs) Handles PasteToolStripMenuItem.Click, PasteToolStripButton.Click
             PasteEditorText(GetEditor(Me))
         End Sub
 
-        Private Sub OnFifthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles UndoToolStripMenuItem.Click
+        Private Sub OnUndoClick(ByVal sender As Object, ByVal e As EventArgs) Handles UndoToolStripMenuItem.Click
             UndoEditorEdit(GetEditor(Me))
         End Sub
 
-        Private Sub OnSixthCommand(ByVal sender As Object, ByVal e As EventArgs) Handles RedoToolStripMenuItem.Click
+        Private Sub OnRedoClick(ByVal sender As Object, ByVal e As EventArgs) Handles RedoToolStripMenuItem.Click
             RedoEditorEdit(GetEditor(Me))
         End Sub
 
-        Private Sub HandleDialogClose(ByVal sender As Object, ByVal e As EventArgs)
-            SetFontDialogFont(GetPrimaryStub(Me), GetSelectionFont())
-            SetFontDialogShowColor(GetPrimaryStub(Me), _allowColorInFontDialog)
+        Private Sub ChooseFont(ByVal sender As Object, ByVal e As EventArgs)
+            SetFontDialogFont(GetFontDialog(Me), GetSelectionFont())
+            SetFontDialogShowColor(GetFontDialog(Me), _allowColorInFontDialog)
             If _allowColorInFontDialog Then
-                SetFontDialogColor(GetPrimaryStub(Me), ResolveForeColor())
+                SetFontDialogColor(GetFontDialog(Me), ResolveForeColor())
             End If
             ' Only Cancel counts as a refusal; any other dialog result is applied.
-            Dim accepted As Boolean = Not (ShowCommonDialog(GetPrimaryStub(Me)) = DialogResult.Cancel)
+            Dim accepted As Boolean = Not (ShowCommonDialog(GetFontDialog(Me)) = DialogResult.Cancel)
             If Not accepted Then Exit Sub
             ' A font or colour the editor rejects only beeps, and the state refresh below still
             ' runs.
             Try
-                SetEditorSelectionFont(GetEditor(Me), GetFontDialogFont(GetPrimaryStub(Me)))
+                SetEditorSelectionFont(GetEditor(Me), GetFontDialogFont(GetFontDialog(Me)))
                 If _allowColorInFontDialog Then
-                    SetEditorSelectionColor(GetEditor(Me), GetFontDialogColor(GetPrimaryStub(Me)))
+                    SetEditorSelectionColor(GetEditor(Me), GetFontDialogColor(GetFontDialog(Me)))
                 End If
             Catch ex As Exception
                 BeepSound()
@@ -209,26 +209,26 @@ Namespace RichTextEditor
             UpdateSelectionState()
         End Sub
 
-        Private Sub OnDialogClosed(ByVal sender As Object, ByVal e As EventArgs) Handles FontToolStripButton.Click, FontToolStripMenuItem.Click
-            HandleDialogClose(sender, e)
+        Private Sub OnFontClick(ByVal sender As Object, ByVal e As EventArgs) Handles FontToolStripButton.Click, FontToolStripMenuItem.Click
+            ChooseFont(sender, e)
         End Sub
 
-        Private Sub HandleOkClick(ByVal sender As Object, ByVal e As EventArgs) Handles FontColorToolStripButton.Click
-            SetColorDialogColor(GetPanelData(Me), ResolveForeColor())
-            Dim accepted As Boolean = Not (ShowCommonDialog(GetPanelData(Me)) = DialogResult.Cancel)
+        Private Sub OnFontColorClick(ByVal sender As Object, ByVal e As EventArgs) Handles FontColorToolStripButton.Click
+            SetColorDialogColor(GetColorDialog(Me), ResolveForeColor())
+            Dim accepted As Boolean = Not (ShowCommonDialog(GetColorDialog(Me)) = DialogResult.Cancel)
             If Not accepted Then Exit Sub
-            SetEditorSelectionColor(GetEditor(Me), GetColorDialogColor(GetPanelData(Me)))
+            SetEditorSelectionColor(GetEditor(Me), GetColorDialogColor(GetColorDialog(Me)))
             RaiseValueChanged(sender, e)
             UpdateSelectionState()
         End Sub
 
-        Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As EventArgs) Handles BackColorToolStripButton.Click
+        Private Sub OnBackColorClick(ByVal sender As Object, ByVal e As EventArgs) Handles BackColorToolStripButton.Click
             ' This sets the editor's background colour, and the dialog starts from the current
             ' background.
-            SetColorDialogColor(GetPanelData(Me), ResolveBackColor())
-            Dim accepted As Boolean = Not (ShowCommonDialog(GetPanelData(Me)) = DialogResult.Cancel)
+            SetColorDialogColor(GetColorDialog(Me), ResolveBackColor())
+            Dim accepted As Boolean = Not (ShowCommonDialog(GetColorDialog(Me)) = DialogResult.Cancel)
             If Not accepted Then Exit Sub
-            SetControlBackColor(GetEditor(Me), GetColorDialogColor(GetPanelData(Me)))
+            SetControlBackColor(GetEditor(Me), GetColorDialogColor(GetColorDialog(Me)))
             RaiseValueChanged(sender, e)
             UpdateSelectionState()
         End Sub
@@ -243,7 +243,7 @@ Namespace RichTextEditor
             items = Nothing
         End Sub
 
-        Private Sub RefreshFontControls(ByVal sender As Object, ByVal e As EventArgs) Handles FontNameComboBox.Leave
+        Private Sub OnFontNameLeave(ByVal sender As Object, ByVal e As EventArgs) Handles FontNameComboBox.Leave
             ' On success focus moves on to the size box; otherwise it stays on the name box so the
             ' name can be corrected.
             If TrySetFontFamily(_applyOnLeave) Then
@@ -253,13 +253,13 @@ Namespace RichTextEditor
             End If
         End Sub
 
-        Private Sub ApplyFontStyle(ByVal sender As Object, ByVal e As EventArgs) Handles FontNameComboBox.SelectedIndexChanged
+        Private Sub OnFontNameChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FontNameComboBox.SelectedIndexChanged
             TrySetFontFamily(_applyOnChange)
             ' Puts the caret at the end of the font name text.
             SetComboSelectionStart(GetFontNameComboBox(Me), GetStringLength(GetToolStripHostText(GetFontNameComboBox(Me))))
         End Sub
 
-        Private Sub UpdateFontSizeCombo(ByVal sender As Object, ByVal e As EventArgs) Handles FontNameComboBox.TextChanged
+        Private Sub OnFontNameTextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FontNameComboBox.TextChanged
             Dim combo As ToolStripComboBox = CType(GetFontNameComboBox(Me), ToolStripComboBox)
             ' The typed text and selection are saved here and restored after the apply step, so
             ' typing is not disturbed by whatever that step does to the box.
@@ -272,7 +272,7 @@ Namespace RichTextEditor
             combo = Nothing
         End Sub
 
-        Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles FontNameComboBox.Validating
+        Private Sub OnFontNameValidating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles FontNameComboBox.Validating
             If TrySetFontFamily(_applyOnLeave) Then
                 UpdateSelectionState()
             Else
