@@ -49,8 +49,8 @@ Public Class ReusablePartsTests
         Assert.Empty(CType(empty.Rows, ArrayList))
     End Sub
 
-    Private Shared Function GroupedGrid(ByVal group As App.Grid.SortableEntry) As ch.GridControlHost
-        Dim grid As New ch.GridControlHost()
+    Private Shared Function GroupedGrid(ByVal group As App.Grid.SortableEntry) As GroupingGrids.GridControlHost
+        Dim grid As New GroupingGrids.GridControlHost()
         grid.Columns.Add("code", "code")
         Dim header As New Grid.CustomGridRow(group, True)
         header.CreateCells(grid, "group")
@@ -65,7 +65,7 @@ Public Class ReusablePartsTests
 
     <Fact>
     Public Sub GridFlattensItsRowsButNotGroupRowsAndSortsByCell()
-        Using grid As ch.GridControlHost = GroupedGrid(New App.Grid.SortableEntry())
+        Using grid As GroupingGrids.GridControlHost = GroupedGrid(New App.Grid.SortableEntry())
             Dim resolver As New DataBinding.Sources.DataSourceResolver(grid, "")
             Assert.Equal("b,a,c", Column(resolver, 0))
             resolver.Sort2(New GridSorting.RowCellComparer(0, ListSortDirection.Descending))
@@ -81,7 +81,7 @@ Public Class ReusablePartsTests
         group.Value = "parcel"
         Assert.Equal("P", group.Value)
         Assert.Equal(0, group.CompareTo("pallet"))
-        Using form As New Form(), grid As ch.GridControlHost = GroupedGrid(group)
+        Using form As New Form(), grid As GroupingGrids.GridControlHost = GroupedGrid(group)
             form.Controls.Add(grid)
             form.Show()
             ' The grid asks each row for its state, so that is what a collapsed group changes.

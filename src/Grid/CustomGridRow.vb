@@ -1,8 +1,7 @@
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
-Imports ch
-Imports ci
+Imports GroupingGrids
 
 Namespace Grid
 ''' <summary>

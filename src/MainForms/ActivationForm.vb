@@ -355,8 +355,8 @@ Namespace MainForms
 #Region "显示消息"
 
         Private Sub ShowTip(ByVal message As String)
-            Dim popup As New Global.ca.PopupMenu()
-            popup.__n79840c5489fcd77ff09b9347(message)
+            Dim popup As New Global.Tips.MessageTip()
+            popup.ShowMessage(message)
             Dim dropDown As New Global.App.DropDowns.ControlDropDown(popup)
             dropDown.Show(New Point(Me.Location.X + ImagedComboBox1.Location.X, Me.Location.Y + ImagedComboBox1.Location.Y - 35))
         End Sub

@@ -93,7 +93,7 @@ Partial Friend Class RichTextEditor2
         AssignToggleBulletMenu(Me, New ToolStripMenuItem())
         AssignInsertPictureMenu(Me, New ToolStripMenuItem())
         AssignSplitter(Me, New Splitter())
-        AssignEditor(Me, New dl.ContentPanel())
+        AssignEditor(Me, New EditorTextBox())
         SuspendControlLayout(GetToolStrip(Me))
         SuspendControlLayout(GetContextMenuStrip(Me))
         SuspendControlLayout(Me)
@@ -654,6 +654,6 @@ Partial Friend Class RichTextEditor2
     Friend WithEvents BulletsToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents InsertPictureToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents Splitter1 As Splitter
-    Friend WithEvents RichTextBox1 As dl.ContentPanel
+    Friend WithEvents RichTextBox1 As EditorTextBox
 End Class
 End Namespace

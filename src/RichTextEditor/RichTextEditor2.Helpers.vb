@@ -187,7 +187,7 @@ Partial Friend Class RichTextEditor2
     Private Shared Sub AssignSplitter(ByVal c As RichTextEditor2, ByVal v As Splitter)
         c.Splitter1 = v
     End Sub
-    Private Shared Sub AssignEditor(ByVal c As RichTextEditor2, ByVal v As dl.ContentPanel)
+    Private Shared Sub AssignEditor(ByVal c As RichTextEditor2, ByVal v As EditorTextBox)
         c.RichTextBox1 = v
     End Sub
 
@@ -374,7 +374,7 @@ Partial Friend Class RichTextEditor2
     Private Shared Function GetSplitter(ByVal c As RichTextEditor2) As Splitter
         Return c.Splitter1
     End Function
-    Private Shared Function GetEditor(ByVal c As RichTextEditor2) As dl.ContentPanel
+    Private Shared Function GetEditor(ByVal c As RichTextEditor2) As EditorTextBox
         Return c.RichTextBox1
     End Function
 

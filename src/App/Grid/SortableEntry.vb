@@ -2,7 +2,7 @@ Option Strict On
 
 Namespace App.Grid
 
-    Partial Friend Class SortableEntry : Inherits ci.DisplayItem
+    Partial Friend Class SortableEntry : Inherits GroupingGrids.DisplayItem
 
         Protected SortKey As Object
         Protected Caption As Object

@@ -37,7 +37,7 @@ Friend Class DataSourceResolver
             生成列表_IList()
         End If
 
-        If (TypeOf 数据 Is ch.GridControlHost) Then
+        If (TypeOf 数据 Is GroupingGrids.GridControlHost) Then
             生成列表_DataGridView()
         End If
     End Sub
@@ -64,14 +64,14 @@ Friend Class DataSourceResolver
         Next
     End Sub
     Private Sub 生成列表_DataGridView()
-        Dim 表格视图 As ch.GridControlHost
+        Dim 表格视图 As GroupingGrids.GridControlHost
         Dim 列 As DataGridViewColumn
         Dim 行 As Grid.CustomGridRow
 
         ColumnNames = New ArrayList
         Rows = New ArrayList
 
-        表格视图 = CType(数据, ch.GridControlHost)
+        表格视图 = CType(数据, GroupingGrids.GridControlHost)
 
         For Each 列 In 表格视图.Columns
             ColumnNames.Add(列.Name)

@@ -1,9 +1,9 @@
-Namespace ca
+Namespace Tips
 ''' <summary>
 ''' Tip shown in an App.DropDowns.ControlDropDown: a bordered box holding one message, sized to
 ''' fit it.
 ''' </summary>
-Friend Class PopupMenu
+Friend Class MessageTip
     Inherits Control
 
     Public Sub New()
@@ -17,7 +17,7 @@ Friend Class PopupMenu
     ''' <summary>
     ''' Shows the message and sizes the box to it.
     ''' </summary>
-    Public Sub __n79840c5489fcd77ff09b9347(ByVal message As String)
+    Public Sub ShowMessage(ByVal message As String)
         Me.Text = message
         Dim textSize As Size = TextRenderer.MeasureText(message, Me.Font)
         Me.Size = New Size(textSize.Width + Me.Padding.Horizontal, textSize.Height + Me.Padding.Vertical)

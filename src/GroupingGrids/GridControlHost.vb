@@ -1,4 +1,4 @@
-Namespace ch
+Namespace GroupingGrids
     ''' <summary>
     ''' The grouping grid: a DataGridView whose rows are Grid.CustomGridRow (the new-entry row too);
     ''' group rows draw CollapsedImage or ExpandedImage as their expand / collapse icon.

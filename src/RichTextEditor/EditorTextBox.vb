@@ -1,8 +1,8 @@
-Namespace dl
+Namespace RichTextEditor
     ''' <summary>
     ''' The editing area of RichTextEditor2: a rich-text box.
     ''' </summary>
-    Friend Class ContentPanel
+    Friend Class EditorTextBox
         Inherits RichTextBox
 
         ' RichTextBox.Find selects the text it finds, and the editor's find next searches on from

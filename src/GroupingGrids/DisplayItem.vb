@@ -1,4 +1,4 @@
-Namespace ci
+Namespace GroupingGrids
     ''' <summary>
     ''' The group key of a grouping grid row (Grid.CustomGridRow.Record): its caption and whether the
     ''' group is collapsed. A derived key supplies both through ItemText and ItemCollapsed.
