@@ -25,7 +25,7 @@ Partial Class TitleBarForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.PngButton1 = New dh.PngImageButton()
+        Me.PngButton1 = New ImageButtons.PngImageButton()
         Me.HelpToolTip = New System.Windows.Forms.ToolTip(Me.components)
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
@@ -74,7 +74,7 @@ Partial Class TitleBarForm
 
     End Sub
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents PngButton1 As dh.PngImageButton
+    Friend WithEvents PngButton1 As ImageButtons.PngImageButton
     Friend WithEvents HelpToolTip As System.Windows.Forms.ToolTip
 End Class
 End Namespace

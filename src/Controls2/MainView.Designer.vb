@@ -28,7 +28,7 @@ Partial Class MainView
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.MyTextBox1 = New Global.TextBoxControls.CustomTextBox
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.PngButton1 = New Global.dh.PngImageButton
+        Me.PngButton1 = New Global.ImageButtons.PngImageButton
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Panel3.SuspendLayout()
         Me.Panel1.SuspendLayout()
@@ -119,7 +119,7 @@ Partial Class MainView
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents MyTextBox1 As Global.TextBoxControls.CustomTextBox
-    Friend WithEvents PngButton1 As Global.dh.PngImageButton
+    Friend WithEvents PngButton1 As Global.ImageButtons.PngImageButton
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 
 End Class

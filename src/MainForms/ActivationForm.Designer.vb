@@ -39,7 +39,7 @@ Namespace MainForms
             Me.MyTextBox2 = New Global.TextBoxControls.CustomTextBox()
             Me.Timer3 = New System.Windows.Forms.Timer(Me.components)
             Me.pictureBox2 = New System.Windows.Forms.PictureBox()
-            Me.PngButton1 = New Global.dh.PngImageButton()
+            Me.PngButton1 = New Global.ImageButtons.PngImageButton()
             Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
             Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
             Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
@@ -265,7 +265,7 @@ Namespace MainForms
         Friend WithEvents MyTextBox2 As Global.TextBoxControls.CustomTextBox
         Friend WithEvents Timer3 As System.Windows.Forms.Timer
         Private WithEvents pictureBox2 As System.Windows.Forms.PictureBox
-        Friend WithEvents PngButton1 As Global.dh.PngImageButton
+        Friend WithEvents PngButton1 As Global.ImageButtons.PngImageButton
         Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
         Friend WithEvents Timer1 As System.Windows.Forms.Timer
         Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel

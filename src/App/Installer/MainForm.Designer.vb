@@ -35,7 +35,7 @@ Partial Class MainForm
         Me.MyPanel4 = New HoverPanels.HoverPanel()
         Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.PngButton1 = New dh.PngImageButton()
+        Me.PngButton1 = New ImageButtons.PngImageButton()
         Me.MyPanel2 = New HoverPanels.HoverPanel()
         Me.CommandLink1 = New dp.CommandLinkButton()
         Me.BackgroundWorker3 = New System.ComponentModel.BackgroundWorker()
@@ -181,7 +181,7 @@ Partial Class MainForm
     Friend WithEvents MyPanel4 As HoverPanels.HoverPanel
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents PngButton1 As dh.PngImageButton
+    Friend WithEvents PngButton1 As ImageButtons.PngImageButton
     Friend WithEvents CommandLink1 As dp.CommandLinkButton
     Friend WithEvents BackgroundWorker3 As System.ComponentModel.BackgroundWorker
 End Class

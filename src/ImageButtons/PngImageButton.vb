@@ -1,6 +1,6 @@
 Imports System.Drawing.Imaging
 
-Namespace dh
+Namespace ImageButtons
 ''' <summary>
 ''' Image button (the close button of the borderless windows): IdleImage at rest, HoverImage at
 ''' HoverOpacity under the mouse, ClickImage while pressed. ClickText is drawn over the image, and
