@@ -116,7 +116,7 @@ Friend Class HoverButton
         Me.Refresh()
     End Sub
 
-    Private Sub nas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub HoverButton_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or _
         ControlStyles.AllPaintingInWmPaint Or _
         ControlStyles.UserPaint, True)

@@ -14,15 +14,15 @@ Partial Friend Class ProgressView
         End Set
     End Property
 
-    Dim cid As Long
+    Dim stepValue As Long
     Public Overridable Property [Step] As Long
         Get
-            Return cid
+            Return stepValue
         End Get
         Set(ByVal value As Long)
-            cid = value
+            stepValue = value
             ' A step of 1 cancels a pending hide but leaves the visibility as it is.
-            If cid = 1 Then
+            If stepValue = 1 Then
                 Timer1.Enabled = False
             End If
         End Set
@@ -47,11 +47,11 @@ Partial Friend Class ProgressView
     End Property
 
 
-    Dim length1 As Object
+    Dim targetControl As Object
     Dim busyFlag As Boolean
 
     Public Sub SetTarget(ByVal value As Object)
-        length1 = value
+        targetControl = value
     End Sub
 
     ''' <summary>
@@ -82,8 +82,8 @@ Partial Friend Class ProgressView
             ' Target is late-bound and must expose Width and Height; any failure is swallowed and
             ' the position is kept. A 600x400 target gives Left (600-271)/2 = 164.5, rounded to
             ' even as 164.
-            Me.Left = (length1.Width - Me.Width) / 2
-            Me.Top = (length1.Height - Me.Height) / 2
+            Me.Left = (targetControl.Width - Me.Width) / 2
+            Me.Top = (targetControl.Height - Me.Height) / 2
         Catch ex As Exception
         End Try
     End Sub
