@@ -31,7 +31,7 @@ Partial Class SetupForm
         Me.Label1 = New System.Windows.Forms.Label()
         Me.CommandLink1 = New dp.CommandLinkButton()
         Me.MtSplitter2 = New Global.App.Splitters.DottedSplitter()
-        Me.TabControl1 = New Controls3.OrderSession()
+        Me.TabControl1 = New TabHosts.FormTabHost()
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -135,53 +135,53 @@ Partial Class SetupForm
         'TabControl1
         '
         Me.TabControl1.BackColor = System.Drawing.Color.Transparent
-        Me.TabControl1.rjb = System.Drawing.Color.Transparent
-        Me.TabControl1.rja = System.Drawing.Color.Transparent
-        Me.TabControl1.rjc = System.Drawing.Color.Transparent
-        Me.TabControl1.rik = System.Drawing.Color.Transparent
-        Me.TabControl1.riw = System.Drawing.Color.White
-        Me.TabControl1.rix = System.Drawing.Color.White
-        Me.TabControl1.riy = System.Drawing.Color.White
-        Me.TabControl1.riz = System.Drawing.Color.White
+        Me.TabControl1.StripBottomColor = System.Drawing.Color.Transparent
+        Me.TabControl1.StripTopColor = System.Drawing.Color.Transparent
+        Me.TabControl1.StripLineColor = System.Drawing.Color.Transparent
+        Me.TabControl1.PageBackColor = System.Drawing.Color.Transparent
+        Me.TabControl1.PageBorderColor = System.Drawing.Color.White
+        Me.TabControl1.CloseCrossColor = System.Drawing.Color.White
+        Me.TabControl1.CloseHotCrossColor = System.Drawing.Color.White
+        Me.TabControl1.ClosePressedCrossColor = System.Drawing.Color.White
         Me.TabControl1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.TabControl1.ris = False
+        Me.TabControl1.BoldSelectedText = False
         Me.TabControl1.ForeColor = System.Drawing.Color.Black
-        Me.TabControl1.ril = System.Drawing.Color.Black
-        Me.TabControl1.rji = False
-        Me.TabControl1.rjh = False
+        Me.TabControl1.SelectedTextColor = System.Drawing.Color.Black
+        Me.TabControl1.ShowPageBorder = False
+        Me.TabControl1.HotTracking = False
         Me.TabControl1.Location = New System.Drawing.Point(157, 0)
-        Me.TabControl1.rjf = Nothing
+        Me.TabControl1.StripImage = Nothing
         Me.TabControl1.Name = "TabControl1"
         Me.TabControl1.Size = New System.Drawing.Size(506, 402)
-        Me.TabControl1.rig = System.Drawing.Color.Transparent
-        Me.TabControl1.rii = System.Drawing.Color.Transparent
-        Me.TabControl1.rih = System.Drawing.Color.Transparent
-        Me.TabControl1.rij = System.Drawing.Color.Transparent
-        Me.TabControl1.rhg = True
-        Me.TabControl1.rjg = CType(2, Controls3.OrderSession.TabStyle)
-        Me.TabControl1.rhh = System.Drawing.Color.White
-        Me.TabControl1.rhl = System.Drawing.Color.White
-        Me.TabControl1.rhp = System.Drawing.Color.White
-        Me.TabControl1.rhi = System.Drawing.Color.White
-        Me.TabControl1.rhm = System.Drawing.Color.White
-        Me.TabControl1.rhq = System.Drawing.Color.White
-        Me.TabControl1.rhj = System.Drawing.Color.White
-        Me.TabControl1.rhn = System.Drawing.Color.White
-        Me.TabControl1.rhr = System.Drawing.Color.White
-        Me.TabControl1.rht = Nothing
-        Me.TabControl1.rhv = Nothing
-        Me.TabControl1.rhu = Nothing
-        Me.TabControl1.rhw = False
-        Me.TabControl1.rid = 1
-        Me.TabControl1.rhx = New System.Drawing.Size(0, 0)
+        Me.TabControl1.CloseBackColor = System.Drawing.Color.Transparent
+        Me.TabControl1.ClosePressedBackColor = System.Drawing.Color.Transparent
+        Me.TabControl1.CloseHotBackColor = System.Drawing.Color.Transparent
+        Me.TabControl1.CloseBorderColor = System.Drawing.Color.Transparent
+        Me.TabControl1.ShowCloseButtons = True
+        Me.TabControl1.TabShape = CType(2, TabHosts.FormTabHost.TabStyle)
+        Me.TabControl1.SelectedTopColor = System.Drawing.Color.White
+        Me.TabControl1.HotTopColor = System.Drawing.Color.White
+        Me.TabControl1.TabTopColor = System.Drawing.Color.White
+        Me.TabControl1.SelectedBottomColor = System.Drawing.Color.White
+        Me.TabControl1.HotBottomColor = System.Drawing.Color.White
+        Me.TabControl1.TabBottomColor = System.Drawing.Color.White
+        Me.TabControl1.SelectedBorderColor = System.Drawing.Color.White
+        Me.TabControl1.HotBorderColor = System.Drawing.Color.White
+        Me.TabControl1.TabBorderColor = System.Drawing.Color.White
+        Me.TabControl1.CloseImage = Nothing
+        Me.TabControl1.ClosePressedImage = Nothing
+        Me.TabControl1.CloseHotImage = Nothing
+        Me.TabControl1.ShowIcons = False
+        Me.TabControl1.TabBorderWidth = 1
+        Me.TabControl1.TabIconSize = New System.Drawing.Size(0, 0)
         Me.TabControl1.TabIndex = 12
-        Me.TabControl1.rin = 180
-        Me.TabControl1.rim = 80
-        Me.TabControl1.ric = -2
-        Me.TabControl1.rib = 15
+        Me.TabControl1.MaximumTabWidth = 180
+        Me.TabControl1.MinimumTabWidth = 80
+        Me.TabControl1.TabSpacing = -2
+        Me.TabControl1.CloseButtonSize = 15
         Me.TabControl1.TabStop = False
-        Me.TabControl1.rif = 1
-        Me.TabControl1.rit = False
+        Me.TabControl1.FirstTabIndent = 1
+        Me.TabControl1.CenterText = False
         '
         'SetupForm
         '
@@ -212,6 +212,6 @@ Partial Class SetupForm
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents CommandLink2 As dp.CommandLinkButton
     Friend WithEvents MtSplitter2 As Global.App.Splitters.DottedSplitter
-    Friend WithEvents TabControl1 As Controls3.OrderSession
+    Friend WithEvents TabControl1 As TabHosts.FormTabHost
 End Class
 End Namespace

@@ -11,7 +11,7 @@ Partial Friend Class RichTextEditor2
         _maxFontSize = 72
         _applyOnLeave = True
         _applyOnChange = False
-        _isEnabledC = True
+        _toolStripVisible = True
         _bulletsEnabled = True
         _insertPicturesEnabled = True
     End Sub
@@ -93,7 +93,7 @@ Partial Friend Class RichTextEditor2
         AssignToggleBulletMenu(Me, New ToolStripMenuItem())
         AssignInsertPictureMenu(Me, New ToolStripMenuItem())
         AssignSplitter(Me, New Splitter())
-        AssignEditor(Me, New dl.ContentPanel())
+        AssignEditor(Me, New EditorTextBox())
         SuspendControlLayout(GetToolStrip(Me))
         SuspendControlLayout(GetContextMenuStrip(Me))
         SuspendControlLayout(Me)
@@ -395,10 +395,10 @@ Partial Friend Class RichTextEditor2
         '
         'Dialogs
         '
-        SetFontDialogShowColor(GetPrimaryStub(Me), True)
-        SetFileDialogDefaultExt(GetSecondaryStub(Me), AppResources.rbj(36198))
-        SetFileDialogFileName(GetSecondaryStub(Me), AppResources.rbj(36208))
-        SetFileDialogDefaultExt(GetTertiaryStub(Me), AppResources.rbj(36198))
+        SetFontDialogShowColor(GetFontDialog(Me), True)
+        SetFileDialogDefaultExt(GetOpenFileDialog(Me), AppResources.rbj(36198))
+        SetFileDialogFileName(GetOpenFileDialog(Me), AppResources.rbj(36208))
+        SetFileDialogDefaultExt(GetSaveFileDialog(Me), AppResources.rbj(36198))
         '
         'ContextMenuStrip
         '
@@ -654,6 +654,6 @@ Partial Friend Class RichTextEditor2
     Friend WithEvents BulletsToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents InsertPictureToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents Splitter1 As Splitter
-    Friend WithEvents RichTextBox1 As dl.ContentPanel
+    Friend WithEvents RichTextBox1 As EditorTextBox
 End Class
 End Namespace
