@@ -51,7 +51,7 @@ Partial Class ProblemEditor
             ' DoWork runs on a worker thread, so binding the grid is marshalled to the UI thread
             ' through Invoke. Setting DataSource directly from here would raise a cross-thread
             ' exception.
-            Me.Invoke(New EventHandler(AddressOf Me.PopulateDataGridView_DataSource), New Object() {eb.mj.oss(ware2.GetMySqlConnection()), EventArgs.Empty})
+            Me.Invoke(New EventHandler(AddressOf Me.PopulateDataGridView_DataSource), New Object() {Problems.ProblemGateway.LoadDescriptions(ware2.GetMySqlConnection()), EventArgs.Empty})
         End If
 
         ware2.IsOpen()
@@ -191,7 +191,7 @@ Partial Class ProblemEditor
 
                 If open Then
 
-                    If eb.mj.osx(wenTi3.WenTiShuoMing, ware3.GetMySqlConnection()) Then
+                    If Problems.ProblemGateway.DeleteRecord(wenTi3.WenTiShuoMing, ware3.GetMySqlConnection()) Then
 
                         Me.BackgroundWorker1.WorkerReportsProgress = True
                         Me.BackgroundWorker1.WorkerSupportsCancellation = True
@@ -259,10 +259,10 @@ Partial Class ProblemEditor
                 If newWenTi.WenTiShuoMing = "" Then
                     Dim emptyDialog As Dialogs.AboutDialog = New Dialogs.AboutDialog(Localization.AppResources.rbj(46340), Localization.AppResources.rbj(3734))
                     emptyDialog.ShowDialog()
-                ElseIf eb.mj.ost(newWenTi.WenTiShuoMing, ware5.GetMySqlConnection()) Then
+                ElseIf Problems.ProblemGateway.Exists(newWenTi.WenTiShuoMing, ware5.GetMySqlConnection()) Then
                     Dim existsDialog As Dialogs.AboutDialog = New Dialogs.AboutDialog(Localization.AppResources.rbj(46362), Localization.AppResources.rbj(3734))
                     existsDialog.ShowDialog()
-                ElseIf eb.mj.osv(newWenTi, ware5.GetMySqlConnection()) Then
+                ElseIf Problems.ProblemGateway.InsertRecord(newWenTi, ware5.GetMySqlConnection()) Then
 
                     Me.BackgroundWorker1.WorkerReportsProgress = True
                     Me.BackgroundWorker1.WorkerSupportsCancellation = True
@@ -298,7 +298,7 @@ Partial Class ProblemEditor
 
                 ' The record is located by its description before the edit. That is why the key
                 ' comes from wTi, which still holds the loaded value, and not from the text box.
-                If eb.mj.osw(wtc, Me.wTi.WenTiShuoMing, ware5.GetMySqlConnection()) Then
+                If Problems.ProblemGateway.UpdateRecord(wtc, Me.wTi.WenTiShuoMing, ware5.GetMySqlConnection()) Then
 
                     Me.BackgroundWorker1.WorkerReportsProgress = True
                     Me.BackgroundWorker1.WorkerSupportsCancellation = True
@@ -382,7 +382,7 @@ Partial Class ProblemEditor
                 ' Column 0 holds the description, which is used to fetch the full record.
                 wTiShuoMing1 = CStr(Me.DataGridView1.Rows(CInt(index)).Cells(0).Value)
 
-                rowWhat = CType(eb.mj.osu(wTiShuoMing1, wareLZ.GetMySqlConnection()), ea.ProblemRecord)
+                rowWhat = CType(Problems.ProblemGateway.GetRecord(wTiShuoMing1, wareLZ.GetMySqlConnection()), ea.ProblemRecord)
 
                 ' wTi changes only on a hit, together with the text box, so an edit is keyed by
                 ' the description shown.

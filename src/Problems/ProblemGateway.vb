@@ -1,17 +1,17 @@
-Namespace eb
+Namespace Problems
 ''' <summary>
 ''' Problem descriptions (sys_data_wenti) on a connection the caller opens; the description is
 ''' the key.
 ''' </summary>
-Class mj
+Class ProblemGateway
     ''' <summary>
     ''' All descriptions; column 0 is the description.
     ''' </summary>
-    Public Shared Function oss(ByVal SqlConn As Object) As DataTable
+    Public Shared Function LoadDescriptions(ByVal SqlConn As Object) As DataTable
         Return DataAccess2.DbQueryHelper.FillTableByCommand("select wentishuoming from sys_data_wenti;", "sys_data_wenti", SqlConn)
     End Function
 
-    Public Shared Function ost(ByVal WenTiShuoMing As Object, ByVal SqlConn As Object) As Boolean
+    Public Shared Function Exists(ByVal WenTiShuoMing As Object, ByVal SqlConn As Object) As Boolean
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
         Dim SqlReader As MySql.Data.MySqlClient.MySqlDataReader
         Dim IsReadSth As Boolean
@@ -27,7 +27,7 @@ Class mj
     ''' <summary>
     ''' Returns a new, empty record when no row matches, never Nothing.
     ''' </summary>
-    Public Shared Function osu(ByVal WenTiShuoMing As Object, ByVal SqlConn As Object) As ea.ProblemRecord
+    Public Shared Function GetRecord(ByVal WenTiShuoMing As Object, ByVal SqlConn As Object) As ea.ProblemRecord
         Dim wt As New ea.ProblemRecord
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
         Dim SqlReader As MySql.Data.MySqlClient.MySqlDataReader
@@ -42,7 +42,7 @@ Class mj
         Return wt
     End Function
 
-    Public Shared Function osv(ByVal wt As ea.ProblemRecord, ByVal SqlConn As Object) As Boolean
+    Public Shared Function InsertRecord(ByVal wt As ea.ProblemRecord, ByVal SqlConn As Object) As Boolean
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
 
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand("insert into sys_data_wenti (wentishuoming) values(@WenTiShuoMing);", CType(SqlConn, MySql.Data.MySqlClient.MySqlConnection))
@@ -53,7 +53,7 @@ Class mj
     ''' <summary>
     ''' Rewrites the description of the row whose description was OldWenTiShuoMing.
     ''' </summary>
-    Public Shared Function osw(ByVal wt As ea.ProblemRecord, ByVal OldWenTiShuoMing As Object, ByVal SqlConn As Object) As Boolean
+    Public Shared Function UpdateRecord(ByVal wt As ea.ProblemRecord, ByVal OldWenTiShuoMing As Object, ByVal SqlConn As Object) As Boolean
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
 
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand("update sys_data_wenti set wentishuoming=@WenTiShuoMing where wentishuoming=@Key;", CType(SqlConn, MySql.Data.MySqlClient.MySqlConnection))
@@ -62,7 +62,7 @@ Class mj
         Return SqlCmd.ExecuteNonQuery > 0
     End Function
 
-    Public Shared Function osx(ByVal WenTiShuoMing As Object, ByVal SqlConn As Object) As Boolean
+    Public Shared Function DeleteRecord(ByVal WenTiShuoMing As Object, ByVal SqlConn As Object) As Boolean
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
 
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand("delete from sys_data_wenti where wentishuoming=@Key;", CType(SqlConn, MySql.Data.MySqlClient.MySqlConnection))
