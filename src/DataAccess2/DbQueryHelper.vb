@@ -240,7 +240,7 @@ Class DbQueryHelper
     End Function
 
     ''' <summary>
-    ''' Starts at index 1, so the column at oow(0) is left out of the select list.
+    ''' Starts at index 1, so the column at ColumnNames(0) is left out of the select list.
     ''' </summary>
     Public Shared Function BuildFilteredTable(ByVal SqlConn As Object) As DataTable
         Dim DTb As DataTable
@@ -253,17 +253,17 @@ Class DbQueryHelper
         TableName = ""
         Sql = ""
         Fields = ""
-        ' oow, oox and ooy are parallel arrays. The entry at one index gives the column name, the
+        ' ColumnNames, PropertyNames and ColumnTypes are parallel arrays. The entry at one index gives the column name, the
         ' property name and the type name of a single field.
-        LastIndex = dy.ItemRecord.oow.Length - 1
+        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
 
         For jj = 1 To LastIndex
-            ' A comma follows every name except the last. With oow holding four names, this joins
+            ' A comma follows every name except the last. With ColumnNames holding four names, this joins
             ' indices 1 to 3 as "b,c,d".
             If jj <> LastIndex Then
-                Fields = Fields & dy.ItemRecord.oow(jj) & ","
+                Fields = Fields & dy.ItemRecord.ColumnNames(jj) & ","
             Else
-                Fields = Fields & dy.ItemRecord.oow(jj)
+                Fields = Fields & dy.ItemRecord.ColumnNames(jj)
             End If
         Next
 
@@ -296,7 +296,7 @@ Class DbQueryHelper
 
     ''' <summary>
     ''' Unlike the insert and update builders, this select includes index 0, so the reader position
-    ''' kk matches oow(kk) and oox(kk) for every field.
+    ''' kk matches ColumnNames(kk) and PropertyNames(kk) for every field.
     ''' </summary>
     Public Shared Function MapRowToItem(ByVal BianHao As Object, ByVal SqlConn As Object) As dy.ItemRecord
         Dim infSr As dy.ItemRecord
@@ -312,13 +312,13 @@ Class DbQueryHelper
         infSr = New dy.ItemRecord
         RecType = GetType(dy.ItemRecord)
         Fields = ""
-        LastIndex = dy.ItemRecord.oow.Length - 1
+        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
 
         For jj = 0 To LastIndex
             If jj <> LastIndex Then
-                Fields = Fields & dy.ItemRecord.oow(jj) & ","
+                Fields = Fields & dy.ItemRecord.ColumnNames(jj) & ","
             Else
-                Fields = Fields & dy.ItemRecord.oow(jj)
+                Fields = Fields & dy.ItemRecord.ColumnNames(jj)
             End If
         Next
 
@@ -329,9 +329,9 @@ Class DbQueryHelper
 
         If SqlReader.Read() Then
             For kk = 0 To LastIndex
-                ' Each property named in oox must exist on ItemRecord and accept the raw database
+                ' Each property named in PropertyNames must exist on ItemRecord and accept the raw database
                 ' value as is, because no conversion is applied.
-                RecType.GetProperty(dy.ItemRecord.oox(kk)).SetValue(infSr, SqlReader.GetValue(kk), Nothing)
+                RecType.GetProperty(dy.ItemRecord.PropertyNames(kk)).SetValue(infSr, SqlReader.GetValue(kk), Nothing)
             Next
             SqlReader.Close()
             Return infSr
@@ -359,13 +359,13 @@ Class DbQueryHelper
         infSr = New dy.ItemRecord
         RecType = GetType(dy.ItemRecord)
         Fields = ""
-        LastIndex = dy.ItemRecord.oow.Length - 1
+        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
 
         For jj = 0 To LastIndex
             If jj <> LastIndex Then
-                Fields = Fields & dy.ItemRecord.oow(jj) & ","
+                Fields = Fields & dy.ItemRecord.ColumnNames(jj) & ","
             Else
-                Fields = Fields & dy.ItemRecord.oow(jj)
+                Fields = Fields & dy.ItemRecord.ColumnNames(jj)
             End If
         Next
 
@@ -376,7 +376,7 @@ Class DbQueryHelper
 
         If SqlReader.Read() Then
             For kk = 0 To LastIndex
-                RecType.GetProperty(dy.ItemRecord.oox(kk)).SetValue(infSr, SqlReader.GetValue(kk), Nothing)
+                RecType.GetProperty(dy.ItemRecord.PropertyNames(kk)).SetValue(infSr, SqlReader.GetValue(kk), Nothing)
             Next
             SqlReader.Close()
             Return infSr
@@ -387,7 +387,7 @@ Class DbQueryHelper
     End Function
 
     ''' <summary>
-    ''' Inserts every field from index 1 on. The column at oow(0) is left for the database to fill.
+    ''' Inserts every field from index 1 on. The column at ColumnNames(0) is left for the database to fill.
     ''' </summary>
     Public Shared Function PopulateParameters(ByVal infSr As Object, ByVal SqlConn As Object) As Boolean
         Dim Fields As String
@@ -403,36 +403,36 @@ Class DbQueryHelper
 
         Fields = ""
         Values = ""
-        LastIndex = dy.ItemRecord.oow.Length - 1
+        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
 
         For jj = 1 To LastIndex
             If jj <> LastIndex Then
-                Fields = Fields & dy.ItemRecord.oow(jj) & ","
-                Values = Values & "@" & dy.ItemRecord.oow(jj) & ","
+                Fields = Fields & dy.ItemRecord.ColumnNames(jj) & ","
+                Values = Values & "@" & dy.ItemRecord.ColumnNames(jj) & ","
             Else
-                Fields = Fields & dy.ItemRecord.oow(jj)
-                Values = Values & "@" & dy.ItemRecord.oow(jj)
+                Fields = Fields & dy.ItemRecord.ColumnNames(jj)
+                Values = Values & "@" & dy.ItemRecord.ColumnNames(jj)
             End If
         Next
 
         Sql = "insert into sys_data_zhaopin (" & Fields & ") values(" & Values & ");"
-        ' Holds one parameter per field from index 1. With oow of length 4, LastIndex is 3, the
+        ' Holds one parameter per field from index 1. With ColumnNames of length 4, LastIndex is 3, the
         ' array has slots 0 to 2, and field kk goes into slot kk - 1.
         ReDim RecparamInfo(LastIndex - 1)
 
         For kk = 1 To LastIndex
             ' Only the type names datetime, varchar, int, decimal and mediumblob create a
             ' parameter. Any other name leaves that slot Nothing.
-            If dy.ItemRecord.ooy(kk) = "datetime" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.DateTime)
-            ElseIf dy.ItemRecord.ooy(kk) = "varchar" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.VarChar)
-            ElseIf dy.ItemRecord.ooy(kk) = "int" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.Int32)
-            ElseIf dy.ItemRecord.ooy(kk) = "decimal" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.Decimal)
-            ElseIf dy.ItemRecord.ooy(kk) = "mediumblob" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
+            If dy.ItemRecord.ColumnTypes(kk) = "datetime" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.DateTime)
+            ElseIf dy.ItemRecord.ColumnTypes(kk) = "varchar" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.VarChar)
+            ElseIf dy.ItemRecord.ColumnTypes(kk) = "int" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Int32)
+            ElseIf dy.ItemRecord.ColumnTypes(kk) = "decimal" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Decimal)
+            ElseIf dy.ItemRecord.ColumnTypes(kk) = "mediumblob" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
             End If
         Next
 
@@ -445,8 +445,8 @@ Class DbQueryHelper
         RecType = GetType(dy.ItemRecord)
         For mm = 1 To LastIndex
             ' Property values are read by reflection in the same order as the placeholders, so
-            ' oox(mm) must line up with oow(mm).
-            RecparamInfo(mm - 1).Value = RecType.GetProperty(dy.ItemRecord.oox(mm)).GetValue(infSr, Nothing)
+            ' PropertyNames(mm) must line up with ColumnNames(mm).
+            RecparamInfo(mm - 1).Value = RecType.GetProperty(dy.ItemRecord.PropertyNames(mm)).GetValue(infSr, Nothing)
         Next
 
         If SqlCmd.ExecuteNonQuery > 0 Then
@@ -472,13 +472,13 @@ Class DbQueryHelper
         Dim mm As Integer
 
         SetList = ""
-        LastIndex = dy.ItemRecord.oow.Length - 1
+        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
 
         For jj = 1 To LastIndex
             If jj <> LastIndex Then
-                SetList = SetList & dy.ItemRecord.oow(jj) & "=@" & dy.ItemRecord.oow(jj) & ","
+                SetList = SetList & dy.ItemRecord.ColumnNames(jj) & "=@" & dy.ItemRecord.ColumnNames(jj) & ","
             Else
-                SetList = SetList & dy.ItemRecord.oow(jj) & "=@" & dy.ItemRecord.oow(jj)
+                SetList = SetList & dy.ItemRecord.ColumnNames(jj) & "=@" & dy.ItemRecord.ColumnNames(jj)
             End If
         Next
 
@@ -486,22 +486,22 @@ Class DbQueryHelper
         ReDim UpdateparamInfo(LastIndex - 1)
 
         For kk = 1 To LastIndex
-            If dy.ItemRecord.ooy(kk) = "datetime" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.DateTime)
-            ElseIf dy.ItemRecord.ooy(kk) = "varchar" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.VarChar)
-            ElseIf dy.ItemRecord.ooy(kk) = "int" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.Int32)
-            ElseIf dy.ItemRecord.ooy(kk) = "decimal" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.Decimal)
-            ElseIf dy.ItemRecord.ooy(kk) = "mediumblob" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.oow(kk), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
+            If dy.ItemRecord.ColumnTypes(kk) = "datetime" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.DateTime)
+            ElseIf dy.ItemRecord.ColumnTypes(kk) = "varchar" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.VarChar)
+            ElseIf dy.ItemRecord.ColumnTypes(kk) = "int" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Int32)
+            ElseIf dy.ItemRecord.ColumnTypes(kk) = "decimal" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Decimal)
+            ElseIf dy.ItemRecord.ColumnTypes(kk) = "mediumblob" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
             End If
         Next
 
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand(Sql, CType(SqlConn, MySql.Data.MySqlClient.MySqlConnection))
         ' @Key is added ahead of the field parameters. The parameters are bound by name, so their
-        ' order in the collection does not matter, but no entry in oow may be named Key.
+        ' order in the collection does not matter, but no entry in ColumnNames may be named Key.
         SqlCmd.Parameters.AddWithValue("@Key", CStr(BianHao))
 
         If UpdateparamInfo IsNot Nothing Then
@@ -510,7 +510,7 @@ Class DbQueryHelper
 
         RecType = GetType(dy.ItemRecord)
         For mm = 1 To LastIndex
-            UpdateparamInfo(mm - 1).Value = RecType.GetProperty(dy.ItemRecord.oox(mm)).GetValue(infSr, Nothing)
+            UpdateparamInfo(mm - 1).Value = RecType.GetProperty(dy.ItemRecord.PropertyNames(mm)).GetValue(infSr, Nothing)
         Next
 
         If SqlCmd.ExecuteNonQuery > 0 Then

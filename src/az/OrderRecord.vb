@@ -1,12 +1,12 @@
 Namespace az
     ''' <summary>
-    ''' A dingdan_main row. fpb (column names), fpc (property names) and fpd (column types) are
-    ''' index-aligned in the table's column order; index 0 is the key.
+    ''' A dingdan_main row. ColumnNames, PropertyNames and ColumnTypes are index-aligned in the
+    ''' table's column order; index 0 is the key.
     ''' </summary>
     Friend Class OrderRecord
-        Public Shared fpb As String() = {"xuhao", "tianjiariqi", "dingdanhao", "biaoming", "zhanghao", "dingdanzhuangtai"}
-        Public Shared fpc As String() = {"XuHao", "TianJiaRiQi", "DingDanHao", "BiaoMing", "ZhangHao", "DingDanZhuangTai"}
-        Public Shared fpd As String() = {"int", "datetime", "varchar", "varchar", "varchar", "varchar"}
+        Public Shared ColumnNames As String() = {"xuhao", "tianjiariqi", "dingdanhao", "biaoming", "zhanghao", "dingdanzhuangtai"}
+        Public Shared PropertyNames As String() = {"XuHao", "TianJiaRiQi", "DingDanHao", "BiaoMing", "ZhangHao", "DingDanZhuangTai"}
+        Public Shared ColumnTypes As String() = {"int", "datetime", "varchar", "varchar", "varchar", "varchar"}
 
         Public Property XuHao As Integer
         Public Property TianJiaRiQi As Date

@@ -12,7 +12,7 @@ Namespace bg
         ''' <summary>
         ''' 时间区间内的入库数量. Both bounds are inclusive and keep their time of day.
         ''' </summary>
-        Public Shared Function gma(ByVal StartDate As Date, ByVal EndDate As Date, ByVal cs As Object) As Long
+        Public Shared Function CountRecordsBetween(ByVal StartDate As Date, ByVal EndDate As Date, ByVal cs As Object) As Long
             Dim da As New MySqlCommand("SELECT count(ID) FROM TB_RuKu WHERE RuKuRiQi>=@Start and RuKuRiQi<=@End", DirectCast(cs, MySqlConnection))
             da.Parameters.AddWithValue("@Start", StartDate)
             da.Parameters.AddWithValue("@End", EndDate)

@@ -194,14 +194,14 @@ Namespace App.Data
             Dim tableName As String = ""
             Dim selSQL As String = ""
             Dim columns As String = ""
-            ' fpb(0) is left out, so only fpb(1) to fpb(count) are selected. For example, if fpb
+            ' ColumnNames(0) is left out, so only ColumnNames(1) to ColumnNames(count) are selected. For example, if ColumnNames
             ' has six names, count is 5 and five columns are joined with commas.
-            Dim count As Integer = az.OrderRecord.fpb.Length - 1
+            Dim count As Integer = az.OrderRecord.ColumnNames.Length - 1
             For i As Integer = 1 To count
                 If i <> count Then
-                    columns = columns & az.OrderRecord.fpb(i) & ","
+                    columns = columns & az.OrderRecord.ColumnNames(i) & ","
                 Else
-                    columns = columns & az.OrderRecord.fpb(i)
+                    columns = columns & az.OrderRecord.ColumnNames(i)
                 End If
             Next
             selSQL = "select " & columns & " from `dingdan_main` where( tianjiariqi>='" & Format(CType(TimeStart, DateTimePicker).Value, "yyyy-MM-dd HH:mm:ss") & "' and tianjiariqi <= '" & Format(CType(TimeEnd, DateTimePicker).Value, "yyyy-MM-dd HH:mm:ss") & "')order by dingdanhao desc"
@@ -239,13 +239,13 @@ Namespace App.Data
             Dim dingdan As New az.OrderRecord
             Dim recordType As Type = GetType(az.OrderRecord)
             Dim columns As String = ""
-            Dim count As Integer = az.OrderRecord.fpb.Length - 1
-            ' Unlike the other builders, this loop starts at 0, so every fpb column is selected.
+            Dim count As Integer = az.OrderRecord.ColumnNames.Length - 1
+            ' Unlike the other builders, this loop starts at 0, so every ColumnNames column is selected.
             For i As Integer = 0 To count
                 If i <> count Then
-                    columns = columns & az.OrderRecord.fpb(i) & ","
+                    columns = columns & az.OrderRecord.ColumnNames(i) & ","
                 Else
-                    columns = columns & az.OrderRecord.fpb(i)
+                    columns = columns & az.OrderRecord.ColumnNames(i)
                 End If
             Next
             Dim selSQL As String = "select " & columns & " from `dingdan_main` where xuhao = @xuhao"
@@ -253,11 +253,11 @@ Namespace App.Data
             com.Parameters.AddWithValue("@xuhao", xuhao)
             Dim RS As MySqlDataReader = com.ExecuteReader
             If RS.Read Then
-                ' Column j of the select list is fpb(j), and its value goes to the property named
-                ' fpc(j). fpb and fpc must stay the same length and paired index for index. A name
-                ' in fpc with no matching property makes GetProperty return Nothing.
+                ' Column j of the select list is ColumnNames(j), and its value goes to the property named
+                ' PropertyNames(j). ColumnNames and PropertyNames must stay the same length and paired index for index. A name
+                ' in PropertyNames with no matching property makes GetProperty return Nothing.
                 For j As Integer = 0 To count
-                    recordType.GetProperty(az.OrderRecord.fpc(j)).SetValue(dingdan, RS.GetValue(j), Nothing)
+                    recordType.GetProperty(az.OrderRecord.PropertyNames(j)).SetValue(dingdan, RS.GetValue(j), Nothing)
                 Next
                 RS.Close()
                 Return dingdan
@@ -275,35 +275,35 @@ Namespace App.Data
         Public Shared Function InsertObject(ByVal dingdan, ByVal myConnection) As Boolean
             Dim columns As String = ""
             Dim values As String = ""
-            Dim count As Integer = az.OrderRecord.fpb.Length - 1
-            ' fpb(0) is excluded from both the column list and the value list, so the database
+            Dim count As Integer = az.OrderRecord.ColumnNames.Length - 1
+            ' ColumnNames(0) is excluded from both the column list and the value list, so the database
             ' supplies that column.
             For i As Integer = 1 To count
                 If i <> count Then
-                    columns = columns & az.OrderRecord.fpb(i) & ","
-                    values = values & "@" & az.OrderRecord.fpb(i) & ","
+                    columns = columns & az.OrderRecord.ColumnNames(i) & ","
+                    values = values & "@" & az.OrderRecord.ColumnNames(i) & ","
                 Else
-                    columns = columns & az.OrderRecord.fpb(i)
-                    values = values & "@" & az.OrderRecord.fpb(i)
+                    columns = columns & az.OrderRecord.ColumnNames(i)
+                    values = values & "@" & az.OrderRecord.ColumnNames(i)
                 End If
             Next
             Dim SQL As String = "insert into `dingdan_main` (" & columns & ") values(" & values & ")"
-            ' count - 1 is the upper bound, giving count slots. Slot j - 1 holds fpb(j). With six
-            ' fpb names, count is 5 and there are slots 0 to 4.
+            ' count - 1 is the upper bound, giving count slots. Slot j - 1 holds ColumnNames(j). With six
+            ' ColumnNames names, count is 5 and there are slots 0 to 4.
             Dim parameters(count - 1) As MySqlParameter
             For j As Integer = 1 To count
-                ' Each fpd(j) must be one of these five type names. Any other name leaves slot j -
+                ' Each ColumnTypes(j) must be one of these five type names. Any other name leaves slot j -
                 ' 1 as Nothing.
-                If az.OrderRecord.fpd(j) = "datetime" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.DateTime)
-                ElseIf az.OrderRecord.fpd(j) = "varchar" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.VarChar)
-                ElseIf az.OrderRecord.fpd(j) = "int" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.Int32)
-                ElseIf az.OrderRecord.fpd(j) = "decimal" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.Decimal)
-                ElseIf az.OrderRecord.fpd(j) = "mediumblob" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.MediumBlob)
+                If az.OrderRecord.ColumnTypes(j) = "datetime" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.DateTime)
+                ElseIf az.OrderRecord.ColumnTypes(j) = "varchar" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.VarChar)
+                ElseIf az.OrderRecord.ColumnTypes(j) = "int" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.Int32)
+                ElseIf az.OrderRecord.ColumnTypes(j) = "decimal" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.Decimal)
+                ElseIf az.OrderRecord.ColumnTypes(j) = "mediumblob" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.MediumBlob)
                 End If
             Next
             Dim com As New MySqlCommand(SQL, CType(myConnection, MySqlConnection))
@@ -312,9 +312,9 @@ Namespace App.Data
             End If
             Dim recordType As Type = GetType(az.OrderRecord)
             For k As Integer = 1 To count
-                ' The property named fpc(k) fills the parameter for column fpb(k), so the two
+                ' The property named PropertyNames(k) fills the parameter for column ColumnNames(k), so the two
                 ' arrays must be aligned.
-                parameters(k - 1).Value = recordType.GetProperty(az.OrderRecord.fpc(k)).GetValue(dingdan, Nothing)
+                parameters(k - 1).Value = recordType.GetProperty(az.OrderRecord.PropertyNames(k)).GetValue(dingdan, Nothing)
             Next
             If com.ExecuteNonQuery > 0 Then
                 Return True
@@ -331,29 +331,29 @@ Namespace App.Data
         ''' <param name="myConnection">数据库连接</param>
         Public Shared Function UpdateObject(ByVal dingdan, ByVal xuhao, ByVal myConnection) As Boolean
             Dim sets As String = ""
-            Dim count As Integer = az.OrderRecord.fpb.Length - 1
+            Dim count As Integer = az.OrderRecord.ColumnNames.Length - 1
             For i As Integer = 1 To count
                 If i <> count Then
-                    sets = sets & az.OrderRecord.fpb(i) & "=@" & az.OrderRecord.fpb(i) & ","
+                    sets = sets & az.OrderRecord.ColumnNames(i) & "=@" & az.OrderRecord.ColumnNames(i) & ","
                 Else
-                    sets = sets & az.OrderRecord.fpb(i) & "=@" & az.OrderRecord.fpb(i)
+                    sets = sets & az.OrderRecord.ColumnNames(i) & "=@" & az.OrderRecord.ColumnNames(i)
                 End If
             Next
             ' The key uses the separate name @where_xuhao, so it cannot collide with an @column
-            ' parameter built from fpb.
+            ' parameter built from ColumnNames.
             Dim SQL As String = "update `dingdan_main` set " & sets & " where xuhao = @where_xuhao"
             Dim parameters(count - 1) As MySqlParameter
             For j As Integer = 1 To count
-                If az.OrderRecord.fpd(j) = "datetime" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.DateTime)
-                ElseIf az.OrderRecord.fpd(j) = "varchar" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.VarChar)
-                ElseIf az.OrderRecord.fpd(j) = "int" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.Int32)
-                ElseIf az.OrderRecord.fpd(j) = "decimal" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.Decimal)
-                ElseIf az.OrderRecord.fpd(j) = "mediumblob" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.fpb(j), MySqlDbType.MediumBlob)
+                If az.OrderRecord.ColumnTypes(j) = "datetime" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.DateTime)
+                ElseIf az.OrderRecord.ColumnTypes(j) = "varchar" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.VarChar)
+                ElseIf az.OrderRecord.ColumnTypes(j) = "int" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.Int32)
+                ElseIf az.OrderRecord.ColumnTypes(j) = "decimal" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.Decimal)
+                ElseIf az.OrderRecord.ColumnTypes(j) = "mediumblob" Then
+                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.MediumBlob)
                 End If
             Next
             Dim com As New MySqlCommand(SQL, CType(myConnection, MySqlConnection))
@@ -365,7 +365,7 @@ Namespace App.Data
             com.Parameters.AddWithValue("@where_xuhao", xuhao)
             Dim recordType As Type = GetType(az.OrderRecord)
             For k As Integer = 1 To count
-                parameters(k - 1).Value = recordType.GetProperty(az.OrderRecord.fpc(k)).GetValue(dingdan, Nothing)
+                parameters(k - 1).Value = recordType.GetProperty(az.OrderRecord.PropertyNames(k)).GetValue(dingdan, Nothing)
             Next
             ' False when no row has this xuhao.
             If com.ExecuteNonQuery > 0 Then
