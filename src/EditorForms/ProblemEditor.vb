@@ -5,7 +5,7 @@ Partial Class ProblemEditor
     ''' This is the last record loaded from the grid or saved by an edit. Cancel restores the text
     ''' from it, and an edit uses its description as the key.
     ''' </summary>
-    Private wTi As ea.ProblemRecord = New ea.ProblemRecord
+    Private wTi As Problems.ProblemRecord = New Problems.ProblemRecord
     Private isNewProblem As Boolean
 
     Public Sub New()
@@ -110,11 +110,11 @@ Partial Class ProblemEditor
     ''' This builds a fresh record holding only the description from the text box. Other fields keep
     ''' their defaults.
     ''' </summary>
-    Private Function talkContent() As ea.ProblemRecord
+    Private Function talkContent() As Problems.ProblemRecord
 
-        Dim wt As ea.ProblemRecord
+        Dim wt As Problems.ProblemRecord
 
-        wt = New ea.ProblemRecord
+        wt = New Problems.ProblemRecord
 
         wt.WenTiShuoMing = Me.TextBox2.Text
 
@@ -122,7 +122,7 @@ Partial Class ProblemEditor
 
     End Function
 
-    Private Sub talkContent(ByVal value As ea.ProblemRecord)
+    Private Sub talkContent(ByVal value As Problems.ProblemRecord)
 
         Me.TextBox2.Text = value.WenTiShuoMing
 
@@ -142,13 +142,13 @@ Partial Class ProblemEditor
         Me.ToolStripButton4.Enabled = True
         Me.ToolStripButton5.Enabled = True
 
-        Me.talkContent((New ea.ProblemRecord))
+        Me.talkContent((New Problems.ProblemRecord))
 
     End Sub
 
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
 
-        Dim wenTi2 As ea.ProblemRecord = New ea.ProblemRecord
+        Dim wenTi2 As Problems.ProblemRecord = New Problems.ProblemRecord
 
         wenTi2 = Me.talkContent()
 
@@ -171,7 +171,7 @@ Partial Class ProblemEditor
 
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
 
-        Dim wenTi3 As ea.ProblemRecord = New ea.ProblemRecord
+        Dim wenTi3 As Problems.ProblemRecord = New Problems.ProblemRecord
 
         wenTi3 = Me.talkContent()
 
@@ -202,9 +202,9 @@ Partial Class ProblemEditor
 
                         ' It is reset after a delete so a later cancel cannot bring the deleted
                         ' text back into the box.
-                        Me.wTi = New ea.ProblemRecord
+                        Me.wTi = New Problems.ProblemRecord
 
-                        Me.talkContent((New ea.ProblemRecord))
+                        Me.talkContent((New Problems.ProblemRecord))
 
                         Dim doneDialog As Dialogs.AboutDialog = New Dialogs.AboutDialog(Localization.AppResources.rbj(23670), Localization.AppResources.rbj(3734))
                         doneDialog.ShowDialog()
@@ -252,7 +252,7 @@ Partial Class ProblemEditor
             ' True and the edit button sets it False.
             If Me.isNewProblem Then
 
-                Dim newWenTi As ea.ProblemRecord = New ea.ProblemRecord
+                Dim newWenTi As Problems.ProblemRecord = New Problems.ProblemRecord
 
                 newWenTi = Me.talkContent()
 
@@ -284,7 +284,7 @@ Partial Class ProblemEditor
                     Me.ToolStripButton4.Enabled = False
                     Me.ToolStripButton5.Enabled = False
 
-                    Me.talkContent((New ea.ProblemRecord))
+                    Me.talkContent((New Problems.ProblemRecord))
                 Else
                     Dim failedDialog As Dialogs.AboutDialog = New Dialogs.AboutDialog(Localization.AppResources.rbj(23610), Localization.AppResources.rbj(3734))
                     failedDialog.ShowDialog()
@@ -292,7 +292,7 @@ Partial Class ProblemEditor
 
             Else
 
-                Dim wtc As ea.ProblemRecord = New ea.ProblemRecord
+                Dim wtc As Problems.ProblemRecord = New Problems.ProblemRecord
 
                 wtc = Me.talkContent()
 
@@ -375,14 +375,14 @@ Partial Class ProblemEditor
                 '保存选择行
                 index = Me.DataGridView1.CurrentCell.RowIndex
 
-                Dim rowWhat As ea.ProblemRecord = New ea.ProblemRecord
+                Dim rowWhat As Problems.ProblemRecord = New Problems.ProblemRecord
 
                 Dim wTiShuoMing1 As String = ""
 
                 ' Column 0 holds the description, which is used to fetch the full record.
                 wTiShuoMing1 = CStr(Me.DataGridView1.Rows(CInt(index)).Cells(0).Value)
 
-                rowWhat = CType(Problems.ProblemGateway.GetRecord(wTiShuoMing1, wareLZ.GetMySqlConnection()), ea.ProblemRecord)
+                rowWhat = CType(Problems.ProblemGateway.GetRecord(wTiShuoMing1, wareLZ.GetMySqlConnection()), Problems.ProblemRecord)
 
                 ' wTi changes only on a hit, together with the text box, so an edit is keyed by
                 ' the description shown.

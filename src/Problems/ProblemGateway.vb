@@ -27,8 +27,8 @@ Class ProblemGateway
     ''' <summary>
     ''' Returns a new, empty record when no row matches, never Nothing.
     ''' </summary>
-    Public Shared Function GetRecord(ByVal WenTiShuoMing As Object, ByVal SqlConn As Object) As ea.ProblemRecord
-        Dim wt As New ea.ProblemRecord
+    Public Shared Function GetRecord(ByVal WenTiShuoMing As Object, ByVal SqlConn As Object) As ProblemRecord
+        Dim wt As New ProblemRecord
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
         Dim SqlReader As MySql.Data.MySqlClient.MySqlDataReader
 
@@ -42,7 +42,7 @@ Class ProblemGateway
         Return wt
     End Function
 
-    Public Shared Function InsertRecord(ByVal wt As ea.ProblemRecord, ByVal SqlConn As Object) As Boolean
+    Public Shared Function InsertRecord(ByVal wt As ProblemRecord, ByVal SqlConn As Object) As Boolean
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
 
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand("insert into sys_data_wenti (wentishuoming) values(@WenTiShuoMing);", CType(SqlConn, MySql.Data.MySqlClient.MySqlConnection))
@@ -53,7 +53,7 @@ Class ProblemGateway
     ''' <summary>
     ''' Rewrites the description of the row whose description was OldWenTiShuoMing.
     ''' </summary>
-    Public Shared Function UpdateRecord(ByVal wt As ea.ProblemRecord, ByVal OldWenTiShuoMing As Object, ByVal SqlConn As Object) As Boolean
+    Public Shared Function UpdateRecord(ByVal wt As ProblemRecord, ByVal OldWenTiShuoMing As Object, ByVal SqlConn As Object) As Boolean
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
 
         SqlCmd = New MySql.Data.MySqlClient.MySqlCommand("update sys_data_wenti set wentishuoming=@WenTiShuoMing where wentishuoming=@Key;", CType(SqlConn, MySql.Data.MySqlClient.MySqlConnection))

@@ -1,4 +1,4 @@
-Namespace ea
+Namespace Problems
     ''' <summary>
     ''' A problem description.
     ''' </summary>
