@@ -5,6 +5,6 @@ Namespace RichTextEditor
         ''' <summary>
         ''' Friend scope: only code in this assembly can use this callback type.
         ''' </summary>
-        Friend Delegate Sub EditorState(sender As Object, e As dk.BackgroundJob)
+        Friend Delegate Sub EditorState(sender As Object, e As EditorKeyEventArgs)
     End Class
 End Namespace

@@ -39,7 +39,7 @@ Namespace RichTextEditor
 
 #Region "处理快捷键"
         Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles RichTextBox1.KeyDown
-            Dim job As New dk.BackgroundJob(e)
+            Dim job As New EditorKeyEventArgs(e)
             ' The bound handler gets the first chance to supply text; the built-in shortcuts below
             ' run only when it supplies none.
             Dim handler As EditorState = CurrentBindingEvent

@@ -1,9 +1,9 @@
-Namespace dk
+Namespace RichTextEditor
     ''' <summary>
     ''' The argument of RichTextEditor2's CurrentBinding event: the key pressed in the editor, and
     ''' the text a handler supplies to be inserted at the caret in its place.
     ''' </summary>
-    Friend Class BackgroundJob
+    Friend Class EditorKeyEventArgs
         Inherits EventArgs
 
         Public ReadOnly KeyArgs As KeyEventArgs
