@@ -5,9 +5,9 @@ Partial Friend Class OperationRecord
     ''' The three shared arrays are index-aligned with nine entries each, one per field. A new
     ''' column needs an entry at the same position in all three.
     ''' </summary>
-    Public Shared ReportTitles As Object
-    Public Shared ReportHeaders As Object
-    Public Shared ReportFooters As Object
+    Public Shared ColumnNames As Object
+    Public Shared PropertyNames As Object
+    Public Shared ColumnTypes As Object
     ''' <summary>
     ''' Stored as Long but written only from an Integer or zero, so CInt in the getter cannot
     ''' overflow.
@@ -26,9 +26,9 @@ Partial Friend Class OperationRecord
     Private m_WenTiShuoMing As Object
 
     Shared Sub New()
-        ReportTitles = New String() {Localization.AppResources.rbj(10228), Localization.AppResources.rbj(21704), Localization.AppResources.rbj(21716), Localization.AppResources.rbj(18234), Localization.AppResources.rbj(18242), Localization.AppResources.rbj(18250), Localization.AppResources.rbj(18258), Localization.AppResources.rbj(18272), Localization.AppResources.rbj(18286)}
-        ReportHeaders = New String() {Localization.AppResources.rbj(10292), Localization.AppResources.rbj(21728), Localization.AppResources.rbj(21752), Localization.AppResources.rbj(18320), Localization.AppResources.rbj(18336), Localization.AppResources.rbj(18360), Localization.AppResources.rbj(18378), Localization.AppResources.rbj(18414), Localization.AppResources.rbj(18448)}
-        ReportFooters = New String() {Localization.AppResources.rbj(10430), Localization.AppResources.rbj(11668), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(11686), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(10438)}
+        ColumnNames = New String() {Localization.AppResources.rbj(10228), Localization.AppResources.rbj(21704), Localization.AppResources.rbj(21716), Localization.AppResources.rbj(18234), Localization.AppResources.rbj(18242), Localization.AppResources.rbj(18250), Localization.AppResources.rbj(18258), Localization.AppResources.rbj(18272), Localization.AppResources.rbj(18286)}
+        PropertyNames = New String() {Localization.AppResources.rbj(10292), Localization.AppResources.rbj(21728), Localization.AppResources.rbj(21752), Localization.AppResources.rbj(18320), Localization.AppResources.rbj(18336), Localization.AppResources.rbj(18360), Localization.AppResources.rbj(18378), Localization.AppResources.rbj(18414), Localization.AppResources.rbj(18448)}
+        ColumnTypes = New String() {Localization.AppResources.rbj(10430), Localization.AppResources.rbj(11668), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(11686), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(10438), Localization.AppResources.rbj(10438)}
     End Sub
 
     Public Sub New()

@@ -264,14 +264,14 @@ Namespace Warehouse
             TableName = ""
             sql = ""
             Fields = ""
-            Count = OutboundRecord.ReportHeaders.Length - 1
+            Count = OutboundRecord.ColumnNames.Length - 1
             ' Header 0 is skipped. The separator goes between fields and never after the last.
             ' With 4 headers, fields 1, 2 and 3 are joined by two separators.
             For i As Integer = 1 To Count
                 If i <> Count Then
-                    Fields = Fields & OutboundRecord.ReportHeaders(i) & AppResources.GetString(11396)
+                    Fields = Fields & OutboundRecord.ColumnNames(i) & AppResources.GetString(11396)
                 Else
-                    Fields = Fields & OutboundRecord.ReportHeaders(i)
+                    Fields = Fields & OutboundRecord.ColumnNames(i)
                 End If
             Next
             sql = AppResources.GetString(11402) & Fields & AppResources.GetString(19718) & Format(CType(StartDate, DateTimePicker).Value, "yyyy-MM-dd") & "' and ChuKuRiQi<='" & Format(CType(EndDate, DateTimePicker).Value, "yyyy-MM-dd") & "'"
@@ -312,14 +312,14 @@ Namespace Warehouse
             re = New OutboundRecord
             tp = GetType(OutboundRecord)
             Fields = ""
-            Count = OutboundRecord.ReportHeaders.Length - 1
+            Count = OutboundRecord.ColumnNames.Length - 1
             ' Unlike SearchTable and the insert and update builders, this loop starts at 0, so
             ' header 0 is both selected and mapped.
             For i As Integer = 0 To Count
                 If i <> Count Then
-                    Fields = Fields & OutboundRecord.ReportHeaders(i) & AppResources.GetString(11396)
+                    Fields = Fields & OutboundRecord.ColumnNames(i) & AppResources.GetString(11396)
                 Else
-                    Fields = Fields & OutboundRecord.ReportHeaders(i)
+                    Fields = Fields & OutboundRecord.ColumnNames(i)
                 End If
             Next
             sql = AppResources.GetString(11402) & Fields & AppResources.GetString(19850) & EscapeValue(Value) & "'"
@@ -330,7 +330,7 @@ Namespace Warehouse
                     ' SetValue does not convert types. Each raw column value must already match
                     ' its property type, or the call throws. A NULL column arrives as DBNull and
                     ' fails the same way.
-                    tp.GetProperty(CStr(OutboundRecord.ReportTitles(j))).SetValue(re, dr.GetValue(j), Nothing)
+                    tp.GetProperty(CStr(OutboundRecord.PropertyNames(j))).SetValue(re, dr.GetValue(j), Nothing)
                 Next
                 dr.Close()
             Else
@@ -352,16 +352,16 @@ Namespace Warehouse
             Dim tp As Type
             Fields = ""
             Values = ""
-            Count = OutboundRecord.ReportHeaders.Length - 1
+            Count = OutboundRecord.ColumnNames.Length - 1
             For i As Integer = 1 To Count
                 If i <> Count Then
-                    Fields = Fields & OutboundRecord.ReportHeaders(i) & AppResources.GetString(11396)
+                    Fields = Fields & OutboundRecord.ColumnNames(i) & AppResources.GetString(11396)
                     ' Placeholder names are built from the resource 11596 prefix plus the header,
                     ' so they match the parameter names created below.
-                    Values = Values & AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i) & AppResources.GetString(11396)
+                    Values = Values & AppResources.GetString(11596) & OutboundRecord.ColumnNames(i) & AppResources.GetString(11396)
                 Else
-                    Fields = Fields & OutboundRecord.ReportHeaders(i)
-                    Values = Values & AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i)
+                    Fields = Fields & OutboundRecord.ColumnNames(i)
+                    Values = Values & AppResources.GetString(11596) & OutboundRecord.ColumnNames(i)
                 End If
             Next
             sql = AppResources.GetString(19898) & Fields & AppResources.GetString(11640) & Values & AppResources.GetString(11662)
@@ -371,16 +371,16 @@ Namespace Warehouse
             For i As Integer = 1 To Count
                 ' Each footer from 1 to Count has to equal one of these five type strings. If it
                 ' matches none, its slot stays Nothing and setting its value below fails.
-                If CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(11668) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.DateTime)
-                ElseIf CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(10438) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.VarChar)
-                ElseIf CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(11676) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.Int32)
-                ElseIf CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(11686) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.Decimal)
-                ElseIf CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(11696) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.MediumBlob)
+                If CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(11668) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.DateTime)
+                ElseIf CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(10438) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.VarChar)
+                ElseIf CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(11676) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.Int32)
+                ElseIf CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(11686) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.Decimal)
+                ElseIf CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(11696) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.MediumBlob)
                 End If
             Next
             da = New MySqlCommand(sql, DirectCast(CS, MySqlConnection))
@@ -389,10 +389,10 @@ Namespace Warehouse
             End If
             tp = GetType(OutboundRecord)
             For i As Integer = 1 To Count
-                ' ReportTitles(i) must name a property of OutboundRecord, and its position must
-                ' match ReportHeaders(i). Otherwise GetProperty returns Nothing and the call
+                ' PropertyNames(i) must name a property of OutboundRecord, and its position must
+                ' match ColumnNames(i). Otherwise GetProperty returns Nothing and the call
                 ' fails.
-                CAN(i - 1).Value = tp.GetProperty(CStr(OutboundRecord.ReportTitles(i))).GetValue(KuaiJian, Nothing)
+                CAN(i - 1).Value = tp.GetProperty(CStr(OutboundRecord.PropertyNames(i))).GetValue(KuaiJian, Nothing)
             Next
             Return da.ExecuteNonQuery() > 0
         End Function
@@ -404,12 +404,12 @@ Namespace Warehouse
             Dim da As MySqlCommand
             Dim tp As Type
             Fields = ""
-            Count = OutboundRecord.ReportHeaders.Length - 1
+            Count = OutboundRecord.ColumnNames.Length - 1
             For i As Integer = 1 To Count
                 If i <> Count Then
-                    Fields = Fields & OutboundRecord.ReportHeaders(i) & AppResources.GetString(11704) & OutboundRecord.ReportHeaders(i) & AppResources.GetString(11396)
+                    Fields = Fields & OutboundRecord.ColumnNames(i) & AppResources.GetString(11704) & OutboundRecord.ColumnNames(i) & AppResources.GetString(11396)
                 Else
-                    Fields = Fields & OutboundRecord.ReportHeaders(i) & AppResources.GetString(11704) & OutboundRecord.ReportHeaders(i)
+                    Fields = Fields & OutboundRecord.ColumnNames(i) & AppResources.GetString(11704) & OutboundRecord.ColumnNames(i)
                 End If
             Next
             sql = AppResources.GetString(19936) & Fields & AppResources.GetString(19978) & EscapeValue(Value) & "'"
@@ -417,16 +417,16 @@ Namespace Warehouse
             ' above must produce those same names for binding to succeed.
             Dim CAN(Count - 1) As MySqlParameter
             For i As Integer = 1 To Count
-                If CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(11668) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.DateTime)
-                ElseIf CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(10438) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.VarChar)
-                ElseIf CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(11676) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.Int32)
-                ElseIf CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(11686) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.Decimal)
-                ElseIf CStr(OutboundRecord.ReportFooters(i)) = AppResources.GetString(11696) Then
-                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ReportHeaders(i), MySqlDbType.MediumBlob)
+                If CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(11668) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.DateTime)
+                ElseIf CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(10438) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.VarChar)
+                ElseIf CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(11676) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.Int32)
+                ElseIf CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(11686) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.Decimal)
+                ElseIf CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(11696) Then
+                    CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.MediumBlob)
                 End If
             Next
             da = New MySqlCommand(sql, DirectCast(CS, MySqlConnection))
@@ -435,7 +435,7 @@ Namespace Warehouse
             End If
             tp = GetType(OutboundRecord)
             For i As Integer = 1 To Count
-                CAN(i - 1).Value = tp.GetProperty(CStr(OutboundRecord.ReportTitles(i))).GetValue(KuaiJian, Nothing)
+                CAN(i - 1).Value = tp.GetProperty(CStr(OutboundRecord.PropertyNames(i))).GetValue(KuaiJian, Nothing)
             Next
             Return da.ExecuteNonQuery() > 0
         End Function
