@@ -1,7 +1,7 @@
 Imports MySql.Data.MySqlClient
 
 ''' <summary>
-''' The dashboard's two day counts, bg.DateRangeCounter and the paged grid, against the
+''' The dashboard's two day counts, InboundData.DateRangeCounter and the paged grid, against the
 ''' local MariaDB. Rows carry the prefix "FG-" and dates in the year 2613, and are removed at the end.
 ''' </summary>
 Public Class DashboardTests
@@ -57,11 +57,11 @@ Public Class DashboardTests
             Using conn As MySqlConnection = OpenConnection(),
                   startPicker As New DateTimePicker() With {.Value = day.Date},
                   endPicker As New DateTimePicker() With {.Value = day.Date.AddDays(1).AddSeconds(-1)}
-                Assert.Equal(2, bg.DateRangeCounter.LookupRecord("FG-L1", startPicker, endPicker, conn).Quantity)
-                Assert.Equal(1, bg.DateRangeCounter.QueryRecord("FG-L1", startPicker, endPicker, " and RuKuRiQi>'2613-05-20 10:30'", conn).Quantity)
-                Assert.True(bg.DateRangeCounter.DeleteRecord("FG-L1", conn))
-                Assert.False(bg.DateRangeCounter.DeleteRecord("FG-L1", conn))
-                Assert.Equal(0, bg.DateRangeCounter.LookupRecord("FG-L1", startPicker, endPicker, conn).Quantity)
+                Assert.Equal(2, InboundData.DateRangeCounter.LookupRecord("FG-L1", startPicker, endPicker, conn).Quantity)
+                Assert.Equal(1, InboundData.DateRangeCounter.QueryRecord("FG-L1", startPicker, endPicker, " and RuKuRiQi>'2613-05-20 10:30'", conn).Quantity)
+                Assert.True(InboundData.DateRangeCounter.DeleteRecord("FG-L1", conn))
+                Assert.False(InboundData.DateRangeCounter.DeleteRecord("FG-L1", conn))
+                Assert.Equal(0, InboundData.DateRangeCounter.LookupRecord("FG-L1", startPicker, endPicker, conn).Quantity)
             End Using
         Finally
             RemoveOwnRows()

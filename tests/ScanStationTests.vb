@@ -207,14 +207,14 @@ Public Class ScanStationTests
     <Fact>
     Public Sub InboundRecordsAreFoundByWaybillOrComeBackEmpty()
         Dim bill As String = Unique("HDR")
-        Dim record As New bf.DataRecord With {.EntryDate = New Date(2093, 3, 2), .DocumentNumber = bill, .Weight = 4.5D, .Location = "H-B2", .OperatorName = "H operator", .OperatorId = "H008", .IssueDescription = "torn"}
+        Dim record As New InboundData.DataRecord With {.EntryDate = New Date(2093, 3, 2), .DocumentNumber = bill, .Weight = 4.5D, .Location = "H-B2", .OperatorName = "H operator", .OperatorId = "H008", .IssueDescription = "torn"}
         Try
             Using conn As MySqlConnection = OpenConnection()
-                Assert.True(bf.DataRecordGateway.InsertRecord(record, conn))
-                Dim read As bf.DataRecord = bf.DataRecordGateway.MapDataRecord(bill, conn)
+                Assert.True(InboundData.DataRecordGateway.InsertRecord(record, conn))
+                Dim read As InboundData.DataRecord = InboundData.DataRecordGateway.MapDataRecord(bill, conn)
                 Assert.Equal(New Object() {record.EntryDate, bill, 4.5D, "H-B2", "H operator", "H008", "torn"},
                              New Object() {read.EntryDate, read.DocumentNumber, read.Weight, read.Location, read.OperatorName, read.OperatorId, read.IssueDescription})
-                Assert.Equal("", bf.DataRecordGateway.MapDataRecord(bill & "X", conn).DocumentNumber)
+                Assert.Equal("", InboundData.DataRecordGateway.MapDataRecord(bill & "X", conn).DocumentNumber)
             End Using
         Finally
             Scalar("delete from TB_RuKu where DanHao=@p0", bill)

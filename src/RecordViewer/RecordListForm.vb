@@ -68,13 +68,13 @@ Partial Class RecordListForm
             conn.TryOpen()
 
             Dim Item As ListViewItem
-            Dim cacheDataItem As al.ItemRecord
+            Dim cacheDataItem As Warehouse.BillCount
 
             For i As Long = 0 To UBound(QueryPara, 1)
                 Item = New ListViewItem(DirectCast(QueryPara(i), String))
-                cacheDataItem = New al.ItemRecord()
+                cacheDataItem = New Warehouse.BillCount()
                 ' Each count covers only the date range set in the pickers.
-                cacheDataItem = CType(DatabaseGateway.FindEntity(QueryPara(i), StartTime1, EndTime1, conn.GetMySqlConnection()), al.ItemRecord)
+                cacheDataItem = CType(DatabaseGateway.FindEntity(QueryPara(i), StartTime1, EndTime1, conn.GetMySqlConnection()), Warehouse.BillCount)
                 Item.SubItems.Add(CStr(cacheDataItem.Quantity))
                 ListView1.Items.Add(Item)
             Next i

@@ -88,18 +88,18 @@ Partial Class ReportForm
         For count As Integer = 0 To 6
             day = day.AddDays(1)
             week = week.AddDays(1)
-            data1(count).CountValue = bg.DateRangeCounter.CountRecordsBetween(day, week, CWJSONKH.GetMySqlConnection())
+            data1(count).CountValue = InboundData.DateRangeCounter.CountRecordsBetween(day, week, CWJSONKH.GetMySqlConnection())
             data1(count).SumValue = DatabaseGateway.CountRecordsBetween(day, week, CWJSONKH.GetMySqlConnection())
         Next
 
         ' After the loop, day and week sit on the last of the seven days. Index 1 holds the first
         ' counter and index 2 the second.
-        data2(1).TotalValue = bg.DateRangeCounter.CountRecordsBetween(day, week, CWJSONKH.GetMySqlConnection())
+        data2(1).TotalValue = InboundData.DateRangeCounter.CountRecordsBetween(day, week, CWJSONKH.GetMySqlConnection())
         data2(2).TotalValue = DatabaseGateway.CountRecordsBetween(day, week, CWJSONKH.GetMySqlConnection())
         ' Step back one day so data3 holds the day before data2's day.
         day = day.AddDays(-1)
         week = week.AddDays(-1)
-        data3(1).TotalValue = bg.DateRangeCounter.CountRecordsBetween(day, week, CWJSONKH.GetMySqlConnection())
+        data3(1).TotalValue = InboundData.DateRangeCounter.CountRecordsBetween(day, week, CWJSONKH.GetMySqlConnection())
         data3(2).TotalValue = DatabaseGateway.CountRecordsBetween(day, week, CWJSONKH.GetMySqlConnection())
         CWJSONKH.IsOpen()
     End Sub

@@ -2,7 +2,6 @@ Imports MySql.Data.MySqlClient
 Imports DataAccess
 Imports Messages
 Imports Localization
-Imports ec
 
 Namespace SalesData
     Friend Class SalesDataAccess

@@ -229,9 +229,9 @@ Namespace Warehouse
         End Function
 
         Public Shared Function FindEntity(ByVal DanHao As Object, ByVal str_sj_rq_b As Object,
-                                          ByVal str_sj_rq_e As Object, ByVal CS As Object) As al.ItemRecord
+                                          ByVal str_sj_rq_e As Object, ByVal CS As Object) As BillCount
             Dim dr As MySqlDataReader
-            Dim re As New al.ItemRecord
+            Dim re As New BillCount
             Try
                 Dim sql As String = AppResources.GetString(19576) & EscapeValue(DanHao) & AppResources.GetString(19674) & Format(CType(str_sj_rq_b, DateTimePicker).Value, "yyyy-MM-dd") & "' and ChuKuRiQi<='" & Format(CType(str_sj_rq_e, DateTimePicker).Value, "yyyy-MM-dd") & "'"
                 Dim da As New MySqlCommand(sql, DirectCast(CS, MySqlConnection))

@@ -59,7 +59,7 @@ Partial Class MainForm
         conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
         conn.TryOpen()
         Dim billNumbers() As String = Nothing
-        Me.flag = bg.DateRangeCounter.ReadFirstColumn(billNumbers, Me.startPicker, Me.endPicker, conn.GetMySqlConnection())
+        Me.flag = InboundData.DateRangeCounter.ReadFirstColumn(billNumbers, Me.startPicker, Me.endPicker, conn.GetMySqlConnection())
         Me.gResult = billNumbers
         conn.IsOpen()
     End Sub
@@ -80,10 +80,10 @@ Partial Class MainForm
             ' here. It makes one lookup per bill number, with indices 0 to UBound inclusive.
             For i As Int64 = 0 To UBound(Me.gResult)
                 Dim item As New ListViewItem(DirectCast(Me.gResult(i), String))  ' Create a new ListView item
-                Dim record As New al.ItemRecord
+                Dim record As New Warehouse.BillCount
                 ' The total uses the same pickers as the grid, so the list and the grid cover one
                 ' date range.
-                record = CType(bg.DateRangeCounter.LookupRecord(Me.gResult(i), Me.startPicker, Me.endPicker, conn.GetMySqlConnection()), al.ItemRecord)
+                record = CType(InboundData.DateRangeCounter.LookupRecord(Me.gResult(i), Me.startPicker, Me.endPicker, conn.GetMySqlConnection()), Warehouse.BillCount)
                 item.SubItems.Add(CStr(record.Quantity))
 
                 Me.ListView1.Items.Add(item)  ' Add the ListView item to the list
@@ -200,7 +200,7 @@ Partial Class MainForm
                     conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                     conn.TryOpen()
                     ' The trimmed number is the one shown in the confirmation text.
-                    If bg.DateRangeCounter.DeleteRecord(Trim(billNo), conn.GetMySqlConnection()) Then
+                    If InboundData.DateRangeCounter.DeleteRecord(Trim(billNo), conn.GetMySqlConnection()) Then
                         ' The row is removed only after the database delete reports success, so a
                         ' failure leaves the grid as it was.
                         Me.BsDataGridView1.DataGridView1.Rows.RemoveAt(CInt(currentRowIndex))

@@ -1,12 +1,12 @@
 Namespace ee
 ''' <summary>
-''' The operators page of Installer.SetupForm (ec.OperatorRecord through
+''' The operators page of Installer.SetupForm (SalesData.OperatorRecord through
 ''' SalesData.SalesDataAccess), the twin of RecordEditor.RecordEditorForm: a grid of all
 ''' operators, a row click loads one, Add / Edit / Delete / Cancel / Save. The operator's number
 ''' (YeWuYuanGongHao) is the key.
 ''' </summary>
 Partial Class SettingsModel
-    Private currentItem As New ec.OperatorRecord
+    Private currentItem As New SalesData.OperatorRecord
     Private isAdding As Boolean
 
     Public Sub New()
@@ -46,11 +46,11 @@ Partial Class SettingsModel
         ToolStripButton5.Enabled = editing
     End Sub
 
-    Private Function ReadRecord() As ec.OperatorRecord
-        Return New ec.OperatorRecord With {.YeWuYuanXingMing = TextBox2.Text, .YeWuYuanGongHao = TextBox3.Text}
+    Private Function ReadRecord() As SalesData.OperatorRecord
+        Return New SalesData.OperatorRecord With {.YeWuYuanXingMing = TextBox2.Text, .YeWuYuanGongHao = TextBox3.Text}
     End Function
 
-    Private Sub ShowRecord(ByVal x As ec.OperatorRecord)
+    Private Sub ShowRecord(ByVal x As SalesData.OperatorRecord)
         TextBox2.Text = x.YeWuYuanXingMing
         TextBox3.Text = x.YeWuYuanGongHao
     End Sub
@@ -58,7 +58,7 @@ Partial Class SettingsModel
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         isAdding = True
         SetEditing(True)
-        ShowRecord(New ec.OperatorRecord())
+        ShowRecord(New SalesData.OperatorRecord())
     End Sub
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
@@ -69,7 +69,7 @@ Partial Class SettingsModel
     End Sub
 
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
-        Dim x As ec.OperatorRecord = ReadRecord()
+        Dim x As SalesData.OperatorRecord = ReadRecord()
         If x.YeWuYuanGongHao <> "" Then
             Dim tip = New App.Prompts.ConfirmDialog(x.YeWuYuanXingMing, "")
             If tip.ShowDialog() = DialogResult.OK Then
@@ -77,7 +77,7 @@ Partial Class SettingsModel
                 If ds.TryOpen() Then
                     If SalesData.SalesDataAccess.ExecuteAndCheckAffected(x.YeWuYuanGongHao, ds.GetMySqlConnection()) Then
                         ShowData()
-                        currentItem = New ec.OperatorRecord()
+                        currentItem = New SalesData.OperatorRecord()
                         ShowRecord(currentItem)
                     End If
                     Dim tipn = New Dialogs.AboutDialog("", "")
@@ -96,7 +96,7 @@ Partial Class SettingsModel
     Private Sub ToolStripButton5_Click(sender As Object, e As EventArgs) Handles ToolStripButton5.Click
         Dim ds = NewConnection()
         If ds.TryOpen() Then
-            Dim x As ec.OperatorRecord = ReadRecord()
+            Dim x As SalesData.OperatorRecord = ReadRecord()
             Dim saved As Boolean
             If isAdding Then
                 ' On add, an empty or existing number is refused before any insert is tried.
@@ -108,7 +108,7 @@ Partial Class SettingsModel
             If saved Then
                 ShowData()
                 SetEditing(False)
-                currentItem = If(isAdding, New ec.OperatorRecord(), x)
+                currentItem = If(isAdding, New SalesData.OperatorRecord(), x)
                 ShowRecord(currentItem)
             End If
             Dim tip = New Dialogs.AboutDialog("", "")
@@ -131,7 +131,7 @@ Partial Class SettingsModel
         If DataGridView1.CurrentCell Is Nothing Then Return
         Dim ds = NewConnection()
         If ds.TryOpen() Then
-            Dim x As ec.OperatorRecord = SalesData.SalesDataAccess.MapReaderToRecord(DataGridView1.CurrentRow.Cells(1).Value, ds.GetMySqlConnection())
+            Dim x As SalesData.OperatorRecord = SalesData.SalesDataAccess.MapReaderToRecord(DataGridView1.CurrentRow.Cells(1).Value, ds.GetMySqlConnection())
             currentItem = x
             If x.YeWuYuanGongHao <> "" Then
                 ShowRecord(x)

@@ -32,7 +32,7 @@ Namespace App.DataEntry
             End If
         End Sub
 
-        Private Sub LoadRecord(ByVal record As bf.DataRecord)
+        Private Sub LoadRecord(ByVal record As InboundData.DataRecord)
             ' The page handler reads this field, so it must be set before printing starts.
             _currentRecord = record
             TryLoadRecord()
@@ -87,7 +87,7 @@ Namespace App.DataEntry
                             DrawTextBlock(GetPageGraphics(e), _importData.Records(i).Text, _importData.Records(i).Font, textBrush, ToRectangleF(labelRect), textFormat)
                         Case Localization.AppResources.rbj(23742)
                             Dim barcodeText As String = ""
-                            barcodeText = FormatFieldValue(CType(_currentRecord, bf.DataRecord), _importData.Records(i).FieldName)
+                            barcodeText = FormatFieldValue(CType(_currentRecord, InboundData.DataRecord), _importData.Records(i).FieldName)
                             ' An empty value, including an unknown field name, leaves the element
                             ' blank instead of encoding an empty barcode.
                             If barcodeText <> "" Then
@@ -103,7 +103,7 @@ Namespace App.DataEntry
                             ' going through FormatFieldValue, whose branch for the same name
                             ' formats a stored constant.
                             If _importData.Records(i).FieldName <> Localization.AppResources.rbj(23778) Then
-                                fieldText = FormatFieldValue(CType(_currentRecord, bf.DataRecord), _importData.Records(i).FieldName)
+                                fieldText = FormatFieldValue(CType(_currentRecord, InboundData.DataRecord), _importData.Records(i).FieldName)
                             Else
                                 fieldText = FormatValue(GetCurrentTime(), Localization.AppResources.rbj(3630))
                             End If
@@ -127,7 +127,7 @@ Namespace App.DataEntry
             End If
         End Sub
 
-        Private Function FormatFieldValue(ByVal record As bf.DataRecord, ByVal fieldName As String) As String
+        Private Function FormatFieldValue(ByVal record As InboundData.DataRecord, ByVal fieldName As String) As String
             Dim result As String
             Select Case fieldName
                 Case Localization.AppResources.rbj(18234)
@@ -254,7 +254,7 @@ Namespace App.DataEntry
         ''' <summary>
         ''' Adds the saved scan to the grid and counts it in label2.
         ''' </summary>
-        Private Sub SaveEntry(ByVal record As bf.DataRecord)
+        Private Sub SaveEntry(ByVal record As InboundData.DataRecord)
             dataGridView1.Rows.Add(record.EntryDate, record.DocumentNumber, record.Weight, record.Location, record.OperatorName, record.OperatorId, record.IssueDescription)
             _currentPage += 1
             label2.Text = CStr(_currentPage)
@@ -263,8 +263,8 @@ Namespace App.DataEntry
         ''' <summary>
         ''' Logs the saved scan as an inbound operation.
         ''' </summary>
-        Private Shared Function IsCodeAvailable(ByVal record As bf.DataRecord, ByVal connection As Object) As Boolean
-            Dim operation As New StockOperations.OperationRecord() With {.OperationDate = record.EntryDate, .CaoZuoLeiXing = GetType(bf.DataRecord).Name, .DocumentNumber = record.DocumentNumber, .ZhongLiang = record.Weight, .CangWei = record.Location, .YeWuYuanXingMing = record.OperatorName, .YeWuYuanGongHao = record.OperatorId, .WenTiShuoMing = record.IssueDescription}
+        Private Shared Function IsCodeAvailable(ByVal record As InboundData.DataRecord, ByVal connection As Object) As Boolean
+            Dim operation As New StockOperations.OperationRecord() With {.OperationDate = record.EntryDate, .CaoZuoLeiXing = GetType(InboundData.DataRecord).Name, .DocumentNumber = record.DocumentNumber, .ZhongLiang = record.Weight, .CangWei = record.Location, .YeWuYuanXingMing = record.OperatorName, .YeWuYuanGongHao = record.OperatorId, .WenTiShuoMing = record.IssueDescription}
             Return StockOperations.OperationGateway.InsertRecord(operation, connection)
         End Function
 
@@ -305,18 +305,18 @@ Namespace App.DataEntry
         End Function
 
         Private Shared Function CheckEntryPair(ByVal documentNumber As String, ByVal connection As Object) As Boolean
-            Return bf.DataRecordGateway.HasMatchingRow(documentNumber, connection)
+            Return InboundData.DataRecordGateway.HasMatchingRow(documentNumber, connection)
         End Function
 
-        Private Shared Function CheckEntryTriple(ByVal record As bf.DataRecord, ByVal documentNumber As String, ByVal connection As Object) As Boolean
-            Return bf.DataRecordGateway.UpdateRecord(record, documentNumber, connection)
+        Private Shared Function CheckEntryTriple(ByVal record As InboundData.DataRecord, ByVal documentNumber As String, ByVal connection As Object) As Boolean
+            Return InboundData.DataRecordGateway.UpdateRecord(record, documentNumber, connection)
         End Function
 
-        Private Shared Function CheckEntryExists(ByVal record As bf.DataRecord, ByVal connection As Object) As Boolean
-            Return bf.DataRecordGateway.InsertRecord(record, connection)
+        Private Shared Function CheckEntryExists(ByVal record As InboundData.DataRecord, ByVal connection As Object) As Boolean
+            Return InboundData.DataRecordGateway.InsertRecord(record, connection)
         End Function
 
-        Private Shared Function LookupDisplayValue(ByVal code As String, ByVal connection As Object) As ec.OperatorRecord
+        Private Shared Function LookupDisplayValue(ByVal code As String, ByVal connection As Object) As SalesData.OperatorRecord
             Return SalesData.SalesDataAccess.MapReaderToRecord(code, connection)
         End Function
 
@@ -352,63 +352,63 @@ Namespace App.DataEntry
             Return CType(importData, SideSingleTemplate.MDImportData).TotalCount
         End Function
 
-        Private Shared Sub SetEntryDate(ByVal record As bf.DataRecord, ByVal value As Date)
+        Private Shared Sub SetEntryDate(ByVal record As InboundData.DataRecord, ByVal value As Date)
             record.EntryDate = value
         End Sub
 
-        Private Shared Function GetEntryDate(ByVal record As bf.DataRecord) As Date
+        Private Shared Function GetEntryDate(ByVal record As InboundData.DataRecord) As Date
             Return record.EntryDate
         End Function
 
-        Private Shared Sub SetDocumentNumber(ByVal record As bf.DataRecord, ByVal value As String)
+        Private Shared Sub SetDocumentNumber(ByVal record As InboundData.DataRecord, ByVal value As String)
             record.DocumentNumber = value
         End Sub
 
-        Private Shared Function GetDocumentNumber(ByVal record As bf.DataRecord) As String
+        Private Shared Function GetDocumentNumber(ByVal record As InboundData.DataRecord) As String
             Return record.DocumentNumber
         End Function
 
-        Private Shared Sub SetWeight(ByVal record As bf.DataRecord, ByVal value As Decimal)
+        Private Shared Sub SetWeight(ByVal record As InboundData.DataRecord, ByVal value As Decimal)
             record.Weight = value
         End Sub
 
-        Private Shared Sub SetLocation(ByVal record As bf.DataRecord, ByVal value As String)
+        Private Shared Sub SetLocation(ByVal record As InboundData.DataRecord, ByVal value As String)
             record.Location = value
         End Sub
 
-        Private Shared Function GetLocation(ByVal record As bf.DataRecord) As String
+        Private Shared Function GetLocation(ByVal record As InboundData.DataRecord) As String
             Return record.Location
         End Function
 
-        Private Shared Sub SetOperatorName(ByVal record As bf.DataRecord, ByVal value As String)
+        Private Shared Sub SetOperatorName(ByVal record As InboundData.DataRecord, ByVal value As String)
             record.OperatorName = value
         End Sub
 
-        Private Shared Function GetOperatorName(ByVal record As bf.DataRecord) As String
+        Private Shared Function GetOperatorName(ByVal record As InboundData.DataRecord) As String
             Return record.OperatorName
         End Function
 
-        Private Shared Sub SetOperatorId(ByVal record As bf.DataRecord, ByVal value As String)
+        Private Shared Sub SetOperatorId(ByVal record As InboundData.DataRecord, ByVal value As String)
             record.OperatorId = value
         End Sub
 
-        Private Shared Function GetOperatorId(ByVal record As bf.DataRecord) As String
+        Private Shared Function GetOperatorId(ByVal record As InboundData.DataRecord) As String
             Return record.OperatorId
         End Function
 
-        Private Shared Sub SetIssueDescription(ByVal record As bf.DataRecord, ByVal value As String)
+        Private Shared Sub SetIssueDescription(ByVal record As InboundData.DataRecord, ByVal value As String)
             record.IssueDescription = value
         End Sub
 
-        Private Shared Function GetIssueDescription(ByVal record As bf.DataRecord) As String
+        Private Shared Function GetIssueDescription(ByVal record As InboundData.DataRecord) As String
             Return record.IssueDescription
         End Function
 
-        Private Shared Function GetOperatorNameFromRecord(ByVal record As ec.OperatorRecord) As String
+        Private Shared Function GetOperatorNameFromRecord(ByVal record As SalesData.OperatorRecord) As String
             Return record.YeWuYuanXingMing
         End Function
 
-        Private Shared Function GetOperatorIdFromRecord(ByVal record As ec.OperatorRecord) As String
+        Private Shared Function GetOperatorIdFromRecord(ByVal record As SalesData.OperatorRecord) As String
             Return record.YeWuYuanGongHao
         End Function
 

@@ -110,7 +110,7 @@ Namespace App.DataEntry
                             Else
                                 entryDate = CDate(Format(GetDatePicker(Me).Value, Localization.AppResources.GetString(3630)))
                             End If
-                            Dim record As New bf.DataRecord()
+                            Dim record As New InboundData.DataRecord()
                             SetEntryDate(record, entryDate)
                             SetDocumentNumber(record, Trim(code))
                             SetWeight(record, CDec(ParseNumber(GetNameTextBox(Me).Text)))
@@ -190,8 +190,8 @@ Namespace App.DataEntry
                         Dim operatorConnection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
                         ApplyRecordEntry(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                         If CanSaveRecord(operatorConnection) Then
-                            Dim operatorRecord As New ec.OperatorRecord()
-                            operatorRecord = CType(LookupDisplayValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(operatorConnection)), ec.OperatorRecord)
+                            Dim operatorRecord As New SalesData.OperatorRecord()
+                            operatorRecord = CType(LookupDisplayValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(operatorConnection)), SalesData.OperatorRecord)
                             ' The operator fields are overwritten only when a name is found. An
                             ' unknown code leaves the previous operator in place.
                             If GetOperatorNameFromRecord(operatorRecord) <> "" Then

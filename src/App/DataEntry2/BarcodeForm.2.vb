@@ -347,8 +347,8 @@ Partial Class BarcodeForm
         Return connection.IsOpen()
     End Function
 
-    Private Shared Function LookupByGlw(ByVal orderNo As String, ByVal connection As Object) As bf.DataRecord
-        Return bf.DataRecordGateway.MapDataRecord(orderNo, connection)
+    Private Shared Function LookupByGlw(ByVal orderNo As String, ByVal connection As Object) As InboundData.DataRecord
+        Return InboundData.DataRecordGateway.MapDataRecord(orderNo, connection)
     End Function
 
     Private Shared Function CheckGhp(ByVal orderNo As String, ByVal connection As Object) As Boolean
@@ -363,7 +363,7 @@ Partial Class BarcodeForm
         Return Warehouse.DatabaseGateway.BuildFilterParameters(record, connection)
     End Function
 
-    Private Shared Function QueryMlOvr(ByVal code As String, ByVal connection As Object) As ec.OperatorRecord
+    Private Shared Function QueryMlOvr(ByVal code As String, ByVal connection As Object) As SalesData.OperatorRecord
         Return SalesData.SalesDataAccess.MapReaderToRecord(code, connection)
     End Function
 
@@ -451,19 +451,19 @@ Partial Class BarcodeForm
         Return record.WenTiShuoMing
     End Function
 
-    Private Shared Function GetBinLocation(ByVal record As bf.DataRecord) As String
+    Private Shared Function GetBinLocation(ByVal record As InboundData.DataRecord) As String
         Return record.Location
     End Function
 
-    Private Shared Function GetItemOrderNo(ByVal record As bf.DataRecord) As String
+    Private Shared Function GetItemOrderNo(ByVal record As InboundData.DataRecord) As String
         Return record.DocumentNumber
     End Function
 
-    Private Shared Function GetSalesmanName(ByVal record As ec.OperatorRecord) As String
+    Private Shared Function GetSalesmanName(ByVal record As SalesData.OperatorRecord) As String
         Return record.YeWuYuanXingMing
     End Function
 
-    Private Shared Function GetSalesmanId(ByVal record As ec.OperatorRecord) As String
+    Private Shared Function GetSalesmanId(ByVal record As SalesData.OperatorRecord) As String
         Return record.YeWuYuanGongHao
     End Function
 

@@ -96,12 +96,12 @@ Partial Friend Class BarcodeForm
         Dim m_vStr As String
         Dim vdate As DateTime
         Dim connection As DataAccess.ConnectionManager
-        Dim dataItem As bf.DataRecord
+        Dim dataItem As InboundData.DataRecord
         Dim outbound As OutboundData.OutboundRecord
         Dim message As Global.Dialogs.AboutDialog
         Dim confirm As App.Prompts.ConfirmDialog
         Dim operatorConnection As DataAccess.ConnectionManager
-        Dim operatorItem As ec.OperatorRecord
+        Dim operatorItem As SalesData.OperatorRecord
         Dim locationConnection As DataAccess.ConnectionManager
         Dim locationItem As dy.ItemRecord
 
@@ -131,10 +131,10 @@ Partial Friend Class BarcodeForm
                         Else
                             vdate = ToDateValue(FormatValue(GetPickerValue(GetDateTimePicker(Me)), Localization.AppResources.GetString(3630)))
                         End If
-                        dataItem = New bf.DataRecord()
+                        dataItem = New InboundData.DataRecord()
                         ' The lookup result supplies the fallback shelf and, when verification is
                         ' on, proves the parcel exists.
-                        dataItem = DirectCast(LookupByGlw(TrimText(m_vStr), GetLzValue(connection)), bf.DataRecord)
+                        dataItem = DirectCast(LookupByGlw(TrimText(m_vStr), GetLzValue(connection)), InboundData.DataRecord)
                         outbound = New OutboundData.OutboundRecord()
                         SetShipDate(outbound, vdate)
                         SetOrderNo(outbound, TrimText(m_vStr))
@@ -221,8 +221,8 @@ Partial Friend Class BarcodeForm
                     operatorConnection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
                     ApplyRecord(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                     If IsLzReady(operatorConnection) Then
-                        operatorItem = New ec.OperatorRecord()
-                        operatorItem = DirectCast(QueryMlOvr(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(operatorConnection)), ec.OperatorRecord)
+                        operatorItem = New SalesData.OperatorRecord()
+                        operatorItem = DirectCast(QueryMlOvr(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(operatorConnection)), SalesData.OperatorRecord)
                         ' The operator fields change only when a name is found, so an unknown code
                         ' keeps the previous operator.
                         If CompareStrings(GetSalesmanName(operatorItem), "", False) <> 0 Then

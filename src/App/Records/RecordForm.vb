@@ -49,7 +49,7 @@ Partial Class RecordForm
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         Dim item As System.Windows.Forms.ListViewItem
-        Dim record As al.ItemRecord
+        Dim record As Warehouse.BillCount
         Me.ListView1.Items.Clear()
 
         If IsCounting Then
@@ -60,8 +60,8 @@ Partial Class RecordForm
             ' DataSource must be assigned before this runs; UBound fails on an unassigned array.
             For I As Long = 0 To UBound(DataSource)
                 item = New System.Windows.Forms.ListViewItem(DataSource(I))
-                record = New al.ItemRecord
-                record = CType(bg.DateRangeCounter.QueryRecord(DataSource(I), StartPicker, EndPicker, TimeList, conn.GetMySqlConnection()), al.ItemRecord)
+                record = New Warehouse.BillCount
+                record = CType(InboundData.DateRangeCounter.QueryRecord(DataSource(I), StartPicker, EndPicker, TimeList, conn.GetMySqlConnection()), Warehouse.BillCount)
                 ' Waybills with a zero count are left out of the list.
                 If record.Quantity > 0 Then
                     item.SubItems.Add(CStr(record.Quantity))
@@ -80,7 +80,7 @@ Partial Class RecordForm
         Dim conn As New Global.DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
         conn.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
         conn.TryOpen()
-        IsCounting = bg.DateRangeCounter.ReadFirstColumn(DataSource, StartPicker, EndPicker, conn.GetMySqlConnection())
+        IsCounting = InboundData.DateRangeCounter.ReadFirstColumn(DataSource, StartPicker, EndPicker, conn.GetMySqlConnection())
         conn.IsOpen()
     End Sub
 
@@ -196,7 +196,7 @@ Partial Class RecordForm
                     conn.TryOpen()
                     ' Finally closes the connection also when the delete throws.
                     Try
-                        If bg.DateRangeCounter.DeleteRecord(Trim(orderNo), conn.GetMySqlConnection()) Then
+                        If InboundData.DateRangeCounter.DeleteRecord(Trim(orderNo), conn.GetMySqlConnection()) Then
                             ' The row is taken out of the grid only after DeleteRecord returns True,
                             ' so the grid matches the database without a reload.
                             BsDataGridView1.DataGridView1.Rows.RemoveAt(CInt(rowIndex))

@@ -1,6 +1,6 @@
 Imports MySql.Data.MySqlClient
 
-Namespace bf
+Namespace InboundData
     ''' <summary>
     ''' The inbound records (TB_RuKu), keyed by waybill number. Every method runs on a connection
     ''' passed in as Object, which must already be open.

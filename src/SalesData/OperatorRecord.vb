@@ -1,4 +1,4 @@
-Namespace ec
+Namespace SalesData
     ''' <summary>
     ''' An operator. Struc (column names), Field (property names) and FieldType (column types) are
     ''' index-aligned; index 0 is the key.

@@ -1,6 +1,6 @@
 Imports MySql.Data.MySqlClient
 
-Namespace bg
+Namespace InboundData
     ''' <summary>
     ''' Counts, lists and deletes the inbound records (TB_RuKu, by entry date RuKuRiQi and bill
     ''' number DanHao): the dashboard's inbound count beside the outbound count of
@@ -47,7 +47,7 @@ Namespace bg
         ''' The number of inbound records of one bill number between the two pickers' values.
         ''' </summary>
         Public Shared Function LookupRecord(ByVal DanHao As Object, ByVal str_sj_rq_b As Object,
-                                            ByVal str_sj_rq_e As Object, ByVal CS As Object) As al.ItemRecord
+                                            ByVal str_sj_rq_e As Object, ByVal CS As Object) As Warehouse.BillCount
             Return QueryRecord(DanHao, str_sj_rq_b, str_sj_rq_e, "", CS)
         End Function
 
@@ -56,8 +56,8 @@ Namespace bg
         ''' A failed query gives the record with its default Quantity of 0, as FindEntity does.
         ''' </summary>
         Public Shared Function QueryRecord(ByVal DanHao As Object, ByVal str_sj_rq_b As Object,
-                                           ByVal str_sj_rq_e As Object, ByVal timeList As String, ByVal CS As Object) As al.ItemRecord
-            Dim re As New al.ItemRecord
+                                           ByVal str_sj_rq_e As Object, ByVal timeList As String, ByVal CS As Object) As Warehouse.BillCount
+            Dim re As New Warehouse.BillCount
             Try
                 Dim da As New MySqlCommand("SELECT count(ID) FROM TB_RuKu WHERE DanHao=@DanHao and RuKuRiQi>=@Start and RuKuRiQi<=@End" & timeList, DirectCast(CS, MySqlConnection))
                 da.Parameters.AddWithValue("@DanHao", CStr(DanHao))

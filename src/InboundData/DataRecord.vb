@@ -1,4 +1,4 @@
-Namespace bf
+Namespace InboundData
     ''' <summary>
     ''' An inbound scan (TB_RuKu): the waybill with its weight and shelf, the operator who scanned
     ''' it and the problem noted.

@@ -1,8 +1,8 @@
-Namespace al
+Namespace Warehouse
     ''' <summary>
     ''' The count of one bill number's records in a date range.
     ''' </summary>
-    Friend Class ItemRecord
+    Friend Class BillCount
         Public Property Quantity As Integer
     End Class
 End Namespace
