@@ -54,7 +54,7 @@ Public Class CoreTests
     Public Sub OrdersInsertReadUpdateDeleteOnTheSharedConnection()
         UseLocalDatabase()
         Dim number As String = Unique("B-")
-        Dim order As New az.OrderRecord With {.TianJiaRiQi = #3/4/2092 10:00:00 AM#, .DingDanHao = number, .BiaoMing = "one", .ZhangHao = number, .DingDanZhuangTai = "new"}
+        Dim order As New Orders.OrderRecord With {.TianJiaRiQi = #3/4/2092 10:00:00 AM#, .DingDanHao = number, .BiaoMing = "one", .ZhangHao = number, .DingDanZhuangTai = "new"}
         Try
             Assert.True(App.Data.DataAccessHelper.InsertRecord(order))
             ' Orders are found by their account number.
@@ -62,7 +62,7 @@ Public Class CoreTests
 
             Dim table As DataTable = App.Data.DataAccessHelper.LoadTableBetweenDates(Picker(#3/4/2092#), Picker(#3/4/2092 11:59:59 PM#))
             Dim row As DataRow = table.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("dingdanhao")) = number)
-            Dim read As az.OrderRecord = App.Data.DataAccessHelper.ReadOrderRecord(row("xuhao"))
+            Dim read As Orders.OrderRecord = App.Data.DataAccessHelper.ReadOrderRecord(row("xuhao"))
             Assert.Equal("one", read.BiaoMing)
             Assert.Equal(#3/4/2092 10:00:00 AM#, read.TianJiaRiQi)
 
@@ -82,12 +82,12 @@ Public Class CoreTests
         Dim number As String = Unique("B-")
         Try
             Using conn As MySqlConnection = OpenConnection()
-                Dim order As New az.OrderRecord With {.TianJiaRiQi = #3/5/2092 9:30:00 AM#, .DingDanHao = number, .BiaoMing = "one", .ZhangHao = "b-account", .DingDanZhuangTai = "new"}
+                Dim order As New Orders.OrderRecord With {.TianJiaRiQi = #3/5/2092 9:30:00 AM#, .DingDanHao = number, .BiaoMing = "one", .ZhangHao = "b-account", .DingDanZhuangTai = "new"}
                 Assert.True(App.Data.DataAccessHelper.InsertObject(order, conn))
                 Dim key As Object = Scalar("select xuhao from dingdan_main where dingdanhao=@p0", number)
                 Assert.True(App.Data.DataAccessHelper.HasRecordOnConnection(key, conn))
 
-                Dim read As az.OrderRecord = App.Data.DataAccessHelper.LoadObjectFromReader(key, conn)
+                Dim read As Orders.OrderRecord = App.Data.DataAccessHelper.LoadObjectFromReader(key, conn)
                 Assert.Equal(number, read.DingDanHao)
                 Assert.Equal(#3/5/2092 9:30:00 AM#, read.TianJiaRiQi)
                 Assert.Equal("new", read.DingDanZhuangTai)

@@ -73,8 +73,8 @@ Namespace App.Data
         ''' 获取一条数据
         ''' </summary>
         ''' <param name="xuhao">行号</param>
-        Public Shared Function ReadOrderRecord(ByVal xuhao) As az.OrderRecord
-            Dim dingdan As New az.OrderRecord
+        Public Shared Function ReadOrderRecord(ByVal xuhao) As Orders.OrderRecord
+            Dim dingdan As New Orders.OrderRecord
             Dim myConnection As MySqlConnection = Messages.AppConstants.DbConnection.GetMySqlConnection()
             Dim selSQL As String = "select * from `dingdan_main` " & _
                                 "where( xuhao =@xuhao)order by dingdanhao desc"  '及时读取
@@ -196,12 +196,12 @@ Namespace App.Data
             Dim columns As String = ""
             ' ColumnNames(0) is left out, so only ColumnNames(1) to ColumnNames(count) are selected. For example, if ColumnNames
             ' has six names, count is 5 and five columns are joined with commas.
-            Dim count As Integer = az.OrderRecord.ColumnNames.Length - 1
+            Dim count As Integer = Orders.OrderRecord.ColumnNames.Length - 1
             For i As Integer = 1 To count
                 If i <> count Then
-                    columns = columns & az.OrderRecord.ColumnNames(i) & ","
+                    columns = columns & Orders.OrderRecord.ColumnNames(i) & ","
                 Else
-                    columns = columns & az.OrderRecord.ColumnNames(i)
+                    columns = columns & Orders.OrderRecord.ColumnNames(i)
                 End If
             Next
             selSQL = "select " & columns & " from `dingdan_main` where( tianjiariqi>='" & Format(CType(TimeStart, DateTimePicker).Value, "yyyy-MM-dd HH:mm:ss") & "' and tianjiariqi <= '" & Format(CType(TimeEnd, DateTimePicker).Value, "yyyy-MM-dd HH:mm:ss") & "')order by dingdanhao desc"
@@ -235,17 +235,17 @@ Namespace App.Data
         ''' </summary>
         ''' <param name="xuhao">行号</param>
         ''' <param name="myConnection">数据库连接</param>
-        Public Shared Function LoadObjectFromReader(ByVal xuhao, ByVal myConnection) As az.OrderRecord
-            Dim dingdan As New az.OrderRecord
-            Dim recordType As Type = GetType(az.OrderRecord)
+        Public Shared Function LoadObjectFromReader(ByVal xuhao, ByVal myConnection) As Orders.OrderRecord
+            Dim dingdan As New Orders.OrderRecord
+            Dim recordType As Type = GetType(Orders.OrderRecord)
             Dim columns As String = ""
-            Dim count As Integer = az.OrderRecord.ColumnNames.Length - 1
+            Dim count As Integer = Orders.OrderRecord.ColumnNames.Length - 1
             ' Unlike the other builders, this loop starts at 0, so every ColumnNames column is selected.
             For i As Integer = 0 To count
                 If i <> count Then
-                    columns = columns & az.OrderRecord.ColumnNames(i) & ","
+                    columns = columns & Orders.OrderRecord.ColumnNames(i) & ","
                 Else
-                    columns = columns & az.OrderRecord.ColumnNames(i)
+                    columns = columns & Orders.OrderRecord.ColumnNames(i)
                 End If
             Next
             Dim selSQL As String = "select " & columns & " from `dingdan_main` where xuhao = @xuhao"
@@ -257,7 +257,7 @@ Namespace App.Data
                 ' PropertyNames(j). ColumnNames and PropertyNames must stay the same length and paired index for index. A name
                 ' in PropertyNames with no matching property makes GetProperty return Nothing.
                 For j As Integer = 0 To count
-                    recordType.GetProperty(az.OrderRecord.PropertyNames(j)).SetValue(dingdan, RS.GetValue(j), Nothing)
+                    recordType.GetProperty(Orders.OrderRecord.PropertyNames(j)).SetValue(dingdan, RS.GetValue(j), Nothing)
                 Next
                 RS.Close()
                 Return dingdan
@@ -275,16 +275,16 @@ Namespace App.Data
         Public Shared Function InsertObject(ByVal dingdan, ByVal myConnection) As Boolean
             Dim columns As String = ""
             Dim values As String = ""
-            Dim count As Integer = az.OrderRecord.ColumnNames.Length - 1
+            Dim count As Integer = Orders.OrderRecord.ColumnNames.Length - 1
             ' ColumnNames(0) is excluded from both the column list and the value list, so the database
             ' supplies that column.
             For i As Integer = 1 To count
                 If i <> count Then
-                    columns = columns & az.OrderRecord.ColumnNames(i) & ","
-                    values = values & "@" & az.OrderRecord.ColumnNames(i) & ","
+                    columns = columns & Orders.OrderRecord.ColumnNames(i) & ","
+                    values = values & "@" & Orders.OrderRecord.ColumnNames(i) & ","
                 Else
-                    columns = columns & az.OrderRecord.ColumnNames(i)
-                    values = values & "@" & az.OrderRecord.ColumnNames(i)
+                    columns = columns & Orders.OrderRecord.ColumnNames(i)
+                    values = values & "@" & Orders.OrderRecord.ColumnNames(i)
                 End If
             Next
             Dim SQL As String = "insert into `dingdan_main` (" & columns & ") values(" & values & ")"
@@ -294,27 +294,27 @@ Namespace App.Data
             For j As Integer = 1 To count
                 ' Each ColumnTypes(j) must be one of these five type names. Any other name leaves slot j -
                 ' 1 as Nothing.
-                If az.OrderRecord.ColumnTypes(j) = "datetime" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.DateTime)
-                ElseIf az.OrderRecord.ColumnTypes(j) = "varchar" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.VarChar)
-                ElseIf az.OrderRecord.ColumnTypes(j) = "int" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.Int32)
-                ElseIf az.OrderRecord.ColumnTypes(j) = "decimal" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.Decimal)
-                ElseIf az.OrderRecord.ColumnTypes(j) = "mediumblob" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.MediumBlob)
+                If Orders.OrderRecord.ColumnTypes(j) = "datetime" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.DateTime)
+                ElseIf Orders.OrderRecord.ColumnTypes(j) = "varchar" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.VarChar)
+                ElseIf Orders.OrderRecord.ColumnTypes(j) = "int" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.Int32)
+                ElseIf Orders.OrderRecord.ColumnTypes(j) = "decimal" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.Decimal)
+                ElseIf Orders.OrderRecord.ColumnTypes(j) = "mediumblob" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.MediumBlob)
                 End If
             Next
             Dim com As New MySqlCommand(SQL, CType(myConnection, MySqlConnection))
             If parameters IsNot Nothing Then
                 com.Parameters.AddRange(parameters)
             End If
-            Dim recordType As Type = GetType(az.OrderRecord)
+            Dim recordType As Type = GetType(Orders.OrderRecord)
             For k As Integer = 1 To count
                 ' The property named PropertyNames(k) fills the parameter for column ColumnNames(k), so the two
                 ' arrays must be aligned.
-                parameters(k - 1).Value = recordType.GetProperty(az.OrderRecord.PropertyNames(k)).GetValue(dingdan, Nothing)
+                parameters(k - 1).Value = recordType.GetProperty(Orders.OrderRecord.PropertyNames(k)).GetValue(dingdan, Nothing)
             Next
             If com.ExecuteNonQuery > 0 Then
                 Return True
@@ -331,12 +331,12 @@ Namespace App.Data
         ''' <param name="myConnection">数据库连接</param>
         Public Shared Function UpdateObject(ByVal dingdan, ByVal xuhao, ByVal myConnection) As Boolean
             Dim sets As String = ""
-            Dim count As Integer = az.OrderRecord.ColumnNames.Length - 1
+            Dim count As Integer = Orders.OrderRecord.ColumnNames.Length - 1
             For i As Integer = 1 To count
                 If i <> count Then
-                    sets = sets & az.OrderRecord.ColumnNames(i) & "=@" & az.OrderRecord.ColumnNames(i) & ","
+                    sets = sets & Orders.OrderRecord.ColumnNames(i) & "=@" & Orders.OrderRecord.ColumnNames(i) & ","
                 Else
-                    sets = sets & az.OrderRecord.ColumnNames(i) & "=@" & az.OrderRecord.ColumnNames(i)
+                    sets = sets & Orders.OrderRecord.ColumnNames(i) & "=@" & Orders.OrderRecord.ColumnNames(i)
                 End If
             Next
             ' The key uses the separate name @where_xuhao, so it cannot collide with an @column
@@ -344,16 +344,16 @@ Namespace App.Data
             Dim SQL As String = "update `dingdan_main` set " & sets & " where xuhao = @where_xuhao"
             Dim parameters(count - 1) As MySqlParameter
             For j As Integer = 1 To count
-                If az.OrderRecord.ColumnTypes(j) = "datetime" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.DateTime)
-                ElseIf az.OrderRecord.ColumnTypes(j) = "varchar" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.VarChar)
-                ElseIf az.OrderRecord.ColumnTypes(j) = "int" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.Int32)
-                ElseIf az.OrderRecord.ColumnTypes(j) = "decimal" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.Decimal)
-                ElseIf az.OrderRecord.ColumnTypes(j) = "mediumblob" Then
-                    parameters(j - 1) = New MySqlParameter("@" & az.OrderRecord.ColumnNames(j), MySqlDbType.MediumBlob)
+                If Orders.OrderRecord.ColumnTypes(j) = "datetime" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.DateTime)
+                ElseIf Orders.OrderRecord.ColumnTypes(j) = "varchar" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.VarChar)
+                ElseIf Orders.OrderRecord.ColumnTypes(j) = "int" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.Int32)
+                ElseIf Orders.OrderRecord.ColumnTypes(j) = "decimal" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.Decimal)
+                ElseIf Orders.OrderRecord.ColumnTypes(j) = "mediumblob" Then
+                    parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.MediumBlob)
                 End If
             Next
             Dim com As New MySqlCommand(SQL, CType(myConnection, MySqlConnection))
@@ -363,9 +363,9 @@ Namespace App.Data
             ' Parameters bind by name, so adding the key after the others does not affect the
             ' statement.
             com.Parameters.AddWithValue("@where_xuhao", xuhao)
-            Dim recordType As Type = GetType(az.OrderRecord)
+            Dim recordType As Type = GetType(Orders.OrderRecord)
             For k As Integer = 1 To count
-                parameters(k - 1).Value = recordType.GetProperty(az.OrderRecord.PropertyNames(k)).GetValue(dingdan, Nothing)
+                parameters(k - 1).Value = recordType.GetProperty(Orders.OrderRecord.PropertyNames(k)).GetValue(dingdan, Nothing)
             Next
             ' False when no row has this xuhao.
             If com.ExecuteNonQuery > 0 Then

@@ -3,7 +3,7 @@ Imports DataAccess
 Imports Dialogs
 Imports Messages
 Imports Localization
-Imports az
+Imports Orders
 
 Namespace App.Forms
     Partial Friend Class MainForm

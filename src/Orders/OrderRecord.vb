@@ -1,4 +1,4 @@
-Namespace az
+Namespace Orders
     ''' <summary>
     ''' A dingdan_main row. ColumnNames, PropertyNames and ColumnTypes are index-aligned in the
     ''' table's column order; index 0 is the key.
