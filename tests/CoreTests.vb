@@ -30,20 +30,20 @@ Public Class CoreTests
         Dim code As String = Unique("B-")
         Try
             Using conn As MySqlConnection = OpenConnection()
-                Assert.True(DataAccess2.DbQueryHelper.PopulateParameters(New dy.ItemRecord With {.WeiZhi = "B-shelf-1", .BianHao = code}, conn))
-                Assert.True(DataAccess2.DbQueryHelper.ExistsInDatabase(code, conn))
-                Dim item As dy.ItemRecord = DataAccess2.DbQueryHelper.MapRowToItem(code, conn)
+                Assert.True(ShelfPositions.DbQueryHelper.PopulateParameters(New ShelfPositions.ItemRecord With {.WeiZhi = "B-shelf-1", .BianHao = code}, conn))
+                Assert.True(ShelfPositions.DbQueryHelper.ExistsInDatabase(code, conn))
+                Dim item As ShelfPositions.ItemRecord = ShelfPositions.DbQueryHelper.MapRowToItem(code, conn)
                 Assert.True(item.XuHao > 0)
                 Assert.Equal("B-shelf-1", item.WeiZhi)
-                Assert.Equal("B-shelf-1", DataAccess2.DbQueryHelper.MapReaderToItem(item.XuHao, conn).WeiZhi)
+                Assert.Equal("B-shelf-1", ShelfPositions.DbQueryHelper.MapReaderToItem(item.XuHao, conn).WeiZhi)
 
                 item.WeiZhi = "B-shelf-2"
-                Assert.True(DataAccess2.DbQueryHelper.PopulateParametersFromTable(item, code, conn))
-                Assert.Equal("B-shelf-2", DataAccess2.DbQueryHelper.MapRowToItem(code, conn).WeiZhi)
-                Assert.Contains(DataAccess2.DbQueryHelper.BuildFilteredTable(conn).Rows.Cast(Of DataRow)(), Function(r) CStr(r("bianhao")) = code)
+                Assert.True(ShelfPositions.DbQueryHelper.PopulateParametersFromTable(item, code, conn))
+                Assert.Equal("B-shelf-2", ShelfPositions.DbQueryHelper.MapRowToItem(code, conn).WeiZhi)
+                Assert.Contains(ShelfPositions.DbQueryHelper.BuildFilteredTable(conn).Rows.Cast(Of DataRow)(), Function(r) CStr(r("bianhao")) = code)
 
-                Assert.True(DataAccess2.DbQueryHelper.CommandHasRows(code, conn))
-                Assert.False(DataAccess2.DbQueryHelper.ExistsInDatabase(code, conn))
+                Assert.True(ShelfPositions.DbQueryHelper.CommandHasRows(code, conn))
+                Assert.False(ShelfPositions.DbQueryHelper.ExistsInDatabase(code, conn))
             End Using
         Finally
             Scalar("delete from sys_data_zhaopin where bianhao=@p0", code)

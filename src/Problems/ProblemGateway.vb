@@ -8,7 +8,7 @@ Class ProblemGateway
     ''' All descriptions; column 0 is the description.
     ''' </summary>
     Public Shared Function LoadDescriptions(ByVal SqlConn As Object) As DataTable
-        Return DataAccess2.DbQueryHelper.FillTableByCommand("select wentishuoming from sys_data_wenti;", "sys_data_wenti", SqlConn)
+        Return ShelfPositions.DbQueryHelper.FillTableByCommand("select wentishuoming from sys_data_wenti;", "sys_data_wenti", SqlConn)
     End Function
 
     Public Shared Function Exists(ByVal WenTiShuoMing As Object, ByVal SqlConn As Object) As Boolean

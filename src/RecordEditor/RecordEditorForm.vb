@@ -1,10 +1,10 @@
 Namespace RecordEditor
 Class RecordEditorForm
     ''' <summary>
-    ''' Typed as Object but always holds a dy.ItemRecord, which the update path casts back. Cancel
+    ''' Typed as Object but always holds a ShelfPositions.ItemRecord, which the update path casts back. Cancel
     ''' restores it, and its BianHao keys the row that an edit replaces.
     ''' </summary>
-    Dim currentItem As Object = New dy.ItemRecord
+    Dim currentItem As Object = New ShelfPositions.ItemRecord
     Private Sub RecordEditorForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         BackgroundWorker1.WorkerReportsProgress = True
         BackgroundWorker1.WorkerSupportsCancellation = True
@@ -25,7 +25,7 @@ Class RecordEditorForm
         If success Then
             ' DoWork runs off the UI thread, so the grid must be set through Invoke. The table
             ' arrives as the EventHandler's sender and ShowData's first parameter receives it.
-            Invoke(New EventHandler(AddressOf ShowData), New Object() {DataAccess2.DbQueryHelper.BuildFilteredTable(ds.GetMySqlConnection()), EventArgs.Empty})
+            Invoke(New EventHandler(AddressOf ShowData), New Object() {ShelfPositions.DbQueryHelper.BuildFilteredTable(ds.GetMySqlConnection()), EventArgs.Empty})
         End If
 
         ds.IsOpen()
@@ -56,13 +56,13 @@ Class RecordEditorForm
             End If
         Next
     End Sub
-    Private Function ReadRecord() As dy.ItemRecord
-        Dim x As New dy.ItemRecord
+    Private Function ReadRecord() As ShelfPositions.ItemRecord
+        Dim x As New ShelfPositions.ItemRecord
         x.WeiZhi = TextBox2.Text
         x.BianHao = TextBox3.Text
         Return x
     End Function
-    Private Sub ShowRecord(ByVal x As dy.ItemRecord)
+    Private Sub ShowRecord(ByVal x As ShelfPositions.ItemRecord)
         TextBox2.Text = x.WeiZhi
         TextBox3.Text = x.BianHao
     End Sub
@@ -77,11 +77,11 @@ Class RecordEditorForm
         ToolStripButton4.Enabled = True
         ToolStripButton5.Enabled = True
 
-        ShowRecord(New dy.ItemRecord())
+        ShowRecord(New ShelfPositions.ItemRecord())
     End Sub
     Private isAdding As Boolean
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
-        Dim lisenr As dy.ItemRecord = New dy.ItemRecord
+        Dim lisenr As ShelfPositions.ItemRecord = New ShelfPositions.ItemRecord
         lisenr = ReadRecord()
         ' Edit does nothing until a record with a non-empty WeiZhi has been loaded from the grid.
         If lisenr.WeiZhi <> "" Then
@@ -95,7 +95,7 @@ Class RecordEditorForm
         End If
     End Sub
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
-        Dim lisenr As dy.ItemRecord = New dy.ItemRecord
+        Dim lisenr As ShelfPositions.ItemRecord = New ShelfPositions.ItemRecord
         lisenr = ReadRecord()
         If lisenr.WeiZhi <> "" Then
             Dim tip = New App.Prompts.ConfirmDialog("" & lisenr.WeiZhi, "")
@@ -104,7 +104,7 @@ Class RecordEditorForm
                 ds.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                 Dim scon As Boolean = ds.TryOpen()
                 If scon Then
-                    Dim result As Boolean = DataAccess2.DbQueryHelper.CommandHasRows(lisenr.BianHao, ds.GetMySqlConnection())
+                    Dim result As Boolean = ShelfPositions.DbQueryHelper.CommandHasRows(lisenr.BianHao, ds.GetMySqlConnection())
                     If result Then
                         BackgroundWorker1.WorkerReportsProgress = True
                         BackgroundWorker1.WorkerSupportsCancellation = True
@@ -113,8 +113,8 @@ Class RecordEditorForm
                         End If
                         ' Clearing currentItem stops Cancel from bringing the deleted record back
                         ' into the text boxes.
-                        currentItem = New dy.ItemRecord()
-                        ShowRecord(New dy.ItemRecord())
+                        currentItem = New ShelfPositions.ItemRecord()
+                        ShowRecord(New ShelfPositions.ItemRecord())
                         Dim tipn = New Dialogs.AboutDialog("", "")
                         tipn.ShowDialog()
                     Else
@@ -145,19 +145,19 @@ Class RecordEditorForm
         If scon Then
             ' isAdding, set by Add or Edit, decides whether Save inserts or updates.
             If isAdding Then
-                Dim lisenr As dy.ItemRecord = New dy.ItemRecord
+                Dim lisenr As ShelfPositions.ItemRecord = New ShelfPositions.ItemRecord
                 lisenr = ReadRecord()
                 If lisenr.WeiZhi = "" Then
                     Dim tipn = New Dialogs.AboutDialog("", "")
                     tipn.ShowDialog()
                 Else
                     ' On add, an existing BianHao is rejected before any insert is tried.
-                    Dim exist As Boolean = DataAccess2.DbQueryHelper.ExistsInDatabase(lisenr.BianHao, ds.GetMySqlConnection())
+                    Dim exist As Boolean = ShelfPositions.DbQueryHelper.ExistsInDatabase(lisenr.BianHao, ds.GetMySqlConnection())
                     If exist Then
                         Dim tipn = New Dialogs.AboutDialog("", "")
                         tipn.ShowDialog()
                     Else
-                        Dim result As Boolean = DataAccess2.DbQueryHelper.PopulateParameters(lisenr, ds.GetMySqlConnection())
+                        Dim result As Boolean = ShelfPositions.DbQueryHelper.PopulateParameters(lisenr, ds.GetMySqlConnection())
                         If result Then
                             BackgroundWorker1.WorkerReportsProgress = True
                             BackgroundWorker1.WorkerSupportsCancellation = True
@@ -172,7 +172,7 @@ Class RecordEditorForm
                             ToolStripButton3.Enabled = True
                             ToolStripButton4.Enabled = False
                             ToolStripButton5.Enabled = False
-                            ShowRecord(New dy.ItemRecord())
+                            ShowRecord(New ShelfPositions.ItemRecord())
                         Else
                             Dim tipn = New Dialogs.AboutDialog("", "")
                             tipn.ShowDialog()
@@ -180,11 +180,11 @@ Class RecordEditorForm
                     End If
                 End If
             Else
-                Dim lisenr As dy.ItemRecord = New dy.ItemRecord
+                Dim lisenr As ShelfPositions.ItemRecord = New ShelfPositions.ItemRecord
                 lisenr = ReadRecord()
                 ' The update is keyed by the BianHao loaded before editing, not the one now in the
                 ' text box, so the code itself can be changed.
-                Dim result As Boolean = DataAccess2.DbQueryHelper.PopulateParametersFromTable(lisenr, CType(currentItem, dy.ItemRecord).BianHao, ds.GetMySqlConnection())
+                Dim result As Boolean = ShelfPositions.DbQueryHelper.PopulateParametersFromTable(lisenr, CType(currentItem, ShelfPositions.ItemRecord).BianHao, ds.GetMySqlConnection())
                 If result Then
                     BackgroundWorker1.WorkerReportsProgress = True
                     BackgroundWorker1.WorkerSupportsCancellation = True
@@ -234,11 +234,11 @@ Class RecordEditorForm
                 ' CurrentCell is Nothing when the click lands outside any cell. The resulting
                 ' exception is swallowed by the Catch, and Finally still closes the connection.
                 rowIndex = DataGridView1.CurrentCell.RowIndex
-                Dim dg As dy.ItemRecord = New dy.ItemRecord()
+                Dim dg As ShelfPositions.ItemRecord = New ShelfPositions.ItemRecord()
                 Dim b As String = ""
                 ' Column 1 holds the code (bianhao) used to look the full record up again.
                 b = CStr(DataGridView1.Rows.Item(CInt(rowIndex)).Cells.Item(1).Value)
-                dg = DataAccess2.DbQueryHelper.MapRowToItem(b, ds.GetMySqlConnection())
+                dg = ShelfPositions.DbQueryHelper.MapRowToItem(b, ds.GetMySqlConnection())
                 ' currentItem, the text boxes and the buttons change together and only on a hit, so
                 ' an edit is keyed by the record the text boxes show.
                 If dg.WeiZhi <> "" Then

@@ -320,8 +320,8 @@ Namespace App.DataEntry
             Return SalesData.SalesDataAccess.MapReaderToRecord(code, connection)
         End Function
 
-        Private Shared Function ResolveLookupValue(ByVal code As String, ByVal connection As Object) As dy.ItemRecord
-            Return DataAccess2.DbQueryHelper.MapRowToItem(code, connection)
+        Private Shared Function ResolveLookupValue(ByVal code As String, ByVal connection As Object) As ShelfPositions.ItemRecord
+            Return ShelfPositions.DbQueryHelper.MapRowToItem(code, connection)
         End Function
 
         Private Shared Function RunDataQuery(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
@@ -412,7 +412,7 @@ Namespace App.DataEntry
             Return record.YeWuYuanGongHao
         End Function
 
-        Private Shared Function GetLocationFromRecord(ByVal record As dy.ItemRecord) As String
+        Private Shared Function GetLocationFromRecord(ByVal record As ShelfPositions.ItemRecord) As String
             Return record.WeiZhi
         End Function
 #End Region

@@ -205,8 +205,8 @@ Namespace App.DataEntry
                         Dim itemConnection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
                         ApplyRecordEntry(itemConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                         If CanSaveRecord(itemConnection) Then
-                            Dim itemRecord As New dy.ItemRecord()
-                            itemRecord = CType(ResolveLookupValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(itemConnection)), dy.ItemRecord)
+                            Dim itemRecord As New ShelfPositions.ItemRecord()
+                            itemRecord = CType(ResolveLookupValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(itemConnection)), ShelfPositions.ItemRecord)
                             If GetLocationFromRecord(itemRecord) <> "" Then
                                 GetSecondTextBox(Me).Text = GetLocationFromRecord(itemRecord)
                             End If

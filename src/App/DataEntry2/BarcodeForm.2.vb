@@ -367,8 +367,8 @@ Partial Class BarcodeForm
         Return SalesData.SalesDataAccess.MapReaderToRecord(code, connection)
     End Function
 
-    Private Shared Function QueryMhOqa(ByVal code As String, ByVal connection As Object) As dy.ItemRecord
-        Return DataAccess2.DbQueryHelper.MapRowToItem(code, connection)
+    Private Shared Function QueryMhOqa(ByVal code As String, ByVal connection As Object) As ShelfPositions.ItemRecord
+        Return ShelfPositions.DbQueryHelper.MapRowToItem(code, connection)
     End Function
 
     Private Shared Function ForwardToGwDke(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
@@ -467,7 +467,7 @@ Partial Class BarcodeForm
         Return record.YeWuYuanGongHao
     End Function
 
-    Private Shared Function GetLocation(ByVal record As dy.ItemRecord) As String
+    Private Shared Function GetLocation(ByVal record As ShelfPositions.ItemRecord) As String
         Return record.WeiZhi
     End Function
 #End Region

@@ -103,7 +103,7 @@ Partial Friend Class BarcodeForm
         Dim operatorConnection As DataAccess.ConnectionManager
         Dim operatorItem As SalesData.OperatorRecord
         Dim locationConnection As DataAccess.ConnectionManager
-        Dim locationItem As dy.ItemRecord
+        Dim locationItem As ShelfPositions.ItemRecord
 
         ' Only Enter triggers processing. The key is marked handled so the text box does not act
         ' on it itself.
@@ -236,8 +236,8 @@ Partial Friend Class BarcodeForm
                     locationConnection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
                     ApplyRecord(locationConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
                     If IsLzReady(locationConnection) Then
-                        locationItem = New dy.ItemRecord()
-                        locationItem = DirectCast(QueryMhOqa(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(locationConnection)), dy.ItemRecord)
+                        locationItem = New ShelfPositions.ItemRecord()
+                        locationItem = DirectCast(QueryMhOqa(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(locationConnection)), ShelfPositions.ItemRecord)
                         ' An unknown shelf code leaves the current shelf text unchanged.
                         If CompareStrings(GetLocation(locationItem), "", False) <> 0 Then
                             SetComboText(GetTextBoxTwo(Me), GetLocation(locationItem))

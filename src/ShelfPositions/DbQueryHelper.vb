@@ -1,4 +1,4 @@
-Namespace DataAccess2
+Namespace ShelfPositions
 Class DbQueryHelper
     ''' <summary>
     ''' Both arguments must be DateTimePicker controls. Only the date part of each value is used,
@@ -84,15 +84,15 @@ Class DbQueryHelper
     ''' Returns a new, default ItemRecord when no row matches, never Nothing. Callers must use
     ''' RecordExists to tell a miss from a real record.
     ''' </summary>
-    Public Shared Function LoadItemRecord(ByVal BianHao As Object) As dy.ItemRecord
-        Dim infSr As dy.ItemRecord
+    Public Shared Function LoadItemRecord(ByVal BianHao As Object) As ItemRecord
+        Dim infSr As ItemRecord
         Dim SqlConn As MySql.Data.MySqlClient.MySqlConnection
         Dim Sql As String
         Dim SqlCmd1 As MySql.Data.MySqlClient.MySqlCommand
         Dim SqlReader As MySql.Data.MySqlClient.MySqlDataReader
         Dim IsReadSth As Boolean
 
-        infSr = New dy.ItemRecord
+        infSr = New ItemRecord
         SqlConn = Messages.AppConstants.DbConnection.GetMySqlConnection()
         Sql = "select * from sys_data_zhaopin where bianhao=@Key;"
         SqlCmd1 = New MySql.Data.MySqlClient.MySqlCommand(Sql, SqlConn)
@@ -140,9 +140,9 @@ Class DbQueryHelper
 
         ' Values are set after AddRange, which still works because the collection holds these same
         ' parameter objects.
-        RecparamInfo(0).Value = CType(infSr, dy.ItemRecord).XuHao
-        RecparamInfo(1).Value = CType(infSr, dy.ItemRecord).WeiZhi
-        RecparamInfo(2).Value = CType(infSr, dy.ItemRecord).BianHao
+        RecparamInfo(0).Value = CType(infSr, ItemRecord).XuHao
+        RecparamInfo(1).Value = CType(infSr, ItemRecord).WeiZhi
+        RecparamInfo(2).Value = CType(infSr, ItemRecord).BianHao
 
         If SqlCmd.ExecuteNonQuery > 0 Then
             Return True
@@ -174,8 +174,8 @@ Class DbQueryHelper
             SqlCmd.Parameters.AddRange(UpdateparamInfo)
         End If
 
-        UpdateparamInfo(0).Value = CType(infSr, dy.ItemRecord).WeiZhi
-        UpdateparamInfo(1).Value = CType(infSr, dy.ItemRecord).BianHao
+        UpdateparamInfo(0).Value = CType(infSr, ItemRecord).WeiZhi
+        UpdateparamInfo(1).Value = CType(infSr, ItemRecord).BianHao
 
         If SqlCmd.ExecuteNonQuery > 0 Then
             Return True
@@ -255,15 +255,15 @@ Class DbQueryHelper
         Fields = ""
         ' ColumnNames, PropertyNames and ColumnTypes are parallel arrays. The entry at one index gives the column name, the
         ' property name and the type name of a single field.
-        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
+        LastIndex = ItemRecord.ColumnNames.Length - 1
 
         For jj = 1 To LastIndex
             ' A comma follows every name except the last. With ColumnNames holding four names, this joins
             ' indices 1 to 3 as "b,c,d".
             If jj <> LastIndex Then
-                Fields = Fields & dy.ItemRecord.ColumnNames(jj) & ","
+                Fields = Fields & ItemRecord.ColumnNames(jj) & ","
             Else
-                Fields = Fields & dy.ItemRecord.ColumnNames(jj)
+                Fields = Fields & ItemRecord.ColumnNames(jj)
             End If
         Next
 
@@ -298,8 +298,8 @@ Class DbQueryHelper
     ''' Unlike the insert and update builders, this select includes index 0, so the reader position
     ''' kk matches ColumnNames(kk) and PropertyNames(kk) for every field.
     ''' </summary>
-    Public Shared Function MapRowToItem(ByVal BianHao As Object, ByVal SqlConn As Object) As dy.ItemRecord
-        Dim infSr As dy.ItemRecord
+    Public Shared Function MapRowToItem(ByVal BianHao As Object, ByVal SqlConn As Object) As ItemRecord
+        Dim infSr As ItemRecord
         Dim RecType As Type
         Dim Fields As String
         Dim LastIndex As Integer
@@ -309,16 +309,16 @@ Class DbQueryHelper
         Dim jj As Integer
         Dim kk As Integer
 
-        infSr = New dy.ItemRecord
-        RecType = GetType(dy.ItemRecord)
+        infSr = New ItemRecord
+        RecType = GetType(ItemRecord)
         Fields = ""
-        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
+        LastIndex = ItemRecord.ColumnNames.Length - 1
 
         For jj = 0 To LastIndex
             If jj <> LastIndex Then
-                Fields = Fields & dy.ItemRecord.ColumnNames(jj) & ","
+                Fields = Fields & ItemRecord.ColumnNames(jj) & ","
             Else
-                Fields = Fields & dy.ItemRecord.ColumnNames(jj)
+                Fields = Fields & ItemRecord.ColumnNames(jj)
             End If
         Next
 
@@ -331,7 +331,7 @@ Class DbQueryHelper
             For kk = 0 To LastIndex
                 ' Each property named in PropertyNames must exist on ItemRecord and accept the raw database
                 ' value as is, because no conversion is applied.
-                RecType.GetProperty(dy.ItemRecord.PropertyNames(kk)).SetValue(infSr, SqlReader.GetValue(kk), Nothing)
+                RecType.GetProperty(ItemRecord.PropertyNames(kk)).SetValue(infSr, SqlReader.GetValue(kk), Nothing)
             Next
             SqlReader.Close()
             Return infSr
@@ -345,8 +345,8 @@ Class DbQueryHelper
     ''' Same mapping as MapRowToItem, but it looks the row up by xuhao, and the key is bound as
     ''' text.
     ''' </summary>
-    Public Shared Function MapReaderToItem(ByVal XuHao As Object, ByVal SqlConn As Object) As dy.ItemRecord
-        Dim infSr As dy.ItemRecord
+    Public Shared Function MapReaderToItem(ByVal XuHao As Object, ByVal SqlConn As Object) As ItemRecord
+        Dim infSr As ItemRecord
         Dim RecType As Type
         Dim Fields As String
         Dim LastIndex As Integer
@@ -356,16 +356,16 @@ Class DbQueryHelper
         Dim jj As Integer
         Dim kk As Integer
 
-        infSr = New dy.ItemRecord
-        RecType = GetType(dy.ItemRecord)
+        infSr = New ItemRecord
+        RecType = GetType(ItemRecord)
         Fields = ""
-        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
+        LastIndex = ItemRecord.ColumnNames.Length - 1
 
         For jj = 0 To LastIndex
             If jj <> LastIndex Then
-                Fields = Fields & dy.ItemRecord.ColumnNames(jj) & ","
+                Fields = Fields & ItemRecord.ColumnNames(jj) & ","
             Else
-                Fields = Fields & dy.ItemRecord.ColumnNames(jj)
+                Fields = Fields & ItemRecord.ColumnNames(jj)
             End If
         Next
 
@@ -376,7 +376,7 @@ Class DbQueryHelper
 
         If SqlReader.Read() Then
             For kk = 0 To LastIndex
-                RecType.GetProperty(dy.ItemRecord.PropertyNames(kk)).SetValue(infSr, SqlReader.GetValue(kk), Nothing)
+                RecType.GetProperty(ItemRecord.PropertyNames(kk)).SetValue(infSr, SqlReader.GetValue(kk), Nothing)
             Next
             SqlReader.Close()
             Return infSr
@@ -403,15 +403,15 @@ Class DbQueryHelper
 
         Fields = ""
         Values = ""
-        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
+        LastIndex = ItemRecord.ColumnNames.Length - 1
 
         For jj = 1 To LastIndex
             If jj <> LastIndex Then
-                Fields = Fields & dy.ItemRecord.ColumnNames(jj) & ","
-                Values = Values & "@" & dy.ItemRecord.ColumnNames(jj) & ","
+                Fields = Fields & ItemRecord.ColumnNames(jj) & ","
+                Values = Values & "@" & ItemRecord.ColumnNames(jj) & ","
             Else
-                Fields = Fields & dy.ItemRecord.ColumnNames(jj)
-                Values = Values & "@" & dy.ItemRecord.ColumnNames(jj)
+                Fields = Fields & ItemRecord.ColumnNames(jj)
+                Values = Values & "@" & ItemRecord.ColumnNames(jj)
             End If
         Next
 
@@ -423,16 +423,16 @@ Class DbQueryHelper
         For kk = 1 To LastIndex
             ' Only the type names datetime, varchar, int, decimal and mediumblob create a
             ' parameter. Any other name leaves that slot Nothing.
-            If dy.ItemRecord.ColumnTypes(kk) = "datetime" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.DateTime)
-            ElseIf dy.ItemRecord.ColumnTypes(kk) = "varchar" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.VarChar)
-            ElseIf dy.ItemRecord.ColumnTypes(kk) = "int" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Int32)
-            ElseIf dy.ItemRecord.ColumnTypes(kk) = "decimal" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Decimal)
-            ElseIf dy.ItemRecord.ColumnTypes(kk) = "mediumblob" Then
-                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
+            If ItemRecord.ColumnTypes(kk) = "datetime" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.DateTime)
+            ElseIf ItemRecord.ColumnTypes(kk) = "varchar" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.VarChar)
+            ElseIf ItemRecord.ColumnTypes(kk) = "int" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Int32)
+            ElseIf ItemRecord.ColumnTypes(kk) = "decimal" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Decimal)
+            ElseIf ItemRecord.ColumnTypes(kk) = "mediumblob" Then
+                RecparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
             End If
         Next
 
@@ -442,11 +442,11 @@ Class DbQueryHelper
             SqlCmd.Parameters.AddRange(RecparamInfo)
         End If
 
-        RecType = GetType(dy.ItemRecord)
+        RecType = GetType(ItemRecord)
         For mm = 1 To LastIndex
             ' Property values are read by reflection in the same order as the placeholders, so
             ' PropertyNames(mm) must line up with ColumnNames(mm).
-            RecparamInfo(mm - 1).Value = RecType.GetProperty(dy.ItemRecord.PropertyNames(mm)).GetValue(infSr, Nothing)
+            RecparamInfo(mm - 1).Value = RecType.GetProperty(ItemRecord.PropertyNames(mm)).GetValue(infSr, Nothing)
         Next
 
         If SqlCmd.ExecuteNonQuery > 0 Then
@@ -472,13 +472,13 @@ Class DbQueryHelper
         Dim mm As Integer
 
         SetList = ""
-        LastIndex = dy.ItemRecord.ColumnNames.Length - 1
+        LastIndex = ItemRecord.ColumnNames.Length - 1
 
         For jj = 1 To LastIndex
             If jj <> LastIndex Then
-                SetList = SetList & dy.ItemRecord.ColumnNames(jj) & "=@" & dy.ItemRecord.ColumnNames(jj) & ","
+                SetList = SetList & ItemRecord.ColumnNames(jj) & "=@" & ItemRecord.ColumnNames(jj) & ","
             Else
-                SetList = SetList & dy.ItemRecord.ColumnNames(jj) & "=@" & dy.ItemRecord.ColumnNames(jj)
+                SetList = SetList & ItemRecord.ColumnNames(jj) & "=@" & ItemRecord.ColumnNames(jj)
             End If
         Next
 
@@ -486,16 +486,16 @@ Class DbQueryHelper
         ReDim UpdateparamInfo(LastIndex - 1)
 
         For kk = 1 To LastIndex
-            If dy.ItemRecord.ColumnTypes(kk) = "datetime" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.DateTime)
-            ElseIf dy.ItemRecord.ColumnTypes(kk) = "varchar" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.VarChar)
-            ElseIf dy.ItemRecord.ColumnTypes(kk) = "int" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Int32)
-            ElseIf dy.ItemRecord.ColumnTypes(kk) = "decimal" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Decimal)
-            ElseIf dy.ItemRecord.ColumnTypes(kk) = "mediumblob" Then
-                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & dy.ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
+            If ItemRecord.ColumnTypes(kk) = "datetime" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.DateTime)
+            ElseIf ItemRecord.ColumnTypes(kk) = "varchar" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.VarChar)
+            ElseIf ItemRecord.ColumnTypes(kk) = "int" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Int32)
+            ElseIf ItemRecord.ColumnTypes(kk) = "decimal" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.Decimal)
+            ElseIf ItemRecord.ColumnTypes(kk) = "mediumblob" Then
+                UpdateparamInfo(kk - 1) = New MySql.Data.MySqlClient.MySqlParameter("@" & ItemRecord.ColumnNames(kk), MySql.Data.MySqlClient.MySqlDbType.MediumBlob)
             End If
         Next
 
@@ -508,9 +508,9 @@ Class DbQueryHelper
             SqlCmd.Parameters.AddRange(UpdateparamInfo)
         End If
 
-        RecType = GetType(dy.ItemRecord)
+        RecType = GetType(ItemRecord)
         For mm = 1 To LastIndex
-            UpdateparamInfo(mm - 1).Value = RecType.GetProperty(dy.ItemRecord.PropertyNames(mm)).GetValue(infSr, Nothing)
+            UpdateparamInfo(mm - 1).Value = RecType.GetProperty(ItemRecord.PropertyNames(mm)).GetValue(infSr, Nothing)
         Next
 
         If SqlCmd.ExecuteNonQuery > 0 Then

@@ -1,4 +1,4 @@
-Namespace dy
+Namespace ShelfPositions
     ''' <summary>
     ''' A shelf position (sys_data_zhaopin). ColumnNames, PropertyNames and ColumnTypes are
     ''' index-aligned; index 0 is the key.
