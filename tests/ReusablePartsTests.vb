@@ -23,10 +23,10 @@ Public Class ReusablePartsTests
 
         Dim fromSet As New DataBinding.Sources.DataSourceResolver(data, "parcels")
         Assert.Equal(New Object() {"code", "kg"}, CType(fromSet.ColumnNames, ArrayList).ToArray())
-        fromSet.Sort2(New DataSorting.DataRowComparer(0, ListSortDirection.Ascending))
+        fromSet.SortRows(New DataSorting.DataRowComparer(0, ListSortDirection.Ascending))
         Assert.Equal("a,b,c", Column(fromSet, 0))
         Assert.Equal("1,2,3", Column(fromSet, 1))
-        fromSet.Sort2(New DataSorting.DataRowComparer(1, ListSortDirection.Descending))
+        fromSet.SortRows(New DataSorting.DataRowComparer(1, ListSortDirection.Descending))
         Assert.Equal("c,b,a", Column(fromSet, 0))
 
         Dim fromTable As New DataBinding.Sources.DataSourceResolver(table, "")
@@ -39,9 +39,9 @@ Public Class ReusablePartsTests
             New Models.SortableItem("10", "b"), New Models.SortableItem("9", "c"), New Models.SortableItem("100", "a")}
         Dim resolver As New DataBinding.Sources.DataSourceResolver(items, "")
         Assert.Equal(New Object() {"Text", "Value"}, CType(resolver.ColumnNames, ArrayList).ToArray())
-        resolver.Sort2(New Sorting.SortComparer(1, ListSortDirection.Ascending))
+        resolver.SortRows(New Sorting.SortComparer(1, ListSortDirection.Ascending))
         Assert.Equal("a,b,c", Column(resolver, 1))
-        resolver.Sort2(New Sorting.SortComparer(0, ListSortDirection.Descending))
+        resolver.SortRows(New Sorting.SortComparer(0, ListSortDirection.Descending))
         Assert.Equal("100,10,9", Column(resolver, 0))
 
         Dim empty As New DataBinding.Sources.DataSourceResolver(New List(Of Models.SortableItem)(), "")
@@ -68,9 +68,9 @@ Public Class ReusablePartsTests
         Using grid As GroupingGrids.GridControlHost = GroupedGrid(New App.Grid.SortableEntry())
             Dim resolver As New DataBinding.Sources.DataSourceResolver(grid, "")
             Assert.Equal("b,a,c", Column(resolver, 0))
-            resolver.Sort2(New GridSorting.RowCellComparer(0, ListSortDirection.Descending))
+            resolver.SortRows(New GridSorting.RowCellComparer(0, ListSortDirection.Descending))
             Assert.Equal("c,b,a", Column(resolver, 0))
-            resolver.Sort2(New GridSorting.RowCellComparer(0, ListSortDirection.Ascending))
+            resolver.SortRows(New GridSorting.RowCellComparer(0, ListSortDirection.Ascending))
             Assert.Equal("a,b,c", Column(resolver, 0))
         End Using
     End Sub

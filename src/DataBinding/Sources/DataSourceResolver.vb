@@ -120,7 +120,7 @@ Friend Class DataSourceResolver
 
         Next
     End Sub
-    Public Sub Sort2(ByVal comp As IComparer)
+    Public Sub SortRows(ByVal comp As IComparer)
         ' Sorts the row lists in place.
         Rows.Sort(New App.Comparers.WrappedComparer(comp))
     End Sub
