@@ -74,7 +74,7 @@ CREATE TABLE IF NOT EXISTS jihuo (
   UNIQUE KEY ux_jihuo_zhanghao (zhanghao)
 ) DEFAULT CHARSET=utf8mb4;
 
--- inbound scans (bf.DataRecordGateway), one row a waybill
+-- inbound scans (InboundData.DataRecordGateway), one row a waybill
 CREATE TABLE IF NOT EXISTS TB_RuKu (
   ID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   RuKuRiQi DATETIME NULL,
@@ -88,7 +88,7 @@ CREATE TABLE IF NOT EXISTS TB_RuKu (
   KEY ix_ruku_riqi (RuKuRiQi)
 ) DEFAULT CHARSET=utf8mb4;
 
--- problem descriptions (EditorForms/ProblemEditor through eb.mj); the description is the key
+-- problem descriptions (EditorForms/ProblemEditor through Problems.ProblemGateway); the description is the key
 CREATE TABLE IF NOT EXISTS sys_data_wenti (
   xuhao INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   wentishuoming VARCHAR(255) NOT NULL DEFAULT '',
