@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace App.Data2
+Namespace App.Database
     Partial Friend Class DatabaseHelper
         Public Sub New()
             InitializeEnvironment()
