@@ -44,8 +44,8 @@ Public Class MainWindowTests
             host.Controls.Add(session)
             host.Show()
             Dim first As New Form() With {.Text = "first"}, second As New Form() With {.Text = "second"}
-            Dim page1 As k.PrintJob = session.Pages.AddForm(first)
-            Dim page2 As k.PrintJob = session.Pages.AddForm(second)
+            Dim page1 As TabHosts.FormTabPage = session.Pages.AddForm(first)
+            Dim page2 As TabHosts.FormTabPage = session.Pages.AddForm(second)
             Assert.Same(page2, session.SelectedPage)
             Assert.True(second.Visible)
             session.Pages.SelectPage(page1)

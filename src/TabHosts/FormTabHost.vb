@@ -4,7 +4,7 @@ Imports System.Drawing.Drawing2D
 Namespace TabHosts
     ''' <summary>
     ''' The tab host of the main window and of the base-data window. Each form added through
-    ''' Pages.AddForm becomes a k.PrintJob page under a tab in the strip at the top. A click on a tab
+    ''' Pages.AddForm becomes a FormTabPage page under a tab in the strip at the top. A click on a tab
     ''' selects its page; a click on a tab's close button closes its form, and the page of a closed
     ''' form goes away.
     ''' </summary>
@@ -41,7 +41,7 @@ Namespace TabHosts
         ''' The pages in tab order; each one is also a child control of the FormTabHost.
         ''' </summary>
         Public Class PageCollection
-            Inherits Collection(Of k.PrintJob)
+            Inherits Collection(Of FormTabPage)
 
             Private ReadOnly _owner As FormTabHost
 
@@ -52,8 +52,8 @@ Namespace TabHosts
             ''' <summary>
             ''' Adds form as a new page, shows it there and selects the page.
             ''' </summary>
-            Public Function AddForm(ByVal form As Form) As k.PrintJob
-                Dim page As New k.PrintJob(form)
+            Public Function AddForm(ByVal form As Form) As FormTabPage
+                Dim page As New FormTabPage(form)
                 Add(page)
                 AddHandler form.Disposed, Sub(sender, e)
                                               If Remove(page) AndAlso Not page.Disposing Then page.Dispose()
@@ -66,11 +66,11 @@ Namespace TabHosts
             ''' <summary>
             ''' Selects page.
             ''' </summary>
-            Public Sub SelectPage(ByVal page As k.PrintJob)
+            Public Sub SelectPage(ByVal page As FormTabPage)
                 _owner.SelectPage(page)
             End Sub
 
-            Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As k.PrintJob)
+            Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As FormTabPage)
                 MyBase.InsertItem(index, item)
                 item.Visible = False
                 item.Bounds = _owner.PageBounds
@@ -82,7 +82,7 @@ Namespace TabHosts
             ''' Removing the selected page selects the one that takes its place in the tab order.
             ''' </summary>
             Protected Overrides Sub RemoveItem(ByVal index As Integer)
-                Dim page As k.PrintJob = Me(index)
+                Dim page As FormTabPage = Me(index)
                 MyBase.RemoveItem(index)
                 _owner.Controls.Remove(page)
                 If page Is _owner._selected Then
@@ -93,7 +93,7 @@ Namespace TabHosts
             End Sub
         End Class
 
-        Private _selected As k.PrintJob
+        Private _selected As FormTabPage
         Private _hotIndex As Integer = -1
         Private _hotClose As Integer = -1
         Private _pressedClose As Integer = -1
@@ -178,16 +178,16 @@ Namespace TabHosts
         ''' <summary>
         ''' The selected page, Nothing when there is none.
         ''' </summary>
-        Friend ReadOnly Property SelectedPage As k.PrintJob
+        Friend ReadOnly Property SelectedPage As FormTabPage
             Get
                 Return _selected
             End Get
         End Property
 
-        Private Sub SelectPage(ByVal page As k.PrintJob)
+        Private Sub SelectPage(ByVal page As FormTabPage)
             If Not Pages.Contains(page) Then Return
             _selected = page
-            For Each item As k.PrintJob In Pages
+            For Each item As FormTabPage In Pages
                 item.Visible = item Is page
             Next
             Invalidate()
@@ -211,7 +211,7 @@ Namespace TabHosts
             End Get
         End Property
 
-        Private Function TabWidth(ByVal page As k.PrintJob) As Integer
+        Private Function TabWidth(ByVal page As FormTabPage) As Integer
             Dim width As Integer = TextRenderer.MeasureText(page.Text, Font).Width + 16
             If ShowCloseButtons Then width += CloseButtonSize + 4
             If ShowIcons Then width += IconSize.Width + 4
@@ -257,7 +257,7 @@ Namespace TabHosts
 
         Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)
             MyBase.OnLayout(e)
-            For Each page As k.PrintJob In Pages
+            For Each page As FormTabPage In Pages
                 page.Bounds = PageBounds
             Next
         End Sub
@@ -297,7 +297,7 @@ Namespace TabHosts
         End Sub
 
         Private Sub DrawTab(ByVal g As Graphics, ByVal index As Integer)
-            Dim page As k.PrintJob = Pages(index)
+            Dim page As FormTabPage = Pages(index)
             Dim bounds As Rectangle = TabBounds(index)
             Dim selected As Boolean = page Is _selected
             Dim colors As Color()

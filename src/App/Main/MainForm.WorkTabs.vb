@@ -10,8 +10,8 @@ Partial Friend Class MainForm
             ' builds the window again.
             IsSaved = True
         Else
-            ' The cached value must convert to k.PrintJob, or CType throws InvalidCastException.
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(OrderCache, k.PrintJob))
+            ' The cached value must convert to TabHosts.FormTabPage, or CType throws InvalidCastException.
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(OrderCache, TabHosts.FormTabPage))
         End If
     End Sub
 
@@ -23,7 +23,7 @@ Partial Friend Class MainForm
             OrderCache = BindForm(GetRjdValue(GetTabControl(Me)), OrderSource)
             IsSaved = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(OrderCache, k.PrintJob))
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(OrderCache, TabHosts.FormTabPage))
         End If
     End Sub
 
@@ -33,7 +33,7 @@ Partial Friend Class MainForm
             DeviceState = BindForm(GetRjdValue(GetTabControl(Me)), DeviceCache)
             IsLinked = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(DeviceState, k.PrintJob))
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(DeviceState, TabHosts.FormTabPage))
         End If
     End Sub
 
@@ -43,7 +43,7 @@ Partial Friend Class MainForm
             ConfigCache = BindForm(GetRjdValue(GetTabControl(Me)), ConfigSource)
             IsLoaded = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ConfigCache, k.PrintJob))
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ConfigCache, TabHosts.FormTabPage))
         End If
     End Sub
 
@@ -53,7 +53,7 @@ Partial Friend Class MainForm
             ReaderCache = BindForm(GetRjdValue(GetTabControl(Me)), ReaderSource)
             IsActive = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ReaderCache, k.PrintJob))
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ReaderCache, TabHosts.FormTabPage))
         End If
     End Sub
 
@@ -63,7 +63,7 @@ Partial Friend Class MainForm
             ScanCache = BindForm(GetRjdValue(GetTabControl(Me)), ScanSource)
             HasScan = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ScanCache, k.PrintJob))
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ScanCache, TabHosts.FormTabPage))
         End If
     End Sub
 
@@ -75,7 +75,7 @@ Partial Friend Class MainForm
             ScanCache = BindForm(GetRjdValue(GetTabControl(Me)), ScanSource)
             HasScan = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ScanCache, k.PrintJob))
+            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ScanCache, TabHosts.FormTabPage))
         End If
     End Sub
 

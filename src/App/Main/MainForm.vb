@@ -39,7 +39,7 @@ Namespace App.Main
                 ReportDocument = BindForm(GetRjdValue(GetTabControl(Me)), ReportSource)
                 IsReportCreated = True
             Else
-                BindWindow(GetRjdValue(GetTabControl(Me)), CType(ReportDocument, k.PrintJob))
+                BindWindow(GetRjdValue(GetTabControl(Me)), CType(ReportDocument, TabHosts.FormTabPage))
             End If
             SetTimerEnabled(GetDesignerState(Me), True)
             ' This shows whatever ServerTime holds before the background query replaces it.
@@ -229,12 +229,12 @@ Namespace App.Main
         End Function
 
         ''' <summary>Adds a form as a new tab and returns its page.</summary>
-        Private Shared Function BindForm(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal form As Form) As k.PrintJob
+        Private Shared Function BindForm(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal form As Form) As TabHosts.FormTabPage
             Return pages.AddForm(form)
         End Function
 
         ''' <summary>Selects an existing tab.</summary>
-        Private Shared Sub BindWindow(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal page As k.PrintJob)
+        Private Shared Sub BindWindow(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal page As TabHosts.FormTabPage)
             pages.SelectPage(page)
         End Sub
 

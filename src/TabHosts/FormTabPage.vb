@@ -1,9 +1,9 @@
-Namespace k
+Namespace TabHosts
     ''' <summary>
     ''' One tab page of a TabHosts.FormTabHost: holds one form, without its border, filling the
     ''' page. The page's Text is the form's caption and follows it.
     ''' </summary>
-    Public Class PrintJob
+    Public Class FormTabPage
         Inherits Panel
 
         Public Sub New(ByVal form As Form)
