@@ -244,7 +244,7 @@ Namespace App.DataEntry
         ''' The scanned command code switches to the outbound station.
         ''' </summary>
         Private Shared Sub RefreshState(ByVal form As App.Main.MainForm)
-            form.OnSaveTemplate()
+            form.ShowOutboundScan()
         End Sub
 
         Private Sub ClearInput()

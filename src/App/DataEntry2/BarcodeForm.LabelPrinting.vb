@@ -287,7 +287,7 @@ Partial Class BarcodeForm
     ''' The scanned command code switches to the inbound station.
     ''' </summary>
     Private Shared Sub RunGeCev(ByVal form As App.Main.MainForm)
-        form.OnApplyChanges()
+        form.ShowInboundScan()
     End Sub
 
     Private Sub CloseImportWindow()

@@ -4,7 +4,7 @@ Partial Class MainForm
 
     Public ItemView As Object
 
-    Private Sub OnFormClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
+    Private Sub OnWatchdogTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
         Try
             GetDesignerTag(Me).WorkerReportsProgress = True
             GetDesignerTag(Me).WorkerSupportsCancellation = True
@@ -70,50 +70,50 @@ Partial Class MainForm
 
     Private Sub LoadConnectionSettings()
         ' All six values come from the same file and section, with "" when a key is missing.
-        _connectionString = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3822), "")
-        _portName = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3836), "")
-        _baudRate = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3856), "")
-        _connectionPort = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3872), "")
-        _connectionName = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3892), "")
-        _connectionUser = BuildQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3916), "")
+        _scaleEnabled = ReadIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3822), "")
+        _portName = ReadIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3836), "")
+        _baudRate = ReadIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3856), "")
+        _dataBits = ReadIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3872), "")
+        _stopBits = ReadIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3892), "")
+        _parity = ReadIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3916), "")
     End Sub
 
     Private Sub ApplyPortSettings()
         ' Val of an empty value gives a baud rate of 0, which SerialPort rejects.
-        GetDesignerTimer(Me).BaudRate = CInt(Val(_baudRate))
-        GetDesignerTimer(Me).PortName = _portName
-        ' CInt on an empty value throws. Connect catches that and leaves the port closed.
-        GetDesignerTimer(Me).DataBits = CInt(_connectionPort)
+        GetScalePort(Me).BaudRate = CInt(Val(_baudRate))
+        GetScalePort(Me).PortName = _portName
+        ' CInt on an empty value throws. OpenScalePort catches that and leaves the port closed.
+        GetScalePort(Me).DataBits = CInt(_dataBits)
         ' Stop bits and parity are stored as the numeric values of their enums.
-        GetDesignerTimer(Me).StopBits = CType(CInt(_connectionName), System.IO.Ports.StopBits)
-        GetDesignerTimer(Me).Parity = CType(CInt(_connectionUser), System.IO.Ports.Parity)
+        GetScalePort(Me).StopBits = CType(CInt(_stopBits), System.IO.Ports.StopBits)
+        GetScalePort(Me).Parity = CType(CInt(_parity), System.IO.Ports.Parity)
     End Sub
 
-    Public Sub OpenPort()
+    Public Sub CloseScalePort()
         Try
             ' The flag is cleared before Close so that a DataReceived event still pending does not
             ' invoke a read on the closed port.
             _isPortOpen = False
-            GetDesignerPanel(Me).Enabled = False
-            GetDesignerTimer(Me).Close()
+            GetReadingTimer(Me).Enabled = False
+            GetScalePort(Me).Close()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
     End Sub
 
-    Public Sub Connect()
+    Public Sub OpenScalePort()
         LoadConnectionSettings()
         ' The port is opened only when this setting matches. Otherwise the port and panel are left
         ' as they are.
-        If _connectionString = Localization.AppResources.GetString(3548) Then
+        If _scaleEnabled = Localization.AppResources.GetString(3548) Then
             Try
                 ApplyPortSettings()
-                GetDesignerTimer(Me).Open()
+                GetScalePort(Me).Open()
                 _isPortOpen = True
-                GetDesignerPanel(Me).Enabled = True
+                GetReadingTimer(Me).Enabled = True
             Catch ex As Exception
                 _isPortOpen = False
-                GetDesignerPanel(Me).Enabled = False
+                GetReadingTimer(Me).Enabled = False
             End Try
         End If
     End Sub
@@ -123,12 +123,12 @@ Partial Class MainForm
             ' This handler runs on the serial port's thread, so the read is handed to the UI
             ' thread with BeginInvoke: waiting for it with Invoke would hang the close routine,
             ' whose Close waits for this thread. The read clears the flag when done, which lets
-            ' only one reading through until OnConnectionLost sets it again. Data arriving in
+            ' only one reading through until OnReadingTimerTick sets it again. Data arriving in
             ' between is discarded.
             Me.BeginInvoke(New EventHandler(AddressOf OnDataRead))
-        ElseIf GetDesignerTimer(Me).IsOpen Then
+        ElseIf GetScalePort(Me).IsOpen Then
             ' An event still pending when the close routine closed the port has nothing to discard.
-            GetDesignerTimer(Me).DiscardInBuffer()
+            GetScalePort(Me).DiscardInBuffer()
         End If
     End Sub
 
@@ -138,10 +138,10 @@ Partial Class MainForm
             ' The 100 ms wait lets the rest of the message arrive before ReadExisting. It runs on
             ' the UI thread, so the window is frozen for that time. A read handed over just before
             ' the close routine finds the port closed.
-            If GetDesignerTimer(Me).IsOpen AndAlso GetDesignerTimer(Me).BytesToRead > 0 Then
+            If GetScalePort(Me).IsOpen AndAlso GetScalePort(Me).BytesToRead > 0 Then
                 System.Threading.Thread.Sleep(100)
-                data = CStr(GetDesignerTimer(Me).ReadExisting())
-                GetDesignerTimer(Me).DiscardInBuffer()
+                data = CStr(GetScalePort(Me).ReadExisting())
+                GetScalePort(Me).DiscardInBuffer()
                 Messages.AppConstants.ScaleReading = ParseMessage(data)
             End If
         Catch ex As Exception
@@ -180,31 +180,31 @@ Partial Class MainForm
         End Try
     End Function
 
-    Private Sub OnConnectionLost(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub OnReadingTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         _isPortOpen = True
     End Sub
 
-    Private Sub OnOpenDialogOne(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 关于ToolStripMenuItem.Click
+    Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 关于ToolStripMenuItem.Click
         Dim dialog As New App.Dialogs.AboutDialog()
         dialog.ShowDialog()
     End Sub
 
-    Private Sub OnOpenDialogTwo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 购买续费ToolStripMenuItem.Click
+    Private Sub OnRenewClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 购买续费ToolStripMenuItem.Click
         Dim form As New App.Forms.MainForm()
         form.ShowDialog()
     End Sub
 
-    Private Sub OnOpenDialogThree(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 修改密码ToolStripMenuItem.Click
+    Private Sub OnChangePasswordClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 修改密码ToolStripMenuItem.Click
         Dim dialog As New Registration.ChangePasswordDialog()
         dialog.ShowDialog()
     End Sub
 
-    Private Sub OnOpenDialogFour(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 本店信息ToolStripMenuItem.Click
+    Private Sub OnShopInfoClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 本店信息ToolStripMenuItem.Click
         Dim form As New MainApp.MainForm()
         form.ShowDialog()
     End Sub
 
-    Private Sub OnPrint(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 打印模板ToolStripMenuItem.Click
+    Private Sub OnPrintTemplateClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 打印模板ToolStripMenuItem.Click
         ' A new template is built when none exists yet or its form was disposed. Otherwise the
         ' existing view is shown again.
         If ItemCache Is Nothing Then
@@ -222,30 +222,30 @@ Partial Class MainForm
         End If
     End Sub
 
-    Private Sub OnSelectModeOne(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 业务员ToolStripMenuItem.Click
+    Private Sub OnOperatorsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 业务员ToolStripMenuItem.Click
         Dim setup As New Global.Installer.SetupForm(1)
         setup.ShowDialog()
     End Sub
 
-    Private Sub OnSelectModeTwo(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 仓位ToolStripMenuItem.Click
+    Private Sub OnShelfPositionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 仓位ToolStripMenuItem.Click
         Dim setup As New Global.Installer.SetupForm(2)
         setup.ShowDialog()
     End Sub
 
-    Private Sub OnSelectModeThree(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 问题描述ToolStripMenuItem.Click
+    Private Sub OnProblemDescriptionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 问题描述ToolStripMenuItem.Click
         Dim setup As New Global.Installer.SetupForm(3)
         setup.ShowDialog()
     End Sub
 
-    Private Sub OnShowSettingsDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
-        ReleaseObject(Localization.AppResources.GetString(3548))
+    Private Sub OnLoginButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+        WriteDebugMessage(Localization.AppResources.GetString(3548))
         Dim login As New LoginApp.LoginForm()
         login.ShowDialog()
     End Sub
 
-    Private Sub OnPreview(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 入库扫描ToolStripMenuItem.Click
+    Private Sub OnInboundScanClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 入库扫描ToolStripMenuItem.Click
         If Not IsBusy Then
-            ' OnPreview, OnApplyChanges and OnRefresh share IsBusy, Channel and FilterState.
+            ' OnInboundScanClick, ShowInboundScan and OnInboundScanButtonActivated share IsBusy, Channel and FilterState.
             ' Whichever runs first creates the single data-entry form, and the others only show it
             ' again.
             Channel = New App.DataEntry.DataEntryForm()
@@ -256,7 +256,7 @@ Partial Class MainForm
         BindWindow(GetRjdValue(GetTabControl(Me)), FilterState)
     End Sub
 
-    Public Sub OnSaveTemplate()
+    Public Sub ShowOutboundScan()
         If Not IsSaved Then
             OrderSource = New App.DataEntry2.BarcodeForm()
             OrderCache = BindForm(GetRjdValue(GetTabControl(Me)), OrderSource)
@@ -266,7 +266,7 @@ Partial Class MainForm
         BindWindow(GetRjdValue(GetTabControl(Me)), OrderCache)
     End Sub
 
-    Public Sub OnApplyChanges()
+    Public Sub ShowInboundScan()
         If Not IsBusy Then
             Channel = New App.DataEntry.DataEntryForm()
             FilterState = BindForm(GetRjdValue(GetTabControl(Me)), Channel)
@@ -278,17 +278,17 @@ Partial Class MainForm
 
     Private Sub OnKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.F1 Then
-            OnApplyChanges()
+            ShowInboundScan()
             ' Handled stops further processing of F1 and F2 once they are acted on here.
             e.Handled = True
         End If
         If e.KeyCode = Keys.F2 Then
-            OnSaveTemplate()
+            ShowOutboundScan()
             e.Handled = True
         End If
     End Sub
 
-    Private Sub OnRefresh(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BsImgButton1.Activated
+    Private Sub OnInboundScanButtonActivated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BsImgButton1.Activated
         If Not IsBusy Then
             Channel = New App.DataEntry.DataEntryForm()
             FilterState = BindForm(GetRjdValue(GetTabControl(Me)), Channel)

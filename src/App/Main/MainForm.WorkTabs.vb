@@ -2,7 +2,7 @@ Namespace App.Main
 Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleSaveClick(ByVal sender As Object, ByVal e As EventArgs) Handles 出库扫描ToolStripMenuItem.Click
+    Private Sub OnOutboundScanClick(ByVal sender As Object, ByVal e As EventArgs) Handles 出库扫描ToolStripMenuItem.Click
         If Not IsSaved Then
             OrderSource = New App.DataEntry2.BarcodeForm()
             OrderCache = BindForm(GetRjdValue(GetTabControl(Me)), OrderSource)
@@ -15,8 +15,8 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub HandleCancelClick(ByVal sender As Object, ByVal e As EventArgs) Handles BsImgButton2.Activated
-        ' This uses the same fields and flag as HandleSaveClick, so either click opens one shared
+    Private Sub OnOutboundScanButtonActivated(ByVal sender As Object, ByVal e As EventArgs) Handles BsImgButton2.Activated
+        ' This uses the same fields and flag as OnOutboundScanClick, so either click opens one shared
         ' barcode window.
         If Not IsSaved Then
             OrderSource = New App.DataEntry2.BarcodeForm()
@@ -27,7 +27,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub HandleLoadClick(ByVal sender As Object, ByVal e As EventArgs) Handles 库存记录ToolStripMenuItem.Click
+    Private Sub OnStockRecordsClick(ByVal sender As Object, ByVal e As EventArgs) Handles 库存记录ToolStripMenuItem.Click
         If Not IsLinked Then
             DeviceCache = New Global.bp.MainForm()
             DeviceState = BindForm(GetRjdValue(GetTabControl(Me)), DeviceCache)
@@ -37,7 +37,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub HandleExportClick(ByVal sender As Object, ByVal e As EventArgs) Handles 出库记录ToolStripMenuItem.Click
+    Private Sub OnOutboundRecordsClick(ByVal sender As Object, ByVal e As EventArgs) Handles 出库记录ToolStripMenuItem.Click
         If Not IsLoaded Then
             ConfigSource = New RecordViewer.RecordListForm()
             ConfigCache = BindForm(GetRjdValue(GetTabControl(Me)), ConfigSource)
@@ -47,7 +47,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub HandlePrintClick(ByVal sender As Object, ByVal e As EventArgs) Handles 入库记录ToolStripMenuItem.Click
+    Private Sub OnInboundRecordsClick(ByVal sender As Object, ByVal e As EventArgs) Handles 入库记录ToolStripMenuItem.Click
         If Not IsActive Then
             ReaderSource = New App.Records.RecordForm()
             ReaderCache = BindForm(GetRjdValue(GetTabControl(Me)), ReaderSource)
@@ -57,7 +57,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub HandleSearchClick(ByVal sender As Object, ByVal e As EventArgs) Handles 走件流程ToolStripMenuItem.Click
+    Private Sub OnParcelFlowClick(ByVal sender As Object, ByVal e As EventArgs) Handles 走件流程ToolStripMenuItem.Click
         If Not HasScan Then
             ScanSource = New Dialogs2.BrowserDialog()
             ScanCache = BindForm(GetRjdValue(GetTabControl(Me)), ScanSource)
@@ -67,8 +67,8 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub HandleRefreshClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton1.Click
-        ' This shares its fields and flag with HandleSearchClick, so both clicks reach the same
+    Private Sub OnParcelFlowButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton1.Click
+        ' This shares its fields and flag with OnParcelFlowClick, so both clicks reach the same
         ' browser window.
         If Not HasScan Then
             ScanSource = New Dialogs2.BrowserDialog()
@@ -79,7 +79,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub HandleHelpClick(ByVal sender As Object, ByVal e As EventArgs) Handles 更新升级ToolStripMenuItem.Click
+    Private Sub OnUpdateClick(ByVal sender As Object, ByVal e As EventArgs) Handles 更新升级ToolStripMenuItem.Click
         ' This form is not cached, so every click shows a new installer.
         Dim installer As New Global.App.Installer.MainForm()
         ShowFormDialog(installer)

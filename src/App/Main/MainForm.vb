@@ -11,7 +11,7 @@ Namespace App.Main
         Public ConfigSource As Object, ConfigCache As Object, IsLoaded As Boolean
         Public ReaderSource As Object, ReaderCache As Object, IsActive As Boolean
         Public ScanSource As Object, ScanCache As Object, HasScan As Boolean
-        Private _connectionString As Object, _portName As Object, _baudRate As Object, _connectionPort As Object, _connectionName As Object, _connectionUser As Object
+        Private _scaleEnabled As Object, _portName As Object, _baudRate As Object, _dataBits As Object, _stopBits As Object, _parity As Object
         Private _isPortOpen As Boolean = False, _isBusy As Boolean = False, _isEnabled As Boolean = False
         Private _dataStore As Object = New aw.AccountEntry(), _settingsStore As Object = New Licensing.ActivationInfo()
         Private _hasConnection As Boolean = False, _isConnected As Boolean = False
@@ -41,11 +41,11 @@ Namespace App.Main
             Else
                 BindWindow(GetRjdValue(GetTabControl(Me)), CType(ReportDocument, TabHosts.FormTabPage))
             End If
-            SetTimerEnabled(GetDesignerState(Me), True)
+            SetTimerEnabled(GetClockTimer(Me), True)
             ' This shows whatever ServerTime holds before the background query replaces it.
             SetToolStripItemText(GetStatusLabel1(Me), ConcatStrings(Localization.AppResources.GetString(3534), Messages.AppConstants.ServerTime.ToString()))
-            AppendRecord(CType(_connection, DataAccess.ConnectionManager).MySqlProvider, Messages.AppConstants.ConnectionSettings)
-            SetTimerEnabled(GetDesignerState(Me), True)
+            ApplyConnectionSettings(CType(_connection, DataAccess.ConnectionManager).MySqlProvider, Messages.AppConstants.ConnectionSettings)
+            SetTimerEnabled(GetClockTimer(Me), True)
             SetWorkerReportsProgress(GetDesignerLabel(Me), True)
             SetWorkerSupportsCancellation(GetDesignerLabel(Me), True)
             ' The busy check stops a second start while a load is still running.
@@ -55,27 +55,27 @@ Namespace App.Main
             LoadConnectionSettings()
             ' The serial port is opened only when the loaded connection setting matches this
             ' resource string.
-            If CompareStringsWithCase(_connectionString, Localization.AppResources.GetString(3548), False) = 0 Then
+            If CompareStringsWithCase(_scaleEnabled, Localization.AppResources.GetString(3548), False) = 0 Then
                 Try
                     ApplyPortSettings()
-                    OpenSerialPort(GetDesignerTimer(Me))
+                    OpenSerialPort(GetScalePort(Me))
                     _isPortOpen = True
-                    SetTimerEnabled(GetDesignerPanel(Me), True)
+                    SetTimerEnabled(GetReadingTimer(Me), True)
                 Catch ex As Exception
                     ' On a failed open, the flag and the timer are both turned off, so the timer
                     ' runs only while the port is open.
                     _isPortOpen = False
-                    SetTimerEnabled(GetDesignerPanel(Me), False)
+                    SetTimerEnabled(GetReadingTimer(Me), False)
                 End Try
             End If
         End Sub
 
         Private Sub DrawTabArrow(ByVal sender As Object, ByVal e As TabHosts.FormTabHost.TabPaintEventArgs) Handles TabControl1.PaintTab
             ' Moves points 1 and 2 of the tab arrow to either side of the x value from
-            ' GetRjqValue. For x = 50 they become (48,2) and (52,0); other points keep their
+            ' GetTabHeight. For x = 50 they become (48,2) and (52,0); other points keep their
             ' values.
-            CType(GetRjrValue(e), System.Drawing.Point())(1) = New System.Drawing.Point(GetRjqValue(e) - 2, 2)
-            CType(GetRjrValue(e), System.Drawing.Point())(2) = New System.Drawing.Point(GetRjqValue(e) + 2, 0)
+            CType(GetTabPoints(e), System.Drawing.Point())(1) = New System.Drawing.Point(GetTabHeight(e) - 2, 2)
+            CType(GetTabPoints(e), System.Drawing.Point())(2) = New System.Drawing.Point(GetTabHeight(e) + 2, 0)
         End Sub
 
         Private Sub UpdateClock(ByVal sender As Object, ByVal e As EventArgs) Handles Timer3.Tick
@@ -85,18 +85,18 @@ Namespace App.Main
             SetToolStripItemText(GetStatusLabel1(Me), ConcatStrings(Localization.AppResources.GetString(3534), Messages.AppConstants.ServerTime.ToString()))
         End Sub
 
-        Private Sub ShowReportForm(ByVal sender As Object, ByVal e As EventArgs) Handles 参数设置ToolStripMenuItem.Click
+        Private Sub ShowSettingsForm(ByVal sender As Object, ByVal e As EventArgs) Handles 参数设置ToolStripMenuItem.Click
             Dim settingsDialog As New App.Configuration.SettingsForm()
             ShowFormDialog(settingsDialog)
         End Sub
 
-        Private Sub ShowRecordForm(ByVal sender As Object, ByVal e As EventArgs) Handles 电子秤ToolStripMenuItem.Click
+        Private Sub ShowScaleMonitor(ByVal sender As Object, ByVal e As EventArgs) Handles 电子秤ToolStripMenuItem.Click
             Dim monitorDialog As SerialTerminal.SerialMonitorForm
-            OpenPort()
+            CloseScalePort()
             monitorDialog = New SerialTerminal.SerialMonitorForm()
-            ' The dialog is modal, so Connect runs only after it closes.
+            ' The dialog is modal, so OpenScalePort runs only after it closes.
             ShowFormDialog(monitorDialog)
-            Connect()
+            OpenScalePort()
         End Sub
 
         ''' <summary>
@@ -185,12 +185,12 @@ Namespace App.Main
             Return form.BackgroundWorker2
         End Function
 
-        Private Shared Function GetDesignerTimer(ByVal form As MainForm) As System.IO.Ports.SerialPort
+        Private Shared Function GetScalePort(ByVal form As MainForm) As System.IO.Ports.SerialPort
             Return form.SerialPort1
         End Function
 
         ''' <summary>The clock timer.</summary>
-        Private Shared Function GetDesignerState(ByVal form As MainForm) As System.Windows.Forms.Timer
+        Private Shared Function GetClockTimer(ByVal form As MainForm) As System.Windows.Forms.Timer
             Return form.Timer3
         End Function
 
@@ -200,7 +200,7 @@ Namespace App.Main
         End Function
 
         ''' <summary>The timer that lets the next scale reading through.</summary>
-        Private Shared Function GetDesignerPanel(ByVal form As MainForm) As System.Windows.Forms.Timer
+        Private Shared Function GetReadingTimer(ByVal form As MainForm) As System.Windows.Forms.Timer
             Return form.Timer1
         End Function
 
@@ -220,11 +220,11 @@ Namespace App.Main
             Return tabs.Pages
         End Function
 
-        Private Shared Function GetRjqValue(ByVal e As TabHosts.FormTabHost.TabPaintEventArgs) As Integer
+        Private Shared Function GetTabHeight(ByVal e As TabHosts.FormTabHost.TabPaintEventArgs) As Integer
             Return e.TabHeight
         End Function
 
-        Private Shared Function GetRjrValue(ByVal e As TabHosts.FormTabHost.TabPaintEventArgs) As System.Drawing.Point()
+        Private Shared Function GetTabPoints(ByVal e As TabHosts.FormTabHost.TabPaintEventArgs) As System.Drawing.Point()
             Return e.Points
         End Function
 
@@ -325,7 +325,7 @@ Namespace App.Main
         End Function
 
         ''' <summary>Hands the connection settings to the MySQL provider.</summary>
-        Private Shared Sub AppendRecord(ByVal provider As Object, ByVal settings As App.Settings.SettingsLoader)
+        Private Shared Sub ApplyConnectionSettings(ByVal provider As Object, ByVal settings As App.Settings.SettingsLoader)
             CType(provider, dv.DataBinder).conect(settings)
         End Sub
 
@@ -343,11 +343,11 @@ Namespace App.Main
         End Function
 
         ''' <summary>Reads one INI value.</summary>
-        Private Shared Function BuildQuery(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+        Private Shared Function ReadIniValue(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
             Return Native.Ini.IniFileAccess.ReadValue(fileName, section, key, defaultValue)
         End Function
 
-        Private Shared Sub ReleaseObject(ByVal message As String)
+        Private Shared Sub WriteDebugMessage(ByVal message As String)
             Messages.AppConstants.WriteDebugMessage(message)
         End Sub
 
