@@ -89,9 +89,9 @@ Public Class WaybillReportTests
             form.Button2.PerformClick()
             Assert.Equal("", form.MyTextBox1.Text)
 
-            d.AppContext.AppContextInstance.BSForm.HasScan = True
+            d.AppContext.AppContextInstance.BSForm.IsParcelFlowOpen = True
             form.Close()
-            Assert.False(d.AppContext.AppContextInstance.BSForm.HasScan)
+            Assert.False(d.AppContext.AppContextInstance.BSForm.IsParcelFlowOpen)
         End Using
     End Sub
 

@@ -15,8 +15,8 @@ Partial Friend Class BrowserDialog
     End Sub
 
     Private Sub 呼叫中心_大屏提醒_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Clears the main form's HasScan flag on every close, whatever the close reason.
-        DirectCast(d.AppContext.AppContextInstance.BSForm, App.Main.MainForm).HasScan = False
+        ' Clears the main form's IsParcelFlowOpen flag on every close, whatever the close reason.
+        DirectCast(d.AppContext.AppContextInstance.BSForm, App.Main.MainForm).IsParcelFlowOpen = False
     End Sub
 
     Private Sub 呼叫中心_大屏提醒_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -37,7 +37,7 @@ Partial Class RecordListForm
     '关闭这个窗体
     Private Sub RecordListForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Dim MyForm As MainForm = CType(d.AppContext.AppContextInstance.BSForm, MainForm)
-        MyForm.IsLoaded = False
+        MyForm.IsOutboundRecordsOpen = False
     End Sub
     '窗体初始变量赋值
     Private Sub RecordListForm_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -31,7 +31,7 @@ Partial Class MainForm
     End Sub
 
     Private Sub GZ_VoidBillList_Closing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        CType(d.AppContext.AppContextInstance.BSForm, App.Main.MainForm).IsLinked = False
+        CType(d.AppContext.AppContextInstance.BSForm, App.Main.MainForm).IsStockRecordsOpen = False
 
     End Sub
     Private Sub GZ_VolidBillList_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load

@@ -14,8 +14,8 @@ Namespace App.DataEntry
         Private _barcodeGenerator As Object
 
         Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
-            ' MainForm.IsBusy is released whenever this form closes.
-            d.AppContext.AppContextInstance.BSForm.IsBusy = False
+            ' MainForm.IsInboundScanOpen is released whenever this form closes.
+            d.AppContext.AppContextInstance.BSForm.IsInboundScanOpen = False
         End Sub
 
         Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load

@@ -17,7 +17,7 @@ Partial Friend Class BarcodeForm
 
     Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing the window clears the main form's saved flag.
-        DirectCast(GetBsForm(GetGlobalState()), App.Main.MainForm).IsSaved = False
+        DirectCast(GetBsForm(GetGlobalState()), App.Main.MainForm).IsOutboundScanOpen = False
     End Sub
 
     Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

@@ -2,7 +2,7 @@ Namespace App.Main
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Public ItemView As Object
+    Public TemplatePage As Object
 
     Private Sub OnWatchdogTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
         Try
@@ -207,18 +207,18 @@ Partial Class MainForm
     Private Sub OnPrintTemplateClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 打印模板ToolStripMenuItem.Click
         ' A new template is built when none exists yet or its form was disposed. Otherwise the
         ' existing view is shown again.
-        If ItemCache Is Nothing Then
-            ItemCache = New WC_PrintTemplate.打印模板()
-            ItemView = BindForm(GetRjdValue(GetTabControl(Me)), ItemCache)
-            IsDirty = True
+        If TemplateForm Is Nothing Then
+            TemplateForm = New WC_PrintTemplate.打印模板()
+            TemplatePage = AddFormTab(TabControl1.Pages, TemplateForm)
+            IsTemplateOpen = True
             Exit Sub
         End If
-        If ItemCache.IsDisposed Then
-            ItemCache = New WC_PrintTemplate.打印模板()
-            ItemView = BindForm(GetRjdValue(GetTabControl(Me)), ItemCache)
-            IsDirty = True
+        If TemplateForm.IsDisposed Then
+            TemplateForm = New WC_PrintTemplate.打印模板()
+            TemplatePage = AddFormTab(TabControl1.Pages, TemplateForm)
+            IsTemplateOpen = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), ItemView)
+            SelectFormTab(TabControl1.Pages, TemplatePage)
         End If
     End Sub
 
@@ -244,36 +244,37 @@ Partial Class MainForm
     End Sub
 
     Private Sub OnInboundScanClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 入库扫描ToolStripMenuItem.Click
-        If Not IsBusy Then
-            ' OnInboundScanClick, ShowInboundScan and OnInboundScanButtonActivated share IsBusy, Channel and FilterState.
+        If Not IsInboundScanOpen Then
+            ' OnInboundScanClick, ShowInboundScan and OnInboundScanButtonActivated share
+            ' IsInboundScanOpen, InboundScanForm and InboundScanPage.
             ' Whichever runs first creates the single data-entry form, and the others only show it
             ' again.
-            Channel = New App.DataEntry.DataEntryForm()
-            FilterState = BindForm(GetRjdValue(GetTabControl(Me)), Channel)
-            IsBusy = True
+            InboundScanForm = New App.DataEntry.DataEntryForm()
+            InboundScanPage = AddFormTab(TabControl1.Pages, InboundScanForm)
+            IsInboundScanOpen = True
             Exit Sub
         End If
-        BindWindow(GetRjdValue(GetTabControl(Me)), FilterState)
+        SelectFormTab(TabControl1.Pages, InboundScanPage)
     End Sub
 
     Public Sub ShowOutboundScan()
-        If Not IsSaved Then
-            OrderSource = New App.DataEntry2.BarcodeForm()
-            OrderCache = BindForm(GetRjdValue(GetTabControl(Me)), OrderSource)
-            IsSaved = True
+        If Not IsOutboundScanOpen Then
+            OutboundScanForm = New App.DataEntry2.BarcodeForm()
+            OutboundScanPage = AddFormTab(TabControl1.Pages, OutboundScanForm)
+            IsOutboundScanOpen = True
             Exit Sub
         End If
-        BindWindow(GetRjdValue(GetTabControl(Me)), OrderCache)
+        SelectFormTab(TabControl1.Pages, OutboundScanPage)
     End Sub
 
     Public Sub ShowInboundScan()
-        If Not IsBusy Then
-            Channel = New App.DataEntry.DataEntryForm()
-            FilterState = BindForm(GetRjdValue(GetTabControl(Me)), Channel)
-            IsBusy = True
+        If Not IsInboundScanOpen Then
+            InboundScanForm = New App.DataEntry.DataEntryForm()
+            InboundScanPage = AddFormTab(TabControl1.Pages, InboundScanForm)
+            IsInboundScanOpen = True
             Exit Sub
         End If
-        BindWindow(GetRjdValue(GetTabControl(Me)), FilterState)
+        SelectFormTab(TabControl1.Pages, InboundScanPage)
     End Sub
 
     Private Sub OnKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
@@ -289,13 +290,13 @@ Partial Class MainForm
     End Sub
 
     Private Sub OnInboundScanButtonActivated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BsImgButton1.Activated
-        If Not IsBusy Then
-            Channel = New App.DataEntry.DataEntryForm()
-            FilterState = BindForm(GetRjdValue(GetTabControl(Me)), Channel)
-            IsBusy = True
+        If Not IsInboundScanOpen Then
+            InboundScanForm = New App.DataEntry.DataEntryForm()
+            InboundScanPage = AddFormTab(TabControl1.Pages, InboundScanForm)
+            IsInboundScanOpen = True
             Exit Sub
         End If
-        BindWindow(GetRjdValue(GetTabControl(Me)), FilterState)
+        SelectFormTab(TabControl1.Pages, InboundScanPage)
     End Sub
 
 End Class

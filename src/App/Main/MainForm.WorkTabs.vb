@@ -3,79 +3,79 @@ Partial Friend Class MainForm
     Inherits System.Windows.Forms.Form
 
     Private Sub OnOutboundScanClick(ByVal sender As Object, ByVal e As EventArgs) Handles 出库扫描ToolStripMenuItem.Click
-        If Not IsSaved Then
-            OrderSource = New App.DataEntry2.BarcodeForm()
-            OrderCache = BindForm(GetRjdValue(GetTabControl(Me)), OrderSource)
-            ' The flag is set only after BindForm returns, so if binding throws, the next click
+        If Not IsOutboundScanOpen Then
+            OutboundScanForm = New App.DataEntry2.BarcodeForm()
+            OutboundScanPage = AddFormTab(TabControl1.Pages, OutboundScanForm)
+            ' The flag is set only after AddFormTab returns, so if binding throws, the next click
             ' builds the window again.
-            IsSaved = True
+            IsOutboundScanOpen = True
         Else
             ' The cached value must convert to TabHosts.FormTabPage, or CType throws InvalidCastException.
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(OrderCache, TabHosts.FormTabPage))
+            SelectFormTab(TabControl1.Pages, CType(OutboundScanPage, TabHosts.FormTabPage))
         End If
     End Sub
 
     Private Sub OnOutboundScanButtonActivated(ByVal sender As Object, ByVal e As EventArgs) Handles BsImgButton2.Activated
         ' This uses the same fields and flag as OnOutboundScanClick, so either click opens one shared
         ' barcode window.
-        If Not IsSaved Then
-            OrderSource = New App.DataEntry2.BarcodeForm()
-            OrderCache = BindForm(GetRjdValue(GetTabControl(Me)), OrderSource)
-            IsSaved = True
+        If Not IsOutboundScanOpen Then
+            OutboundScanForm = New App.DataEntry2.BarcodeForm()
+            OutboundScanPage = AddFormTab(TabControl1.Pages, OutboundScanForm)
+            IsOutboundScanOpen = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(OrderCache, TabHosts.FormTabPage))
+            SelectFormTab(TabControl1.Pages, CType(OutboundScanPage, TabHosts.FormTabPage))
         End If
     End Sub
 
     Private Sub OnStockRecordsClick(ByVal sender As Object, ByVal e As EventArgs) Handles 库存记录ToolStripMenuItem.Click
-        If Not IsLinked Then
-            DeviceCache = New Global.bp.MainForm()
-            DeviceState = BindForm(GetRjdValue(GetTabControl(Me)), DeviceCache)
-            IsLinked = True
+        If Not IsStockRecordsOpen Then
+            StockRecordsForm = New Global.bp.MainForm()
+            StockRecordsPage = AddFormTab(TabControl1.Pages, StockRecordsForm)
+            IsStockRecordsOpen = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(DeviceState, TabHosts.FormTabPage))
+            SelectFormTab(TabControl1.Pages, CType(StockRecordsPage, TabHosts.FormTabPage))
         End If
     End Sub
 
     Private Sub OnOutboundRecordsClick(ByVal sender As Object, ByVal e As EventArgs) Handles 出库记录ToolStripMenuItem.Click
-        If Not IsLoaded Then
-            ConfigSource = New RecordViewer.RecordListForm()
-            ConfigCache = BindForm(GetRjdValue(GetTabControl(Me)), ConfigSource)
-            IsLoaded = True
+        If Not IsOutboundRecordsOpen Then
+            OutboundRecordsForm = New RecordViewer.RecordListForm()
+            OutboundRecordsPage = AddFormTab(TabControl1.Pages, OutboundRecordsForm)
+            IsOutboundRecordsOpen = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ConfigCache, TabHosts.FormTabPage))
+            SelectFormTab(TabControl1.Pages, CType(OutboundRecordsPage, TabHosts.FormTabPage))
         End If
     End Sub
 
     Private Sub OnInboundRecordsClick(ByVal sender As Object, ByVal e As EventArgs) Handles 入库记录ToolStripMenuItem.Click
-        If Not IsActive Then
-            ReaderSource = New App.Records.RecordForm()
-            ReaderCache = BindForm(GetRjdValue(GetTabControl(Me)), ReaderSource)
-            IsActive = True
+        If Not IsInboundRecordsOpen Then
+            InboundRecordsForm = New App.Records.RecordForm()
+            InboundRecordsPage = AddFormTab(TabControl1.Pages, InboundRecordsForm)
+            IsInboundRecordsOpen = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ReaderCache, TabHosts.FormTabPage))
+            SelectFormTab(TabControl1.Pages, CType(InboundRecordsPage, TabHosts.FormTabPage))
         End If
     End Sub
 
     Private Sub OnParcelFlowClick(ByVal sender As Object, ByVal e As EventArgs) Handles 走件流程ToolStripMenuItem.Click
-        If Not HasScan Then
-            ScanSource = New Dialogs2.BrowserDialog()
-            ScanCache = BindForm(GetRjdValue(GetTabControl(Me)), ScanSource)
-            HasScan = True
+        If Not IsParcelFlowOpen Then
+            ParcelFlowForm = New Dialogs2.BrowserDialog()
+            ParcelFlowPage = AddFormTab(TabControl1.Pages, ParcelFlowForm)
+            IsParcelFlowOpen = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ScanCache, TabHosts.FormTabPage))
+            SelectFormTab(TabControl1.Pages, CType(ParcelFlowPage, TabHosts.FormTabPage))
         End If
     End Sub
 
     Private Sub OnParcelFlowButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton1.Click
         ' This shares its fields and flag with OnParcelFlowClick, so both clicks reach the same
         ' browser window.
-        If Not HasScan Then
-            ScanSource = New Dialogs2.BrowserDialog()
-            ScanCache = BindForm(GetRjdValue(GetTabControl(Me)), ScanSource)
-            HasScan = True
+        If Not IsParcelFlowOpen Then
+            ParcelFlowForm = New Dialogs2.BrowserDialog()
+            ParcelFlowPage = AddFormTab(TabControl1.Pages, ParcelFlowForm)
+            IsParcelFlowOpen = True
         Else
-            BindWindow(GetRjdValue(GetTabControl(Me)), CType(ScanCache, TabHosts.FormTabPage))
+            SelectFormTab(TabControl1.Pages, CType(ParcelFlowPage, TabHosts.FormTabPage))
         End If
     End Sub
 

@@ -3,14 +3,14 @@ Namespace App.Main
     Partial Friend Class MainForm
         Inherits System.Windows.Forms.Form
 
-        Public ReportSource As Object, ReportDocument As Object, IsReportCreated As Boolean
-        Public ItemCache As Object, ItemSource As Object, IsDirty As Boolean
-        Public Channel As Object, FilterState As Object, IsBusy As Boolean
-        Public OrderSource As Object, OrderCache As Object, IsSaved As Boolean
-        Public DeviceCache As Object, DeviceState As Object, IsLinked As Boolean
-        Public ConfigSource As Object, ConfigCache As Object, IsLoaded As Boolean
-        Public ReaderSource As Object, ReaderCache As Object, IsActive As Boolean
-        Public ScanSource As Object, ScanCache As Object, HasScan As Boolean
+        Public ReportSource As Object, ReportPage As Object, IsReportCreated As Boolean
+        Public TemplateForm As Object, ItemSource As Object, IsTemplateOpen As Boolean
+        Public InboundScanForm As Object, InboundScanPage As Object, IsInboundScanOpen As Boolean
+        Public OutboundScanForm As Object, OutboundScanPage As Object, IsOutboundScanOpen As Boolean
+        Public StockRecordsForm As Object, StockRecordsPage As Object, IsStockRecordsOpen As Boolean
+        Public OutboundRecordsForm As Object, OutboundRecordsPage As Object, IsOutboundRecordsOpen As Boolean
+        Public InboundRecordsForm As Object, InboundRecordsPage As Object, IsInboundRecordsOpen As Boolean
+        Public ParcelFlowForm As Object, ParcelFlowPage As Object, IsParcelFlowOpen As Boolean
         Private _scaleEnabled As Object, _portName As Object, _baudRate As Object, _dataBits As Object, _stopBits As Object, _parity As Object
         Private _isPortOpen As Boolean = False, _isBusy As Boolean = False, _isEnabled As Boolean = False
         Private _dataStore As Object = New aw.AccountEntry(), _settingsStore As Object = New Licensing.ActivationInfo()
@@ -36,10 +36,10 @@ Namespace App.Main
             ' the tab control.
             If Not IsReportCreated Then
                 ReportSource = New Reports.ReportForm()
-                ReportDocument = BindForm(GetRjdValue(GetTabControl(Me)), ReportSource)
+                ReportPage = AddFormTab(TabControl1.Pages, ReportSource)
                 IsReportCreated = True
             Else
-                BindWindow(GetRjdValue(GetTabControl(Me)), CType(ReportDocument, TabHosts.FormTabPage))
+                SelectFormTab(TabControl1.Pages, CType(ReportPage, TabHosts.FormTabPage))
             End If
             SetTimerEnabled(GetClockTimer(Me), True)
             ' This shows whatever ServerTime holds before the background query replaces it.
@@ -212,14 +212,6 @@ Namespace App.Main
             Return form.ToolStripStatusLabel2
         End Function
 
-        Private Shared Function GetTabControl(ByVal form As MainForm) As TabHosts.FormTabHost
-            Return form.TabControl1
-        End Function
-
-        Private Shared Function GetRjdValue(ByVal tabs As TabHosts.FormTabHost) As TabHosts.FormTabHost.PageCollection
-            Return tabs.Pages
-        End Function
-
         Private Shared Function GetTabHeight(ByVal e As TabHosts.FormTabHost.TabPaintEventArgs) As Integer
             Return e.TabHeight
         End Function
@@ -229,12 +221,12 @@ Namespace App.Main
         End Function
 
         ''' <summary>Adds a form as a new tab and returns its page.</summary>
-        Private Shared Function BindForm(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal form As Form) As TabHosts.FormTabPage
+        Private Shared Function AddFormTab(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal form As Form) As TabHosts.FormTabPage
             Return pages.AddForm(form)
         End Function
 
         ''' <summary>Selects an existing tab.</summary>
-        Private Shared Sub BindWindow(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal page As TabHosts.FormTabPage)
+        Private Shared Sub SelectFormTab(ByVal pages As TabHosts.FormTabHost.PageCollection, ByVal page As TabHosts.FormTabPage)
             pages.SelectPage(page)
         End Sub
 

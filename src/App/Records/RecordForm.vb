@@ -18,7 +18,7 @@ Partial Class RecordForm
 
     Private Sub 快递_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '非提问关闭不再提问
-        d.AppContext.AppContextInstance.BSForm.IsActive = False
+        d.AppContext.AppContextInstance.BSForm.IsInboundRecordsOpen = False
 
     End Sub
     Sub New()
