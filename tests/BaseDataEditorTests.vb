@@ -122,8 +122,8 @@ Public Class BaseDataEditorTests
             Assert.Same(setup._secondView, setup.TabControl1.SelectedPage)
 
             setup.CommandLink1.PerformClick()
-            Assert.IsType(Of ee.SettingsModel)(setup._firstModel)
-            Assert.NotNull(CType(setup._firstModel, ee.SettingsModel).DataGridView1.DataSource)
+            Assert.IsType(Of OperatorEditor.OperatorEditorForm)(setup._firstModel)
+            Assert.NotNull(CType(setup._firstModel, OperatorEditor.OperatorEditorForm).DataGridView1.DataSource)
             Assert.Same(setup._firstView, setup.TabControl1.SelectedPage)
             setup.CommandLink3.PerformClick()
             Assert.IsType(Of EditorForms.ProblemEditor)(setup._thirdModel)

@@ -61,7 +61,7 @@ Public Class RecordBrowserTests
     End Sub
 
     ''' <summary>
-    ''' bp.MainForm's constructor sets its pickers' format through hidden member names and cannot
+    ''' StockRecords.StockRecordsForm's constructor sets its pickers' format through hidden member names and cannot
     ''' finish here, so its side-list worker and completion run on an instance built without it.
     ''' </summary>
     <Fact>
@@ -70,14 +70,14 @@ Public Class RecordBrowserTests
             DashboardTests.AddInbound("FG-P", Day.AddHours(9))
             DashboardTests.AddInbound("FG-P", Day.AddHours(10))
             UseLocalDatabase()
-            Dim form As bp.MainForm = CType(FormatterServices.GetUninitializedObject(GetType(bp.MainForm)), bp.MainForm)
+            Dim form As StockRecords.StockRecordsForm = CType(FormatterServices.GetUninitializedObject(GetType(StockRecords.StockRecordsForm)), StockRecords.StockRecordsForm)
             GC.SuppressFinalize(form)
             Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-            GetType(bp.MainForm).GetField("startPicker", flags).SetValue(form, New DateTimePicker() With {.Value = Day})
-            GetType(bp.MainForm).GetField("endPicker", flags).SetValue(form, New DateTimePicker() With {.Value = Day.AddDays(1).AddSeconds(-1)})
+            GetType(StockRecords.StockRecordsForm).GetField("startPicker", flags).SetValue(form, New DateTimePicker() With {.Value = Day})
+            GetType(StockRecords.StockRecordsForm).GetField("endPicker", flags).SetValue(form, New DateTimePicker() With {.Value = Day.AddDays(1).AddSeconds(-1)})
             form.ListView1 = New ListView()
-            GetType(bp.MainForm).GetMethod("BackgroundWorker1_DoWork", flags).Invoke(form, {Nothing, Nothing})
-            GetType(bp.MainForm).GetMethod("RemoveOutList_RunWorkerCompleted", flags).Invoke(form, {Nothing, Nothing})
+            GetType(StockRecords.StockRecordsForm).GetMethod("BackgroundWorker1_DoWork", flags).Invoke(form, {Nothing, Nothing})
+            GetType(StockRecords.StockRecordsForm).GetMethod("RemoveOutList_RunWorkerCompleted", flags).Invoke(form, {Nothing, Nothing})
             Assert.Equal("FG-P=2", Listed(form.ListView1))
         Finally
             DashboardTests.RemoveOwnRows()

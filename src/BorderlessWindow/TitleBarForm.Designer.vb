@@ -1,7 +1,7 @@
 Namespace BorderlessWindow
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class TitleBarForm
-    Inherits v.DesignerFormBase
+    Inherits BorderlessWindow.DesignerFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -30,7 +30,7 @@ Partial Class SetupForm
                 ' The flags start False on a new form, so the Else branch here runs only if a
                 ' caller sets these public fields before the form loads.
                 If Not _firstSelected Then
-                    _firstModel = New ee.SettingsModel()
+                    _firstModel = New OperatorEditor.OperatorEditorForm()
                     _firstView = Me.TabControl1.Pages.AddForm(_firstModel)
                     ' The flag is set only after AddForm returns, so if AddForm throws, the next click
                     ' tries to create the page again.
@@ -63,7 +63,7 @@ Partial Class SetupForm
     ''' </summary>
     Private Sub CommandLink1_Click(sender As Object, e As EventArgs) Handles CommandLink1.Click
         If Not _firstSelected Then
-            _firstModel = New ee.SettingsModel()
+            _firstModel = New OperatorEditor.OperatorEditorForm()
             _firstView = Me.TabControl1.Pages.AddForm(_firstModel)
             _firstSelected = True
         Else

@@ -3,7 +3,7 @@ Imports Localization
 Namespace MainForms
     <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
     Partial Class ActivationForm
-        Inherits Global.v.DesignerFormBase
+        Inherits Global.BorderlessWindow.DesignerFormBase
 
         'Form overrides dispose to clean up the component list.
         <System.Diagnostics.DebuggerNonUserCode()> _

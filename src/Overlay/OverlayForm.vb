@@ -8,7 +8,7 @@ Namespace Overlay
 
         Private t As Form
 
-        Public Sub New(ByVal t As v.DesignerFormBase)
+        Public Sub New(ByVal t As BorderlessWindow.DesignerFormBase)
             InitializeOverlay(Me)
             Me.t = t
             InitializeComponent()

@@ -29,7 +29,7 @@ Partial Friend Class MainForm
 
     Private Sub OnStockRecordsClick(ByVal sender As Object, ByVal e As EventArgs) Handles 库存记录ToolStripMenuItem.Click
         If Not IsStockRecordsOpen Then
-            StockRecordsForm = New Global.bp.MainForm()
+            StockRecordsForm = New Global.StockRecords.StockRecordsForm()
             StockRecordsPage = AddFormTab(TabControl1.Pages, StockRecordsForm)
             IsStockRecordsOpen = True
         Else

@@ -1,7 +1,7 @@
 Namespace App.Prompts
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ConfirmDialog
-    Inherits v.DesignerFormBase
+    Inherits BorderlessWindow.DesignerFormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

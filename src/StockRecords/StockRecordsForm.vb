@@ -1,6 +1,6 @@
 #Region "数据处理"
-Namespace bp
-Partial Class MainForm
+Namespace StockRecords
+Partial Class StockRecordsForm
 
     Dim gResult As Object()
     Dim flag As Boolean

@@ -1,11 +1,11 @@
-Namespace ee
+Namespace OperatorEditor
 ''' <summary>
 ''' The operators page of Installer.SetupForm (ec.OperatorRecord through
 ''' SalesData.SalesDataAccess), the twin of RecordEditor.RecordEditorForm: a grid of all
 ''' operators, a row click loads one, Add / Edit / Delete / Cancel / Save. The operator's number
 ''' (YeWuYuanGongHao) is the key.
 ''' </summary>
-Partial Class SettingsModel
+Partial Class OperatorEditorForm
     Private currentItem As New ec.OperatorRecord
     Private isAdding As Boolean
 
@@ -13,7 +13,7 @@ Partial Class SettingsModel
         InitializeComponent()
     End Sub
 
-    Private Sub SettingsModel_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub OperatorEditorForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ShowData()
         SetEditing(False)
     End Sub

@@ -1,4 +1,4 @@
-Namespace v
+Namespace BorderlessWindow
 ''' <summary>
 ''' Base of the borderless windows (TitleBarForm, ConfirmDialog, ActivationForm). The window has
 ''' no system frame and draws its own title strip; WindowBorderStyle is the frame it acts as:

@@ -1,6 +1,6 @@
-Namespace ee
+Namespace OperatorEditor
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class SettingsModel
+Partial Class OperatorEditorForm
     Inherits System.Windows.Forms.Form
 
     <System.Diagnostics.DebuggerNonUserCode()> _

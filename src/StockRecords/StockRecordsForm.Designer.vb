@@ -1,6 +1,6 @@
-Namespace bp
+Namespace StockRecords
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class MainForm
+Partial Class StockRecordsForm
 
     Inherits System.Windows.Forms.Form
 
