@@ -6,7 +6,7 @@ Namespace App.DataEntry
 
         Private _currentRecord As Object
 
-        Private Sub OnValidateClick(ByVal sender As Object, ByVal e As EventArgs) Handles checkBox1.Click
+        Private Sub OnDateCheckClick(ByVal sender As Object, ByVal e As EventArgs) Handles checkBox1.Click
             If IsChecked(GetFirstCheckBox(Me)) Then
                 ' The date picker is usable only while the first check box is ticked.
                 SetControlEnabled(GetDatePicker(Me), True)
@@ -15,7 +15,7 @@ Namespace App.DataEntry
             End If
         End Sub
 
-        Public Sub RefreshLayout()
+        Public Sub SelectScanText()
             FocusControl(GetThirdTextBox(Me))
             ' Selecting the whole text means the next keystroke replaces it.
             SetSelectionStart(GetThirdTextBox(Me), 0)
@@ -26,9 +26,9 @@ Namespace App.DataEntry
             If IsChecked(GetThirdCheckBox(Me)) Then
                 ' Both branches write the same target and differ only in the final value, chosen
                 ' by the third check box.
-                ExecuteLongQuery(ConcatStrings(GetStartupPath(), Localization.AppResources.rbj(3770)), Localization.AppResources.rbj(6430), Localization.AppResources.rbj(23492), Localization.AppResources.rbj(3548))
+                WriteIniValue(ConcatStrings(GetStartupPath(), Localization.AppResources.rbj(3770)), Localization.AppResources.rbj(6430), Localization.AppResources.rbj(23492), Localization.AppResources.rbj(3548))
             Else
-                ExecuteLongQuery(ConcatStrings(GetStartupPath(), Localization.AppResources.rbj(3770)), Localization.AppResources.rbj(6430), Localization.AppResources.rbj(23492), Localization.AppResources.rbj(3946))
+                WriteIniValue(ConcatStrings(GetStartupPath(), Localization.AppResources.rbj(3770)), Localization.AppResources.rbj(6430), Localization.AppResources.rbj(23492), Localization.AppResources.rbj(3946))
             End If
         End Sub
 
@@ -40,8 +40,8 @@ Namespace App.DataEntry
 
         Private Sub TryLoadRecord()
             Try
-                SetPrinterName(GetPagePrinterSettings(GetDefaultPageSettings(GetPrinterSettings(GetMenuStripHost(Me)))), Messages.AppConstants.BarcodeTypeNames.PrinterName)
-                StartPrint(GetMenuStripHost(Me))
+                SetPrinterName(GetPagePrinterSettings(GetDefaultPageSettings(GetPrinterSettings(GetPrintDocument(Me)))), Messages.AppConstants.BarcodeTypeNames.PrinterName)
+                StartPrint(GetPrintDocument(Me))
             Catch ex As Exception
                 Dim dialog As New Global.Dialogs.AboutDialog(Localization.AppResources.rbj(23698), Localization.AppResources.rbj(3734))
                 ShowAsDialog(dialog)
@@ -165,17 +165,17 @@ Namespace App.DataEntry
             Return result
         End Function
 
-        Private Sub SetStatusText(ByVal sender As Object, ByVal e As EventArgs) Handles refreshTimer.Tick
+        Private Sub ShowScaleReading(ByVal sender As Object, ByVal e As EventArgs) Handles refreshTimer.Tick
             SetTextBoxText(GetNameTextBox(Me), FormatValue(ParseNumber(Messages.AppConstants.ScaleReading), Localization.AppResources.rbj(23862)))
         End Sub
 
-        Private Sub OnSettingChanged(ByVal sender As Object, ByVal e As EventArgs) Handles checkBox2.CheckedChanged
+        Private Sub OnScaleCheckChanged(ByVal sender As Object, ByVal e As EventArgs) Handles checkBox2.CheckedChanged
             If IsChecked(GetSecondCheckBox(Me)) Then
-                SetTimerEnabled(GetPrintDocument(Me), True)
+                SetTimerEnabled(GetScaleTimer(Me), True)
                 ' 100 ms gives about ten ticks per second while the box stays checked.
-                SetTimerInterval(GetPrintDocument(Me), 100)
+                SetTimerInterval(GetScaleTimer(Me), 100)
             Else
-                SetTimerEnabled(GetPrintDocument(Me), False)
+                SetTimerEnabled(GetScaleTimer(Me), False)
             End If
         End Sub
 
@@ -228,27 +228,27 @@ Namespace App.DataEntry
             Return form.label2
         End Function
 
-        Private Shared Function GetMenuStripHost(ByVal form As DataEntryForm) As PrintDocument
+        Private Shared Function GetPrintDocument(ByVal form As DataEntryForm) As PrintDocument
             Return form.printDocument1
         End Function
 
-        Private Shared Function GetPrintDocument(ByVal form As DataEntryForm) As Timer
+        Private Shared Function GetScaleTimer(ByVal form As DataEntryForm) As Timer
             Return form.refreshTimer
         End Function
 
-        Private Shared Function GetComponentContainer(ByVal form As DataEntryForm) As Timer
+        Private Shared Function GetFocusTimer(ByVal form As DataEntryForm) As Timer
             Return form.focusTimer
         End Function
 
         ''' <summary>
         ''' The scanned command code switches to the outbound station.
         ''' </summary>
-        Private Shared Sub RefreshState(ByVal form As App.Main.MainForm)
+        Private Shared Sub SwitchToOutboundScan(ByVal form As App.Main.MainForm)
             form.ShowOutboundScan()
         End Sub
 
         Private Sub ClearInput()
-            RefreshLayout()
+            SelectScanText()
         End Sub
 
         ''' <summary>
@@ -263,7 +263,7 @@ Namespace App.DataEntry
         ''' <summary>
         ''' Logs the saved scan as an inbound operation.
         ''' </summary>
-        Private Shared Function IsCodeAvailable(ByVal record As bf.DataRecord, ByVal connection As Object) As Boolean
+        Private Shared Function LogInboundOperation(ByVal record As bf.DataRecord, ByVal connection As Object) As Boolean
             Dim operation As New StockOperations.OperationRecord() With {.OperationDate = record.EntryDate, .CaoZuoLeiXing = GetType(bf.DataRecord).Name, .DocumentNumber = record.DocumentNumber, .ZhongLiang = record.Weight, .CangWei = record.Location, .YeWuYuanXingMing = record.OperatorName, .YeWuYuanGongHao = record.OperatorId, .WenTiShuoMing = record.IssueDescription}
             Return StockOperations.OperationGateway.InsertRecord(operation, connection)
         End Function
@@ -288,51 +288,51 @@ Namespace App.DataEntry
             ak.LicenseChecker.ValidateCredentials()
         End Sub
 
-        Private Shared Sub ApplyRecordEntry(ByVal provider As Object, ByVal settings As App.Settings.SettingsLoader)
+        Private Shared Sub ApplyConnectionSettings(ByVal provider As Object, ByVal settings As App.Settings.SettingsLoader)
             CType(provider, dv.DataBinder).conect(settings)
         End Sub
 
-        Private Shared Function CanSaveRecord(ByVal connection As DataAccess.ConnectionManager) As Boolean
+        Private Shared Function OpenConnection(ByVal connection As DataAccess.ConnectionManager) As Boolean
             Return connection.TryOpen()
         End Function
 
-        Private Shared Function GetPendingRecord(ByVal connection As DataAccess.ConnectionManager) As MySql.Data.MySqlClient.MySqlConnection
+        Private Shared Function GetMySqlConnection(ByVal connection As DataAccess.ConnectionManager) As MySql.Data.MySqlClient.MySqlConnection
             Return connection.GetMySqlConnection()
         End Function
 
-        Private Shared Function HasPendingChanges(ByVal connection As DataAccess.ConnectionManager) As Boolean
+        Private Shared Function CloseConnection(ByVal connection As DataAccess.ConnectionManager) As Boolean
             Return connection.IsOpen()
         End Function
 
-        Private Shared Function CheckEntryPair(ByVal documentNumber As String, ByVal connection As Object) As Boolean
+        Private Shared Function DocumentExists(ByVal documentNumber As String, ByVal connection As Object) As Boolean
             Return bf.DataRecordGateway.HasMatchingRow(documentNumber, connection)
         End Function
 
-        Private Shared Function CheckEntryTriple(ByVal record As bf.DataRecord, ByVal documentNumber As String, ByVal connection As Object) As Boolean
+        Private Shared Function UpdateEntry(ByVal record As bf.DataRecord, ByVal documentNumber As String, ByVal connection As Object) As Boolean
             Return bf.DataRecordGateway.UpdateRecord(record, documentNumber, connection)
         End Function
 
-        Private Shared Function CheckEntryExists(ByVal record As bf.DataRecord, ByVal connection As Object) As Boolean
+        Private Shared Function InsertEntry(ByVal record As bf.DataRecord, ByVal connection As Object) As Boolean
             Return bf.DataRecordGateway.InsertRecord(record, connection)
         End Function
 
-        Private Shared Function LookupDisplayValue(ByVal code As String, ByVal connection As Object) As ec.OperatorRecord
+        Private Shared Function LookupOperator(ByVal code As String, ByVal connection As Object) As ec.OperatorRecord
             Return SalesData.SalesDataAccess.MapReaderToRecord(code, connection)
         End Function
 
-        Private Shared Function ResolveLookupValue(ByVal code As String, ByVal connection As Object) As dy.ItemRecord
+        Private Shared Function LookupItem(ByVal code As String, ByVal connection As Object) As dy.ItemRecord
             Return DataAccess2.DbQueryHelper.MapRowToItem(code, connection)
         End Function
 
-        Private Shared Function RunDataQuery(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+        Private Shared Function ReadIniValue(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
             Return Native.Ini.IniFileAccess.ReadValue(fileName, section, key, defaultValue)
         End Function
 
-        Private Shared Sub ExecuteLongQuery(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal value As String)
+        Private Shared Sub WriteIniValue(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal value As String)
             Native.Ini.IniFileAccess.WriteValue(fileName, section, key, value)
         End Sub
 
-        Private Shared Function IsRecordValid(ByVal fileName As String) As Boolean
+        Private Shared Function FileExists(ByVal fileName As String) As Boolean
             Return System.IO.File.Exists(fileName)
         End Function
 

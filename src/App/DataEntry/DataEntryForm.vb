@@ -27,7 +27,7 @@ Namespace App.DataEntry
             ' Today's date is formatted, a resource suffix is appended, and the result is parsed
             ' back into the picker.
             GetDatePicker(Me).Value = CDate(todayText & Localization.AppResources.GetString(3240))
-            If RunDataQuery(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23492), "") = Localization.AppResources.GetString(3548) Then
+            If ReadIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23492), "") = Localization.AppResources.GetString(3548) Then
                 GetThirdCheckBox(Me).Checked = True
             Else
                 GetThirdCheckBox(Me).Checked = False
@@ -46,7 +46,7 @@ Namespace App.DataEntry
             ' Records starts with one slot so it is never Nothing, even when no import file is
             ' found.
             ReDim _importData.Records(0)
-            If IsRecordValid(Application.StartupPath & Localization.AppResources.GetString(23510)) Then
+            If FileExists(Application.StartupPath & Localization.AppResources.GetString(23510)) Then
                 LoadImportData(_importData2)
                 ImportDataText(_importData2, Application.StartupPath & Localization.AppResources.GetString(23510))
                 _importData.PageSize = GetImportPageSize(_importData2)
@@ -95,8 +95,8 @@ Namespace App.DataEntry
                 If Len(Trim(GetThirdTextBox(Me).Text)) > 8 Then
                     If Trim(GetThirdTextBox(Me).Text) <> "" And Trim(GetFirstComboBox(Me).Text) <> "" Then
                         Dim connection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                        ApplyRecordEntry(connection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
-                        If CanSaveRecord(connection) Then
+                        ApplyConnectionSettings(connection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
+                        If OpenConnection(connection) Then
                             Dim entryDate As DateTime = Nothing
                             Dim code As String = GetThirdTextBox(Me).Text
                             ' The box is cleared before the save so the next scan starts empty.
@@ -118,21 +118,21 @@ Namespace App.DataEntry
                             SetOperatorName(record, Trim(GetFirstComboBox(Me).Text))
                             SetOperatorId(record, Trim(GetFirstTextBox(Me).Text))
                             SetIssueDescription(record, GetSelectorComboBox(Me).Text)
-                            If CheckEntryPair(GetDocumentNumber(record), GetPendingRecord(connection)) Then
-                                ' The confirmation is shown only when CheckEntryPair is true and
+                            If DocumentExists(GetDocumentNumber(record), GetMySqlConnection(connection)) Then
+                                ' The confirmation is shown only when DocumentExists is true and
                                 ' EntryMode matches. Otherwise the record goes straight to the
-                                ' CheckEntryExists path.
+                                ' InsertEntry path.
                                 If Messages.AppConstants.EntryMode = Localization.AppResources.GetString(3548) Then
                                     HasAccessRight()
                                     Dim confirm As New App.Prompts.ConfirmDialog(Localization.AppResources.GetString(23564), Localization.AppResources.GetString(9018))
                                     If confirm.ShowDialog() = DialogResult.OK Then
-                                        If CheckEntryTriple(record, GetDocumentNumber(record), GetPendingRecord(connection)) Then
+                                        If UpdateEntry(record, GetDocumentNumber(record), GetMySqlConnection(connection)) Then
                                             HasEditRight()
                                             SaveEntry(record)
-                                            IsCodeAvailable(record, GetPendingRecord(connection))
+                                            LogInboundOperation(record, GetMySqlConnection(connection))
                                             ' Whether LoadRecord runs is decided by the third
                                             ' check box, which HandleFormLoad sets from the
-                                            ' RunDataQuery result.
+                                            ' ReadIniValue result.
                                             If GetThirdCheckBox(Me).Checked Then
                                                 LoadRecord(record)
                                             End If
@@ -144,21 +144,21 @@ Namespace App.DataEntry
                                         ' This Return ends the confirmed path so the save below
                                         ' does not run a second time for the same record. The
                                         ' connection is closed first, as at the end of this branch.
-                                        HasPendingChanges(connection)
+                                        CloseConnection(connection)
                                         Return
                                     End If
                                     ' If the dialog is declined, the box is cleared and nothing is
-                                    ' saved: the CheckEntryExists save below would write the
+                                    ' saved: the InsertEntry save below would write the
                                     ' waybill a second time.
                                     GetThirdTextBox(Me).Text = ""
-                                    HasPendingChanges(connection)
+                                    CloseConnection(connection)
                                     Return
                                 End If
                             End If
-                            If CheckEntryExists(record, GetPendingRecord(connection)) Then
+                            If InsertEntry(record, GetMySqlConnection(connection)) Then
                                 HasEditRight()
                                 SaveEntry(record)
-                                IsCodeAvailable(record, GetPendingRecord(connection))
+                                LogInboundOperation(record, GetMySqlConnection(connection))
                                 If GetThirdCheckBox(Me).Checked Then
                                     LoadRecord(record)
                                 End If
@@ -168,7 +168,7 @@ Namespace App.DataEntry
                                 failedDialog.ShowDialog()
                             End If
                         End If
-                        HasPendingChanges(connection)
+                        CloseConnection(connection)
                     Else
                         HasAccessRight()
                         Dim missingDialog As New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23624), Localization.AppResources.GetString(3734))
@@ -179,7 +179,7 @@ Namespace App.DataEntry
                     ' returns, so the operator and item lookups are skipped.
                     If GetThirdTextBox(Me).TextLength = 2 Then
                         If GetThirdTextBox(Me).Text = Localization.AppResources.GetString(23644) Then
-                            RefreshState(d.AppContext.AppContextInstance.BSForm)
+                            SwitchToOutboundScan(d.AppContext.AppContextInstance.BSForm)
                             GetThirdTextBox(Me).Text = ""
                             Return
                         End If
@@ -188,10 +188,10 @@ Namespace App.DataEntry
                     ' equal, one scan would run both lookups.
                     If GetThirdTextBox(Me).TextLength = Messages.AppConstants.OperatorCodeLength Then
                         Dim operatorConnection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                        ApplyRecordEntry(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
-                        If CanSaveRecord(operatorConnection) Then
+                        ApplyConnectionSettings(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
+                        If OpenConnection(operatorConnection) Then
                             Dim operatorRecord As New ec.OperatorRecord()
-                            operatorRecord = CType(LookupDisplayValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(operatorConnection)), ec.OperatorRecord)
+                            operatorRecord = CType(LookupOperator(GetThirdTextBox(Me).Text.Trim(), GetMySqlConnection(operatorConnection)), ec.OperatorRecord)
                             ' The operator fields are overwritten only when a name is found. An
                             ' unknown code leaves the previous operator in place.
                             If GetOperatorNameFromRecord(operatorRecord) <> "" Then
@@ -199,19 +199,19 @@ Namespace App.DataEntry
                                 GetFirstTextBox(Me).Text = GetOperatorIdFromRecord(operatorRecord)
                             End If
                         End If
-                        HasPendingChanges(operatorConnection)
+                        CloseConnection(operatorConnection)
                     End If
                     If GetThirdTextBox(Me).TextLength = Messages.AppConstants.LocationCodeLength Then
                         Dim itemConnection As New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                        ApplyRecordEntry(itemConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
-                        If CanSaveRecord(itemConnection) Then
+                        ApplyConnectionSettings(itemConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
+                        If OpenConnection(itemConnection) Then
                             Dim itemRecord As New dy.ItemRecord()
-                            itemRecord = CType(ResolveLookupValue(GetThirdTextBox(Me).Text.Trim(), GetPendingRecord(itemConnection)), dy.ItemRecord)
+                            itemRecord = CType(LookupItem(GetThirdTextBox(Me).Text.Trim(), GetMySqlConnection(itemConnection)), dy.ItemRecord)
                             If GetLocationFromRecord(itemRecord) <> "" Then
                                 GetSecondTextBox(Me).Text = GetLocationFromRecord(itemRecord)
                             End If
                         End If
-                        HasPendingChanges(itemConnection)
+                        CloseConnection(itemConnection)
                     End If
                     ' The box is cleared after any short scan, whether or not it matched.
                     GetThirdTextBox(Me).Text = ""
@@ -225,8 +225,8 @@ Namespace App.DataEntry
             GetLabelTwo(Me).Text = CStr(_currentPage)
         End Sub
 
-        Private Sub HandleCloseRequest(ByVal sender As Object, ByVal e As EventArgs) Handles focusTimer.Tick
-            GetComponentContainer(Me).Enabled = False
+        Private Sub OnFocusTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles focusTimer.Tick
+            GetFocusTimer(Me).Enabled = False
             ClearInput()
         End Sub
     End Class

@@ -34,7 +34,7 @@ Partial Class BarcodeForm
     ''' <summary>
     ''' Selecting all of the text lets the next typing replace it.
     ''' </summary>
-    Public Sub RefreshPreview()
+    Public Sub SelectScanText()
         TextBox3.Focus()
         TextBox3.SelectionStart = 0
         TextBox3.SelectionLength = TextBox3.TextLength
@@ -43,9 +43,9 @@ Partial Class BarcodeForm
     Private Sub OnPrintClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox3.Click
         ' Both calls share their first three arguments. Only the last one depends on CheckBox3.
         If CheckBox3.Checked Then
-            ForwardToGwDkf(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23944), Localization.AppResources.GetString(3548))
+            WriteIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23944), Localization.AppResources.GetString(3548))
         Else
-            ForwardToGwDkf(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23944), Localization.AppResources.GetString(3946))
+            WriteIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23944), Localization.AppResources.GetString(3946))
         End If
     End Sub
 
@@ -199,18 +199,18 @@ Partial Class BarcodeForm
         Return result
     End Function
 
-    Private Sub OnSettingsChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub ShowScaleReading(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         MyTextBox1.Text = Format(ParseNumber(Messages.AppConstants.ScaleReading), Localization.AppResources.GetString(23862))
     End Sub
 
-    Private Sub OnProgressTick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+    Private Sub OnScaleCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         ' This runs on every tick, so the checkbox state is picked up within one tick. The
         ' interval is reset to 100 each time.
         If CheckBox2.Checked Then
-            GetHostedComponent(Me).Enabled = True
-            GetHostedComponent(Me).Interval = 100
+            GetScaleTimer(Me).Enabled = True
+            GetScaleTimer(Me).Interval = 100
         Else
-            GetHostedComponent(Me).Enabled = False
+            GetScaleTimer(Me).Enabled = False
         End If
     End Sub
 
@@ -263,15 +263,15 @@ Partial Class BarcodeForm
         Return form.Label2
     End Function
 
-    Private Shared Function GetHostedComponent(ByVal form As BarcodeForm) As Timer
+    Private Shared Function GetScaleTimer(ByVal form As BarcodeForm) As Timer
         Return form.Timer1
     End Function
 
-    Private Shared Function GetSecondHostedComponent(ByVal form As BarcodeForm) As Timer
+    Private Shared Function GetFocusTimer(ByVal form As BarcodeForm) As Timer
         Return form.Timer2
     End Function
 
-    Private Shared Function CallFormMethod(ByVal form As BarcodeForm) As System.ComponentModel.BackgroundWorker
+    Private Shared Function GetBackgroundWorker(ByVal form As BarcodeForm) As System.ComponentModel.BackgroundWorker
         Return form.BackgroundWorker1
     End Function
 
@@ -286,12 +286,12 @@ Partial Class BarcodeForm
     ''' <summary>
     ''' The scanned command code switches to the inbound station.
     ''' </summary>
-    Private Shared Sub RunGeCev(ByVal form As App.Main.MainForm)
+    Private Shared Sub SwitchToInboundScan(ByVal form As App.Main.MainForm)
         form.ShowInboundScan()
     End Sub
 
-    Private Sub CloseImportWindow()
-        RefreshPreview()
+    Private Sub ClearInput()
+        SelectScanText()
     End Sub
 
     ''' <summary>
@@ -306,7 +306,7 @@ Partial Class BarcodeForm
     ''' <summary>
     ''' Logs the saved scan as an outbound operation.
     ''' </summary>
-    Private Shared Function CheckGqe(ByVal record As OutboundData.OutboundRecord, ByVal connection As Object) As Boolean
+    Private Shared Function LogOutboundOperation(ByVal record As OutboundData.OutboundRecord, ByVal connection As Object) As Boolean
         Dim operation As New StockOperations.OperationRecord() With {.OperationDate = record.ShipmentDate, .CaoZuoLeiXing = GetType(OutboundData.OutboundRecord).Name, .DocumentNumber = record.BillNumber, .ZhongLiang = record.ZhongLiang, .CangWei = record.CangWei, .YeWuYuanXingMing = record.YeWuYuanXingMing, .YeWuYuanGongHao = record.YeWuYuanGongHao, .WenTiShuoMing = record.WenTiShuoMing}
         Return StockOperations.OperationGateway.InsertRecord(operation, connection)
     End Function
@@ -331,55 +331,55 @@ Partial Class BarcodeForm
         ak.LicenseChecker.ValidateCredentials()
     End Sub
 
-    Private Shared Sub ApplyRecord(ByVal provider As Object, ByVal settings As App.Settings.SettingsLoader)
+    Private Shared Sub ApplyConnectionSettings(ByVal provider As Object, ByVal settings As App.Settings.SettingsLoader)
         CType(provider, dv.DataBinder).conect(settings)
     End Sub
 
-    Private Shared Function IsLzReady(ByVal connection As DataAccess.ConnectionManager) As Boolean
+    Private Shared Function OpenConnection(ByVal connection As DataAccess.ConnectionManager) As Boolean
         Return connection.TryOpen()
     End Function
 
-    Private Shared Function GetLzValue(ByVal connection As DataAccess.ConnectionManager) As MySql.Data.MySqlClient.MySqlConnection
+    Private Shared Function GetMySqlConnection(ByVal connection As DataAccess.ConnectionManager) As MySql.Data.MySqlClient.MySqlConnection
         Return connection.GetMySqlConnection()
     End Function
 
-    Private Shared Function CheckLzOgm(ByVal connection As DataAccess.ConnectionManager) As Boolean
+    Private Shared Function CloseConnection(ByVal connection As DataAccess.ConnectionManager) As Boolean
         Return connection.IsOpen()
     End Function
 
-    Private Shared Function LookupByGlw(ByVal orderNo As String, ByVal connection As Object) As bf.DataRecord
+    Private Shared Function LookupInboundRecord(ByVal orderNo As String, ByVal connection As Object) As bf.DataRecord
         Return bf.DataRecordGateway.MapDataRecord(orderNo, connection)
     End Function
 
-    Private Shared Function CheckGhp(ByVal orderNo As String, ByVal connection As Object) As Boolean
+    Private Shared Function OutboundExists(ByVal orderNo As String, ByVal connection As Object) As Boolean
         Return Warehouse.DatabaseGateway.HasMatchingRow(orderNo, connection)
     End Function
 
-    Private Shared Function CheckGhs(ByVal record As OutboundData.OutboundRecord, ByVal orderNo As String, ByVal connection As Object) As Boolean
+    Private Shared Function UpdateOutbound(ByVal record As OutboundData.OutboundRecord, ByVal orderNo As String, ByVal connection As Object) As Boolean
         Return Warehouse.DatabaseGateway.BuildUpdateParameters(record, orderNo, connection)
     End Function
 
-    Private Shared Function CheckGhr(ByVal record As OutboundData.OutboundRecord, ByVal connection As Object) As Boolean
+    Private Shared Function InsertOutbound(ByVal record As OutboundData.OutboundRecord, ByVal connection As Object) As Boolean
         Return Warehouse.DatabaseGateway.BuildFilterParameters(record, connection)
     End Function
 
-    Private Shared Function QueryMlOvr(ByVal code As String, ByVal connection As Object) As ec.OperatorRecord
+    Private Shared Function LookupOperator(ByVal code As String, ByVal connection As Object) As ec.OperatorRecord
         Return SalesData.SalesDataAccess.MapReaderToRecord(code, connection)
     End Function
 
-    Private Shared Function QueryMhOqa(ByVal code As String, ByVal connection As Object) As dy.ItemRecord
+    Private Shared Function LookupItem(ByVal code As String, ByVal connection As Object) As dy.ItemRecord
         Return DataAccess2.DbQueryHelper.MapRowToItem(code, connection)
     End Function
 
-    Private Shared Function ForwardToGwDke(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+    Private Shared Function ReadIniValue(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return Native.Ini.IniFileAccess.ReadValue(fileName, section, key, defaultValue)
     End Function
 
-    Private Shared Sub ForwardToGwDkf(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal value As String)
+    Private Shared Sub WriteIniValue(ByVal fileName As String, ByVal section As String, ByVal key As String, ByVal value As String)
         Native.Ini.IniFileAccess.WriteValue(fileName, section, key, value)
     End Sub
 
-    Private Shared Function TestGyValue(ByVal fileName As String) As Boolean
+    Private Shared Function FileExists(ByVal fileName As String) As Boolean
         Return System.IO.File.Exists(fileName)
     End Function
 

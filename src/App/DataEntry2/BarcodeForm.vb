@@ -33,7 +33,7 @@ Partial Friend Class BarcodeForm
         SetPickerValue(GetDateTimePicker(Me), ToDateValue(ConcatStrings(m_vTemp, Localization.AppResources.GetString(3240))))
         ' Checkbox three starts checked only when the value read from the settings file matches
         ' the expected text.
-        If CompareStrings(ForwardToGwDke(ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(3770)), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23944), ""), Localization.AppResources.GetString(3548), False) = 0 Then
+        If CompareStrings(ReadIniValue(ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(3770)), Localization.AppResources.GetString(6430), Localization.AppResources.GetString(23944), ""), Localization.AppResources.GetString(3548), False) = 0 Then
             SetCheckBoxChecked(GetCheckBoxThree(Me), True)
         Else
             SetCheckBoxChecked(GetCheckBoxThree(Me), False)
@@ -41,10 +41,10 @@ Partial Friend Class BarcodeForm
         LoadBarcodeData()
         ' Progress reporting and cancellation are set before the worker starts. A worker that is
         ' already busy is not started again.
-        SetWorkerReportsProgress(CallFormMethod(Me), True)
-        SetWorkerSupportsCancellation(CallFormMethod(Me), True)
-        If Not GetWorkerIsBusy(CallFormMethod(Me)) Then
-            RunWorker(CallFormMethod(Me))
+        SetWorkerReportsProgress(GetBackgroundWorker(Me), True)
+        SetWorkerSupportsCancellation(GetBackgroundWorker(Me), True)
+        If Not GetWorkerIsBusy(GetBackgroundWorker(Me)) Then
+            RunWorker(GetBackgroundWorker(Me))
         End If
     End Sub
 
@@ -52,7 +52,7 @@ Partial Friend Class BarcodeForm
         Dim total As Long
         ' The array is reset to a single slot so it exists even when the import file is missing.
         ReDim _barcodeData.Records(0)
-        If TestGyValue(ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(23962))) Then
+        If FileExists(ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(23962))) Then
             LoadImportData(_importData)
             PutImportData(_importData, ConcatStrings(GetStartupPath(), Localization.AppResources.GetString(23962)))
             ' PageSize comes from the import size while the array is sized from the total. The two
@@ -69,11 +69,11 @@ Partial Friend Class BarcodeForm
     End Sub
 
     Private Sub HandleWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        CloseImportWindow()
+        ClearInput()
     End Sub
 
     Private Sub HandleMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
-        CloseImportWindow()
+        ClearInput()
     End Sub
 
     Private Sub ApplyPanelLayout()
@@ -116,8 +116,8 @@ Partial Friend Class BarcodeForm
                 ' operator is told and nothing is written.
                 If CompareStrings(TrimText(GetTextBoxText(GetTextBoxThree(Me))), "", False) <> 0 And CompareStrings(TrimText(GetComboText(GetComboBox(Me))), "", False) <> 0 Then
                     connection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                    ApplyRecord(connection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
-                    If IsLzReady(connection) Then
+                    ApplyConnectionSettings(connection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
+                    If OpenConnection(connection) Then
                         vdate = Nothing
                         m_vStr = CStr(GetTextBoxText(GetTextBoxThree(Me)))
                         ' The scan box is cleared before any lookup, so the next scan starts empty
@@ -134,7 +134,7 @@ Partial Friend Class BarcodeForm
                         dataItem = New bf.DataRecord()
                         ' The lookup result supplies the fallback shelf and, when verification is
                         ' on, proves the parcel exists.
-                        dataItem = DirectCast(LookupByGlw(TrimText(m_vStr), GetLzValue(connection)), bf.DataRecord)
+                        dataItem = DirectCast(LookupInboundRecord(TrimText(m_vStr), GetMySqlConnection(connection)), bf.DataRecord)
                         outbound = New OutboundData.OutboundRecord()
                         SetShipDate(outbound, vdate)
                         SetOrderNo(outbound, TrimText(m_vStr))
@@ -152,22 +152,22 @@ Partial Friend Class BarcodeForm
                                 IsEepEnabled()
                                 message = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(24016), Localization.AppResources.GetString(3734))
                                 ShowFormDialog(message)
-                                CheckLzOgm(connection)
+                                CloseConnection(connection)
                                 Exit Sub
                             End If
                         End If
                         ' A parcel that already has an entry needs the operator's confirmation.
-                        ' Once confirmed, the record is written through CheckGhs; declined, nothing
+                        ' Once confirmed, the record is written through UpdateOutbound; declined, nothing
                         ' is written. Either way the handler closes its connection and exits
-                        ' without reaching the regular CheckGhr save below.
-                        If CheckGhp(GetOrderNo(outbound), GetLzValue(connection)) Then
+                        ' without reaching the regular InsertOutbound save below.
+                        If OutboundExists(GetOrderNo(outbound), GetMySqlConnection(connection)) Then
                             IsEepEnabled()
                             confirm = New App.Prompts.ConfirmDialog(Localization.AppResources.GetString(24050), Localization.AppResources.GetString(9018))
                             If ShowFormDialog(confirm) = DialogResult.OK Then
-                                If CheckGhs(outbound, GetOrderNo(outbound), GetLzValue(connection)) Then
+                                If UpdateOutbound(outbound, GetOrderNo(outbound), GetMySqlConnection(connection)) Then
                                     IsEeoEnabled()
                                     PrepareRecord(outbound)
-                                    CheckGqe(outbound, GetLzValue(connection))
+                                    LogOutboundOperation(outbound, GetMySqlConnection(connection))
                                     ' Checkbox three decides whether a saved record is also passed
                                     ' to ProcessRecord. Its starting state is read from a settings
                                     ' file at load.
@@ -179,17 +179,17 @@ Partial Friend Class BarcodeForm
                                     message = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23596), Localization.AppResources.GetString(3734))
                                     ShowFormDialog(message)
                                 End If
-                                CheckLzOgm(connection)
+                                CloseConnection(connection)
                                 Exit Sub
                             End If
                             SetTextBoxText(GetTextBoxThree(Me), "")
-                            CheckLzOgm(connection)
+                            CloseConnection(connection)
                             Exit Sub
                         End If
-                        If CheckGhr(outbound, GetLzValue(connection)) Then
+                        If InsertOutbound(outbound, GetMySqlConnection(connection)) Then
                             IsEeoEnabled()
                             PrepareRecord(outbound)
-                            CheckGqe(outbound, GetLzValue(connection))
+                            LogOutboundOperation(outbound, GetMySqlConnection(connection))
                             If IsChecked(GetCheckBoxThree(Me)) Then
                                 ProcessRecord(outbound)
                             End If
@@ -199,7 +199,7 @@ Partial Friend Class BarcodeForm
                             ShowFormDialog(message)
                         End If
                     End If
-                    CheckLzOgm(connection)
+                    CloseConnection(connection)
                 Else
                     IsEepEnabled()
                     message = New Global.Dialogs.AboutDialog(Localization.AppResources.GetString(23624), Localization.AppResources.GetString(3734))
@@ -210,7 +210,7 @@ Partial Friend Class BarcodeForm
                 ' of a lookup.
                 If GetTextBoxLength(GetTextBoxThree(Me)) = 2 Then
                     If CompareStrings(GetTextBoxText(GetTextBoxThree(Me)), Localization.AppResources.GetString(24082), False) = 0 Then
-                        RunGeCev(GetBsForm(GetGlobalState()))
+                        SwitchToInboundScan(GetBsForm(GetGlobalState()))
                         SetTextBoxText(GetTextBoxThree(Me), "")
                         Exit Sub
                     End If
@@ -219,10 +219,10 @@ Partial Friend Class BarcodeForm
                 ' equal, both lookups would run on the same input.
                 If GetTextBoxLength(GetTextBoxThree(Me)) = Messages.AppConstants.OperatorCodeLength Then
                     operatorConnection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                    ApplyRecord(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
-                    If IsLzReady(operatorConnection) Then
+                    ApplyConnectionSettings(operatorConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
+                    If OpenConnection(operatorConnection) Then
                         operatorItem = New ec.OperatorRecord()
-                        operatorItem = DirectCast(QueryMlOvr(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(operatorConnection)), ec.OperatorRecord)
+                        operatorItem = DirectCast(LookupOperator(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetMySqlConnection(operatorConnection)), ec.OperatorRecord)
                         ' The operator fields change only when a name is found, so an unknown code
                         ' keeps the previous operator.
                         If CompareStrings(GetSalesmanName(operatorItem), "", False) <> 0 Then
@@ -230,20 +230,20 @@ Partial Friend Class BarcodeForm
                             SetTextBoxText(GetTextBoxOne(Me), GetSalesmanId(operatorItem))
                         End If
                     End If
-                    CheckLzOgm(operatorConnection)
+                    CloseConnection(operatorConnection)
                 End If
                 If GetTextBoxLength(GetTextBoxThree(Me)) = Messages.AppConstants.LocationCodeLength Then
                     locationConnection = New DataAccess.ConnectionManager(dt.DataFactory.ItemKind.MySql)
-                    ApplyRecord(locationConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
-                    If IsLzReady(locationConnection) Then
+                    ApplyConnectionSettings(locationConnection.MySqlProvider, Messages.AppConstants.ConnectionSettings)
+                    If OpenConnection(locationConnection) Then
                         locationItem = New dy.ItemRecord()
-                        locationItem = DirectCast(QueryMhOqa(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetLzValue(locationConnection)), dy.ItemRecord)
+                        locationItem = DirectCast(LookupItem(TrimString(GetTextBoxText(GetTextBoxThree(Me))), GetMySqlConnection(locationConnection)), dy.ItemRecord)
                         ' An unknown shelf code leaves the current shelf text unchanged.
                         If CompareStrings(GetLocation(locationItem), "", False) <> 0 Then
                             SetComboText(GetTextBoxTwo(Me), GetLocation(locationItem))
                         End If
                     End If
-                    CheckLzOgm(locationConnection)
+                    CloseConnection(locationConnection)
                 End If
                 ' Every short code is consumed here, whether it matched or not.
                 SetTextBoxText(GetTextBoxThree(Me), "")
@@ -257,10 +257,10 @@ Partial Friend Class BarcodeForm
         SetLabelText(GetLabelTwo(Me), LongToText(_currentOffset))
     End Sub
 
-    Private Sub HandleTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+    Private Sub OnFocusTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         ' The timer is switched off before the import window is closed.
-        SetTimerEnabled(GetSecondHostedComponent(Me), False)
-        CloseImportWindow()
+        SetTimerEnabled(GetFocusTimer(Me), False)
+        ClearInput()
     End Sub
 
     ''' <summary>
