@@ -70,7 +70,7 @@ Public Class DashboardTests
 
     <Fact>
     Public Sub GridLoadBindsATableClosesTheConnectionAndHidesTheSpinner()
-        Using form As New Form(), grid As New App.Grids.DashboardControl()
+        Using form As New Form(), grid As New App.Grids.PagedGridControl()
             form.Controls.Add(grid)
             form.Show()
             Dim conn As MySqlConnection = OpenConnection()
@@ -87,14 +87,14 @@ Public Class DashboardTests
 
     <Fact>
     Public Sub PageButtonsFollowTheFirstMiddleAndLastPage()
-        Using grid As New App.Grids.DashboardControl()
+        Using grid As New App.Grids.PagedGridControl()
             Dim buttons() As Button = {grid.FirstPageButton, grid.PreviousPageButton, grid.PreviousPageIcon, grid.NextPageIcon, grid.NextPageButton, grid.LastPageButton}
             ' Page, page count and row count as the load worker leaves them.
             Dim loaded = Function(page As Integer, pages As Integer, rows As Integer) As String
                              For Each pair In {({"_columnCount", page}), ({"_recordCount", pages}), ({"_currentPage", rows})}
-                                 GetType(App.Grids.DashboardControl).GetField(CStr(pair(0)), BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(grid, pair(1))
+                                 GetType(App.Grids.PagedGridControl).GetField(CStr(pair(0)), BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(grid, pair(1))
                              Next
-                             GetType(App.Grids.DashboardControl).GetMethod("OnLoadCompleted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {Nothing, Nothing})
+                             GetType(App.Grids.PagedGridControl).GetMethod("OnLoadCompleted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {Nothing, Nothing})
                              Return String.Concat(buttons.Select(Function(b) If(b.Enabled, "1", "0")))
                          End Function
             Assert.Equal("000111", loaded(1, 3, 150))

@@ -25,7 +25,7 @@ Partial Class RecordListForm
         Me.删除记录ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.复制单号ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
-        Me.BsDataGridView1 = New Global.App.Grids.DashboardControl()
+        Me.BsDataGridView1 = New Global.App.Grids.PagedGridControl()
         Me.MtSplitter2 = New Global.App.Splitters.DottedSplitter()
         Me.ColumnHeader3 = New System.Windows.Forms.ColumnHeader()
         Me.ColumnHeader2 = New System.Windows.Forms.ColumnHeader()
@@ -225,7 +225,7 @@ Partial Class RecordListForm
     Friend WithEvents 删除记录ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 复制单号ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents BsDataGridView1 As Global.App.Grids.DashboardControl
+    Friend WithEvents BsDataGridView1 As Global.App.Grids.PagedGridControl
     Friend WithEvents MtSplitter2 As Global.App.Splitters.DottedSplitter
     Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader

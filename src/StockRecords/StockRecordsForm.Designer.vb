@@ -39,7 +39,7 @@ Partial Class StockRecordsForm
         Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader3 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.MtSplitter2 = New App.Splitters.DottedSplitter()
-        Me.BsDataGridView1 = New App.Grids.DashboardControl()
+        Me.BsDataGridView1 = New App.Grids.PagedGridControl()
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.复制单号ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.删除记录ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -238,7 +238,7 @@ Partial Class StockRecordsForm
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
     Friend WithEvents MtSplitter2 As App.Splitters.DottedSplitter
-    Friend WithEvents BsDataGridView1 As App.Grids.DashboardControl
+    Friend WithEvents BsDataGridView1 As App.Grids.PagedGridControl
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents 复制单号ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 删除记录ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -1,7 +1,7 @@
 Imports System.Runtime.CompilerServices
 
 Namespace App.Grids
-Partial Friend Class DashboardControl
+Partial Friend Class PagedGridControl
     Inherits System.Windows.Forms.UserControl
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -17,7 +17,7 @@ Partial Friend Class DashboardControl
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Function InvokeInitialization(e As Object) As Object
-        Return DirectCast(e, DashboardControl).GetWorker2()
+        Return DirectCast(e, PagedGridControl).GetWorker2()
     End Function
 
     <MethodImpl(MethodImplOptions.NoInlining)>

@@ -5,7 +5,7 @@ Imports System.Drawing.Text
 #End Region
 
 Namespace App.Grids
-Partial Friend Class DashboardControl
+Partial Friend Class PagedGridControl
     Inherits System.Windows.Forms.UserControl
 
     Friend WithEvents Panel5 As System.Windows.Forms.Panel

@@ -1,6 +1,6 @@
 Namespace App.Grids
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class DashboardControl
+Partial Class PagedGridControl
     Inherits System.Windows.Forms.UserControl
 
     'UserControl 重写 Dispose，以清理组件列表。

@@ -5,7 +5,7 @@ Imports MySql.Data.MySqlClient
 Imports Localization
 
 Namespace App.Grids
-    Partial Friend Class DashboardControl
+    Partial Friend Class PagedGridControl
         Inherits System.Windows.Forms.UserControl
 
         Private _connection As MySqlConnection
