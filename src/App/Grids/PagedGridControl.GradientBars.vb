@@ -18,23 +18,23 @@ Partial Friend Class PagedGridControl
     ''' <summary>
     ''' Backs TopLineColor, which PaintBars uses for the one-pixel outline of the top bar.
     ''' </summary>
-    Private _backColor As Color = Color.FromArgb(200, 96, 155, 173)
-    Private _borderColor As Color = Color.FromArgb(200, 96, 155, 173)
-    Private _hoverColor As Color = Color.FromArgb(191, 197, 202)
-    Private _selectedColor As Color = Color.FromArgb(245, 251, 251)
+    Private _topLineColor As Color = Color.FromArgb(200, 96, 155, 173)
+    Private _bottomLineColor As Color = Color.FromArgb(200, 96, 155, 173)
+    Private _topLeftColor As Color = Color.FromArgb(191, 197, 202)
+    Private _topRightColor As Color = Color.FromArgb(245, 251, 251)
     Private _bottomLeftColor As Color = Color.FromArgb(191, 197, 202)
     Private _bottomRightColor As Color = Color.FromArgb(245, 251, 251)
     ''' <summary>
-    ''' Backs ShowTopGradient, and _isDirty backs ShowBottomGradient; both bars start visible.
+    ''' Backs ShowTopGradient, and _showBottomGradient backs ShowBottomGradient; both bars start visible.
     ''' </summary>
-    Private _isLoading As Boolean = True
-    Private _isDirty As Boolean = True
+    Private _showTopGradient As Boolean = True
+    Private _showBottomGradient As Boolean = True
     ''' <summary>
     ''' Backs TopGradientHeight, in pixels, so the top bar defaults to 30 and the bottom bar to 40.
     ''' </summary>
-    Private _currentIndex As Integer = 30
+    Private _topGradientHeight As Integer = 30
     Private _bottomGradientHeight As Integer = 40
-    Private _cachedItems As Object = ""
+    Private _topText As Object = ""
     ''' <summary>
     ''' The default display font's name, the one the grid's own cell styles use.
     ''' </summary>
@@ -44,14 +44,14 @@ Partial Friend Class PagedGridControl
     ''' <summary>
     ''' Backs PageSize, so the default page size is 60000.
     ''' </summary>
-    Private _elapsedTicks As Long = 60000
-    Private _isExpanded As Boolean = True
-    Private _dataSource As Object = ""
+    Private _pageSize As Long = 60000
+    Private _pagingEnabled As Boolean = True
+    Private _tableName As Object = ""
     Private _currentPage As Integer = 0
     Private _columnCount As Integer = 1
     Private _recordCount As Integer = 0
     ''' <summary>
-    ''' Field initializers run in declaration order, so PageSize already returns _elapsedTicks here:
+    ''' Field initializers run in declaration order, so PageSize already returns _pageSize here:
     ''' 60000, which fits in an Integer.
     ''' </summary>
     Private _maxValue As Integer = CInt(PageSize)
@@ -67,30 +67,30 @@ Partial Friend Class PagedGridControl
     <Description("表格名称."), Category("BSProperty")> _
     Public Property TableName() As String
         Get
-            Return CStr(_dataSource)
+            Return CStr(_tableName)
         End Get
         Set(ByVal value As String)
-            _dataSource = value
+            _tableName = value
         End Set
     End Property
 
     <Description("是否开启分页."), Category("BSProperty")> _
     Public Property PagingEnabled() As Boolean
         Get
-            Return _isExpanded
+            Return _pagingEnabled
         End Get
         Set(ByVal value As Boolean)
-            _isExpanded = value
+            _pagingEnabled = value
         End Set
     End Property
 
     <Category("BSProperty"), Description("底部线条颜色.")>
     Public Property BottomLineColor() As Color
         Get
-            Return _borderColor
+            Return _bottomLineColor
         End Get
         Set(ByVal Value As Color)
-            _borderColor = Value
+            _bottomLineColor = Value
         End Set
     End Property
 
@@ -98,19 +98,19 @@ Partial Friend Class PagedGridControl
     <Description("顶部线条颜色."), Category("BSProperty")> _
     Public Property TopLineColor() As Color
         Get
-            Return _backColor
+            Return _topLineColor
         End Get
         Set(ByVal Value As Color)
-            _backColor = Value
+            _topLineColor = Value
         End Set
     End Property
     <Category("BSProperty"), Description("分页数.")>
     Public Property PageSize() As Long
         Get
-            Return _elapsedTicks
+            Return _pageSize
         End Get
         Set(ByVal Value As Long)
-            _elapsedTicks = Value
+            _pageSize = Value
         End Set
     End Property
 
@@ -138,17 +138,17 @@ Partial Friend Class PagedGridControl
     <Category("BSProperty"), Description("顶部显示的文字.")>
     Public Overloads Property TopText() As String
         Get
-            Return CStr(_cachedItems)
+            Return CStr(_topText)
         End Get
         Set(ByVal Value As String)
             Dim achangelast As Boolean
             ' VB string comparison treats Nothing as equal to an empty string, so assigning
             ' Nothing while the text is empty leaves DateList untouched.
-            achangelast = CStr(_cachedItems) <> Value
+            achangelast = CStr(_topText) <> Value
             If achangelast Then
-                _cachedItems = Value
+                _topText = Value
                 ' DateList shows the header text and also takes DisplayFont and DisplayFontColor.
-                DateList.Text = _cachedItems
+                DateList.Text = _topText
             End If
         End Set
     End Property
@@ -173,14 +173,14 @@ Partial Friend Class PagedGridControl
     <Category("BSProperty"), Description("顶部渐变条的高度.")>
     Public Overloads Property TopGradientHeight() As Integer
         Get
-            Return _currentIndex
+            Return _topGradientHeight
         End Get
         Set(ByVal Value As Integer)
             Dim achnagcolor As Boolean
-            achnagcolor = _currentIndex <> Value
+            achnagcolor = _topGradientHeight <> Value
             If achnagcolor Then
-                _currentIndex = Value
-                TopBar.Height = _currentIndex
+                _topGradientHeight = Value
+                TopBar.Height = _topGradientHeight
             End If
         End Set
     End Property
@@ -188,15 +188,15 @@ Partial Friend Class PagedGridControl
     <Category("BSProperty"), Description("顶部渐变条左边颜色.")>
     Public Overloads Property TopLeftColor() As Color
         Get
-            Return _hoverColor
+            Return _topLeftColor
         End Get
         Set(ByVal Value As Color)
             Dim maycolor As Boolean
 
-            maycolor = _hoverColor <> Value
+            maycolor = _topLeftColor <> Value
             ' Only a real colour change triggers a repaint.
             If maycolor Then
-                _hoverColor = Value
+                _topLeftColor = Value
                 Invalidate()
             End If
         End Set
@@ -204,14 +204,14 @@ Partial Friend Class PagedGridControl
     <Category("BSProperty"), Description("顶部渐变条右边颜色.")>
     Public Overloads Property TopRightColor() As Color
         Get
-            Return _selectedColor
+            Return _topRightColor
         End Get
         Set(ByVal Value As Color)
             Dim maycolor As Boolean
 
-            maycolor = _selectedColor <> Value
+            maycolor = _topRightColor <> Value
             If maycolor Then
-                _selectedColor = Value
+                _topRightColor = Value
                 Invalidate()
             End If
         End Set
@@ -251,28 +251,28 @@ Partial Friend Class PagedGridControl
     <Category("BSProperty"), Description("是否显示顶部渐变条.")>
     Public Overloads Property ShowTopGradient() As Boolean
         Get
-            Return _isLoading
+            Return _showTopGradient
         End Get
         Set(ByVal Value As Boolean)
             Dim achangelast As Boolean
-            achangelast = _isLoading <> Value
+            achangelast = _showTopGradient <> Value
             If achangelast Then
-                _isLoading = Value
-                TopBar.Visible = _isLoading
+                _showTopGradient = Value
+                TopBar.Visible = _showTopGradient
             End If
         End Set
     End Property
     <Category("BSProperty"), Description("是否显示底部渐变条.")>
     Public Overloads Property ShowBottomGradient() As Boolean
         Get
-            Return _isDirty
+            Return _showBottomGradient
         End Get
         Set(ByVal Value As Boolean)
             Dim achangelast As Boolean
-            achangelast = _isDirty <> Value
+            achangelast = _showBottomGradient <> Value
             If achangelast Then
-                _isDirty = Value
-                BottomBar.Visible = _isDirty
+                _showBottomGradient = Value
+                BottomBar.Visible = _showBottomGradient
             End If
         End Set
     End Property
@@ -303,7 +303,7 @@ Partial Friend Class PagedGridControl
         Dim linersgraBrush As LinearGradientBrush
 
         mygra = e.Graphics
-        pen = New Pen(_backColor, 1)
+        pen = New Pen(_topLineColor, 1)
         ' One pixel comes off the width so the outline's right edge stays inside the bar: a 200 by
         ' 30 bar gives a rectangle of 0, 0, 199, 30.
         rect = New Rectangle(0, 0, TopBar.Width - 1, TopBar.Height)

@@ -13,7 +13,7 @@ Namespace App.Grids
 
         Private Sub PaintGradientBackground(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles BottomBar.Paint
             Dim temp As Graphics = e.Graphics
-            Dim forwardPen As New Pen(_borderColor, 1.0F)
+            Dim forwardPen As New Pen(_bottomLineColor, 1.0F)
             Dim backgroupRect As New Rectangle(0, -1, Me.Width - 1, Me.Height)
             Dim backgroupBrush As New LinearGradientBrush(backgroupRect, BottomLeftColor, BottomRightColor, LinearGradientMode.Horizontal)
 
