@@ -204,8 +204,6 @@ Partial Class BarcodeForm
     End Sub
 
     Private Sub OnScaleCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
-        ' This runs on every tick, so the checkbox state is picked up within one tick. The
-        ' interval is reset to 100 each time.
         If CheckBox2.Checked Then
             GetScaleTimer(Me).Enabled = True
             GetScaleTimer(Me).Interval = 100

@@ -258,7 +258,7 @@ Partial Friend Class BarcodeForm
     End Sub
 
     Private Sub OnFocusTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-        ' The timer is switched off before the import window is closed.
+        ' The timer is switched off before the input is cleared.
         SetTimerEnabled(GetFocusTimer(Me), False)
         ClearInput()
     End Sub
