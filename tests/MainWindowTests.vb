@@ -70,10 +70,10 @@ Public Class MainWindowTests
             ' Each work form with every menu item, button and key that reaches it.
             Dim items As New List(Of KeyValuePair(Of Type, Action())) From {
                 New KeyValuePair(Of Type, Action())(GetType(App.DataEntry.DataEntryForm), {Sub() main.入库扫描ToolStripMenuItem.PerformClick(), Sub() Click(main.BsImgButton1), Sub() Press(main, Keys.F1)}),
-                New KeyValuePair(Of Type, Action())(GetType(App.DataEntry2.BarcodeForm), {Sub() main.出库扫描ToolStripMenuItem.PerformClick(), Sub() Click(main.BsImgButton2), Sub() Press(main, Keys.F2)}),
+                New KeyValuePair(Of Type, Action())(GetType(App.DataEntry.BarcodeForm), {Sub() main.出库扫描ToolStripMenuItem.PerformClick(), Sub() Click(main.BsImgButton2), Sub() Press(main, Keys.F2)}),
                 New KeyValuePair(Of Type, Action())(GetType(App.Records.RecordForm), {Sub() main.入库记录ToolStripMenuItem.PerformClick()}),
                 New KeyValuePair(Of Type, Action())(GetType(RecordViewer.RecordListForm), {Sub() main.出库记录ToolStripMenuItem.PerformClick()}),
-                New KeyValuePair(Of Type, Action())(GetType(Dialogs2.BrowserDialog), {Sub() main.走件流程ToolStripMenuItem.PerformClick(), Sub() main.ToolStripButton1.PerformClick()}),
+                New KeyValuePair(Of Type, Action())(GetType(Dialogs.BrowserDialog), {Sub() main.走件流程ToolStripMenuItem.PerformClick(), Sub() main.ToolStripButton1.PerformClick()}),
                 New KeyValuePair(Of Type, Action())(GetType(WC_PrintTemplate.打印模板), {Sub() main.打印模板ToolStripMenuItem.PerformClick()})}
             For Each item In items
                 Dim count As Integer = tabs.Pages.Count

@@ -168,7 +168,7 @@ Public Class ReusablePartsTests
 
     <Fact>
     Public Sub TypedInputIsReadOnceFocusLeavesWithOrWithoutHints()
-        Using box As New TextBoxControls.CustomTextBox(), view As New Controls2.MainView()
+        Using box As New TextBoxControls.CustomTextBox(), view As New Controls.MainView()
             Raise(box, "OnGotFocus", EventArgs.Empty)
             box.Text = "SF1234"
             Raise(box, "OnLostFocus", EventArgs.Empty)
@@ -184,7 +184,7 @@ Public Class ReusablePartsTests
 
     <Fact>
     Public Sub TextSetByCodeIsReadAndKeptWhenTheBoxGetsFocus()
-        Using view As New Controls2.MainView()
+        Using view As New Controls.MainView()
             view.FieldText = "waybill"
             Raise(view.MyTextBox1, "OnGotFocus", EventArgs.Empty)
             Raise(view.MyTextBox1, "OnLostFocus", EventArgs.Empty)

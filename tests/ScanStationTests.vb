@@ -1,7 +1,6 @@
 Imports System.Drawing.Printing
 Imports MySql.Data.MySqlClient
 Imports App.DataEntry
-Imports App.DataEntry2
 
 ''' <summary>
 ''' The inbound (DataEntryForm) and outbound (BarcodeForm) scan stations, driven through

@@ -6,13 +6,13 @@ Public Class WaybillReportTests
         Return target.GetType().GetField(name, Hidden)
     End Function
 
-    Private Shared Function Run(ByVal form As Dialogs2.BrowserDialog, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return GetType(Dialogs2.BrowserDialog).GetMethod(name, Hidden).Invoke(form, args)
+    Private Shared Function Run(ByVal form As Dialogs.BrowserDialog, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return GetType(Dialogs.BrowserDialog).GetMethod(name, Hidden).Invoke(form, args)
     End Function
 
     <Fact>
     Public Sub ReportHoldsEveryCellOfEveryTableAfterElementZero()
-        Using form As New Dialogs2.BrowserDialog()
+        Using form As New Dialogs.BrowserDialog()
             Dim table As New DataTable()
             table.Columns.Add("SiXuHao", GetType(Integer))
             table.Columns.Add("ChuKuRiQi", GetType(Date))
@@ -57,7 +57,7 @@ Public Class WaybillReportTests
             For Each bill As String In {"L29990001", "L29990001", "L29990002"}
                 Scalar("INSERT INTO TB_KuaiJian(SiXuHao,ChuKuRiQi,DanHao,ZhongLiang,CangWei) VALUES(@p0,'2999-06-01',@p1,2.5,'L-1')", 2999, bill)
             Next
-            Using form As New Dialogs2.BrowserDialog()
+            Using form As New Dialogs.BrowserDialog()
                 Member(form, "MyArray").SetValue(form, New String() {"L29990001", "L29990002", "L29990404"})
                 Run(form, "BackgroundWorker2_DoWork", form.BackgroundWorker2, New ComponentModel.DoWorkEventArgs(Nothing))
                 Dim tables() As Object = CType(Member(form, "myreadyarray").GetValue(form), Object())
@@ -74,7 +74,7 @@ Public Class WaybillReportTests
 
     <Fact>
     Public Sub BusyPanelShowsOverTheFormAndHidesAndClosingClearsHasScan()
-        Using form As New Dialogs2.BrowserDialog()
+        Using form As New Dialogs.BrowserDialog()
             form.Show()
             form.BeginAsyncIndication()
             Dim view As ProgressPanels.ProgressView = form.Controls.OfType(Of ProgressPanels.ProgressView)().Single()

@@ -19,14 +19,14 @@ Namespace App.Forms
     Friend WithEvents _thirdLabel As System.Windows.Forms.Label
     Friend WithEvents _fourthLabel As System.Windows.Forms.Label
     Friend WithEvents _fifthLabel As System.Windows.Forms.Label
-    Friend WithEvents _bookShop9 As Global.Widgets2.HoverCard
-    Friend WithEvents _bookShop16 As Global.Widgets2.HoverCard
-    Friend WithEvents _bookShop15 As Global.Widgets2.HoverCard
-    Friend WithEvents _bookShop14 As Global.Widgets2.HoverCard
-    Friend WithEvents _bookShop13 As Global.Widgets2.HoverCard
-    Friend WithEvents _bookShop12 As Global.Widgets2.HoverCard
-    Friend WithEvents _bookShop11 As Global.Widgets2.HoverCard
-    Friend WithEvents _bookShop10 As Global.Widgets2.HoverCard
+    Friend WithEvents _bookShop9 As Global.HoverPanels.HoverCard
+    Friend WithEvents _bookShop16 As Global.HoverPanels.HoverCard
+    Friend WithEvents _bookShop15 As Global.HoverPanels.HoverCard
+    Friend WithEvents _bookShop14 As Global.HoverPanels.HoverCard
+    Friend WithEvents _bookShop13 As Global.HoverPanels.HoverCard
+    Friend WithEvents _bookShop12 As Global.HoverPanels.HoverCard
+    Friend WithEvents _bookShop11 As Global.HoverPanels.HoverCard
+    Friend WithEvents _bookShop10 As Global.HoverPanels.HoverCard
     Friend WithEvents _toolTip As System.Windows.Forms.ToolTip
     Friend WithEvents _customPanel As Global.HoverPanels.HoverPanel
     Friend WithEvents _sixthLabel As System.Windows.Forms.Label
@@ -73,14 +73,14 @@ Namespace App.Forms
         Me._thirdLabel = New System.Windows.Forms.Label()
         Me._fourthLabel = New System.Windows.Forms.Label()
         Me._fifthLabel = New System.Windows.Forms.Label()
-        Me._bookShop9 = New Global.Widgets2.HoverCard()
-        Me._bookShop16 = New Global.Widgets2.HoverCard()
-        Me._bookShop15 = New Global.Widgets2.HoverCard()
-        Me._bookShop14 = New Global.Widgets2.HoverCard()
-        Me._bookShop13 = New Global.Widgets2.HoverCard()
-        Me._bookShop12 = New Global.Widgets2.HoverCard()
-        Me._bookShop11 = New Global.Widgets2.HoverCard()
-        Me._bookShop10 = New Global.Widgets2.HoverCard()
+        Me._bookShop9 = New Global.HoverPanels.HoverCard()
+        Me._bookShop16 = New Global.HoverPanels.HoverCard()
+        Me._bookShop15 = New Global.HoverPanels.HoverCard()
+        Me._bookShop14 = New Global.HoverPanels.HoverCard()
+        Me._bookShop13 = New Global.HoverPanels.HoverCard()
+        Me._bookShop12 = New Global.HoverPanels.HoverCard()
+        Me._bookShop11 = New Global.HoverPanels.HoverCard()
+        Me._bookShop10 = New Global.HoverPanels.HoverCard()
         Me._toolTip = New System.Windows.Forms.ToolTip(CType(Me._pendingHandle, System.ComponentModel.IContainer))
         Me._customPanel = New Global.HoverPanels.HoverPanel()
         Me._sixthLabel = New System.Windows.Forms.Label()

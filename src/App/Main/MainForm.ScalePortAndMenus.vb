@@ -259,7 +259,7 @@ Partial Class MainForm
 
     Public Sub ShowOutboundScan()
         If Not IsOutboundScanOpen Then
-            OutboundScanForm = New App.DataEntry2.BarcodeForm()
+            OutboundScanForm = New App.DataEntry.BarcodeForm()
             OutboundScanPage = AddFormTab(TabControl1.Pages, OutboundScanForm)
             IsOutboundScanOpen = True
             Exit Sub

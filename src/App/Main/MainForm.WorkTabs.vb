@@ -4,7 +4,7 @@ Partial Friend Class MainForm
 
     Private Sub OnOutboundScanClick(ByVal sender As Object, ByVal e As EventArgs) Handles 出库扫描ToolStripMenuItem.Click
         If Not IsOutboundScanOpen Then
-            OutboundScanForm = New App.DataEntry2.BarcodeForm()
+            OutboundScanForm = New App.DataEntry.BarcodeForm()
             OutboundScanPage = AddFormTab(TabControl1.Pages, OutboundScanForm)
             ' The flag is set only after AddFormTab returns, so if binding throws, the next click
             ' builds the window again.
@@ -19,7 +19,7 @@ Partial Friend Class MainForm
         ' This uses the same fields and flag as OnOutboundScanClick, so either click opens one shared
         ' barcode window.
         If Not IsOutboundScanOpen Then
-            OutboundScanForm = New App.DataEntry2.BarcodeForm()
+            OutboundScanForm = New App.DataEntry.BarcodeForm()
             OutboundScanPage = AddFormTab(TabControl1.Pages, OutboundScanForm)
             IsOutboundScanOpen = True
         Else
@@ -59,7 +59,7 @@ Partial Friend Class MainForm
 
     Private Sub OnParcelFlowClick(ByVal sender As Object, ByVal e As EventArgs) Handles 走件流程ToolStripMenuItem.Click
         If Not IsParcelFlowOpen Then
-            ParcelFlowForm = New Dialogs2.BrowserDialog()
+            ParcelFlowForm = New Global.Dialogs.BrowserDialog()
             ParcelFlowPage = AddFormTab(TabControl1.Pages, ParcelFlowForm)
             IsParcelFlowOpen = True
         Else
@@ -71,7 +71,7 @@ Partial Friend Class MainForm
         ' This shares its fields and flag with OnParcelFlowClick, so both clicks reach the same
         ' browser window.
         If Not IsParcelFlowOpen Then
-            ParcelFlowForm = New Dialogs2.BrowserDialog()
+            ParcelFlowForm = New Global.Dialogs.BrowserDialog()
             ParcelFlowPage = AddFormTab(TabControl1.Pages, ParcelFlowForm)
             IsParcelFlowOpen = True
         Else

@@ -1,4 +1,4 @@
-Namespace Controls2
+Namespace Controls
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class MainView
     Inherits System.Windows.Forms.UserControl

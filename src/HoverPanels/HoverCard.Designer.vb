@@ -1,4 +1,4 @@
-Namespace Widgets2
+Namespace HoverPanels
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class HoverCard
     Inherits System.Windows.Forms.UserControl

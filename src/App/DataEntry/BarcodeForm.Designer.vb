@@ -4,7 +4,7 @@
 #Disable Warning CC0120 ' Class does not implement ICloneable
 #Disable Warning CC0118 ' Using ICloneable is not recommended
 #Disable Warning CC0032 ' Do not access fields from the outside
-Namespace App.DataEntry2
+Namespace App.DataEntry
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Friend Class BarcodeForm
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports SideSingleTemplate
 
-Namespace App.DataEntry2
+Namespace App.DataEntry
 Partial Friend Class BarcodeForm
     Inherits System.Windows.Forms.Form
 

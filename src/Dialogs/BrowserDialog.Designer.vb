@@ -1,6 +1,6 @@
 Imports Localization
 
-Namespace Dialogs2
+Namespace Dialogs
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Friend Class BrowserDialog
     Inherits BSAsyncDialog.AsyncBaseDialog

@@ -1,4 +1,4 @@
-Namespace Widgets2
+Namespace HoverPanels
 
 Partial Class HoverCard
   Inherits UserControl

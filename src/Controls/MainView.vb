@@ -1,4 +1,4 @@
-Namespace Controls2
+Namespace Controls
 Class MainView
 
     ''' <summary>

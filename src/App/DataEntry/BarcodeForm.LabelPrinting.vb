@@ -1,4 +1,4 @@
-Namespace App.DataEntry2
+Namespace App.DataEntry
 Partial Class BarcodeForm
     Inherits System.Windows.Forms.Form
 

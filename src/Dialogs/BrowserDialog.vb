@@ -1,7 +1,7 @@
 Imports Localization
 Imports MySql.Data.MySqlClient
 
-Namespace Dialogs2
+Namespace Dialogs
 Partial Friend Class BrowserDialog
     Private MyArray() As String
     Private myreadyarray() As Object
