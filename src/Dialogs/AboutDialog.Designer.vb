@@ -19,7 +19,7 @@ Partial Class AboutDialog
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.CommandLink1 = New Global.dp.CommandLinkButton()
+        Me.CommandLink1 = New Global.CommandLinks.CommandLinkButton()
         Me.SuspendLayout()
         '
         'Label1
@@ -56,6 +56,6 @@ Partial Class AboutDialog
 
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents CommandLink1 As Global.dp.CommandLinkButton
+    Friend WithEvents CommandLink1 As Global.CommandLinks.CommandLinkButton
 End Class
 End Namespace

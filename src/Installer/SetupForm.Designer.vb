@@ -25,11 +25,11 @@ Partial Class SetupForm
     Private Sub InitializeComponent()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.CommandLink3 = New dp.CommandLinkButton()
+        Me.CommandLink3 = New CommandLinks.CommandLinkButton()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.CommandLink2 = New dp.CommandLinkButton()
+        Me.CommandLink2 = New CommandLinks.CommandLinkButton()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.CommandLink1 = New dp.CommandLinkButton()
+        Me.CommandLink1 = New CommandLinks.CommandLinkButton()
         Me.MtSplitter2 = New Global.App.Splitters.DottedSplitter()
         Me.TabControl1 = New TabHosts.FormTabHost()
         Me.Panel1.SuspendLayout()
@@ -205,12 +205,12 @@ Partial Class SetupForm
 
     End Sub
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents CommandLink1 As dp.CommandLinkButton
+    Friend WithEvents CommandLink1 As CommandLinks.CommandLinkButton
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents CommandLink3 As dp.CommandLinkButton
+    Friend WithEvents CommandLink3 As CommandLinks.CommandLinkButton
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents CommandLink2 As dp.CommandLinkButton
+    Friend WithEvents CommandLink2 As CommandLinks.CommandLinkButton
     Friend WithEvents MtSplitter2 As Global.App.Splitters.DottedSplitter
     Friend WithEvents TabControl1 As TabHosts.FormTabHost
 End Class

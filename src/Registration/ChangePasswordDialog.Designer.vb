@@ -35,7 +35,7 @@ Partial Class ChangePasswordDialog
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
-        Me.CommandLink1 = New dp.CommandLinkButton
+        Me.CommandLink1 = New CommandLinks.CommandLinkButton
         Me.pictureBox2 = New System.Windows.Forms.PictureBox
         Me.Label6 = New System.Windows.Forms.Label
         Me.MyTextBox5 = New TextBoxControls.CustomTextBox
@@ -246,7 +246,7 @@ Partial Class ChangePasswordDialog
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents MyTextBox1 As TextBoxControls.CustomTextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents CommandLink1 As dp.CommandLinkButton
+    Friend WithEvents CommandLink1 As CommandLinks.CommandLinkButton
     Private WithEvents pictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents MyTextBox5 As TextBoxControls.CustomTextBox

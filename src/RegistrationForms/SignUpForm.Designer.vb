@@ -32,7 +32,7 @@ Partial Class SignUpForm
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.CommandLink1 = New dp.CommandLinkButton()
+        Me.CommandLink1 = New CommandLinks.CommandLinkButton()
         Me.validator1 = New Itboy.Components.Validator(Me.components)
         Me.pictureBox2 = New System.Windows.Forms.PictureBox()
         Me.Label6 = New System.Windows.Forms.Label()
@@ -286,7 +286,7 @@ Partial Class SignUpForm
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents CommandLink1 As dp.CommandLinkButton
+    Friend WithEvents CommandLink1 As CommandLinks.CommandLinkButton
     Private WithEvents validator1 As Itboy.Components.Validator
     Private WithEvents pictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents Label6 As System.Windows.Forms.Label

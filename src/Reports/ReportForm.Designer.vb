@@ -52,10 +52,10 @@ Partial Class ReportForm
         Me.Panel6 = New System.Windows.Forms.Panel()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
-        Me.CommandLink2 = New dp.CommandLinkButton()
-        Me.CommandLink1 = New dp.CommandLinkButton()
-        Me.CommandLink4 = New dp.CommandLinkButton()
-        Me.CommandLink3 = New dp.CommandLinkButton()
+        Me.CommandLink2 = New CommandLinks.CommandLinkButton()
+        Me.CommandLink1 = New CommandLinks.CommandLinkButton()
+        Me.CommandLink4 = New CommandLinks.CommandLinkButton()
+        Me.CommandLink3 = New CommandLinks.CommandLinkButton()
         Me.LoadingCircle1 = New LoadingCircles.LoadingCircle()
         Me.Panel1.SuspendLayout()
         Me.Panel3.SuspendLayout()
@@ -486,10 +486,10 @@ Partial Class ReportForm
     Friend WithEvents Panel12 As System.Windows.Forms.Panel
     Friend WithEvents Panel13 As System.Windows.Forms.Panel
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
-    Friend WithEvents CommandLink1 As dp.CommandLinkButton
-    Friend WithEvents CommandLink2 As dp.CommandLinkButton
-    Friend WithEvents CommandLink4 As dp.CommandLinkButton
-    Friend WithEvents CommandLink3 As dp.CommandLinkButton
+    Friend WithEvents CommandLink1 As CommandLinks.CommandLinkButton
+    Friend WithEvents CommandLink2 As CommandLinks.CommandLinkButton
+    Friend WithEvents CommandLink4 As CommandLinks.CommandLinkButton
+    Friend WithEvents CommandLink3 As CommandLinks.CommandLinkButton
     Friend WithEvents Chart2 As System.Windows.Forms.DataVisualization.Charting.Chart
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label

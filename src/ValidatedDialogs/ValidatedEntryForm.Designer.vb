@@ -25,8 +25,8 @@ Partial Class ValidatedEntryForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.CommandLink2 = New dp.CommandLinkButton()
-        Me.CommandLink1 = New dp.CommandLinkButton()
+        Me.CommandLink2 = New CommandLinks.CommandLinkButton()
+        Me.CommandLink1 = New CommandLinks.CommandLinkButton()
         Me.MyTextBox2 = New TextBoxControls.CustomTextBox()
         Me.validator1 = New Itboy.Components.Validator(Me.components)
         Me.SuspendLayout()
@@ -106,8 +106,8 @@ Partial Class ValidatedEntryForm
 
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents CommandLink2 As dp.CommandLinkButton
-    Friend WithEvents CommandLink1 As dp.CommandLinkButton
+    Friend WithEvents CommandLink2 As CommandLinks.CommandLinkButton
+    Friend WithEvents CommandLink1 As CommandLinks.CommandLinkButton
     Friend WithEvents MyTextBox2 As TextBoxControls.CustomTextBox
     Private WithEvents validator1 As Itboy.Components.Validator
 End Class

@@ -31,7 +31,7 @@ Partial Class AboutDialog
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.CommandLink1 = New Global.dp.CommandLinkButton()
+        Me.CommandLink1 = New Global.CommandLinks.CommandLinkButton()
         Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
         Me.SuspendLayout()
         '
@@ -155,7 +155,7 @@ Partial Class AboutDialog
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents CommandLink1 As Global.dp.CommandLinkButton
+    Friend WithEvents CommandLink1 As Global.CommandLinks.CommandLinkButton
     Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
 End Class
 End Namespace

@@ -14,7 +14,7 @@ Namespace App.Forms
     Friend WithEvents _secondPanel As System.Windows.Forms.Panel
     Friend WithEvents _secondSplitter As Global.App.Splitters.DottedSplitter
     Friend WithEvents _thirdPanel As System.Windows.Forms.Panel
-    Friend WithEvents _commandLink As dp.CommandLinkButton
+    Friend WithEvents _commandLink As CommandLinks.CommandLinkButton
     Friend WithEvents _fourthPanel As System.Windows.Forms.Panel
     Friend WithEvents _thirdLabel As System.Windows.Forms.Label
     Friend WithEvents _fourthLabel As System.Windows.Forms.Label
@@ -68,7 +68,7 @@ Namespace App.Forms
         Me._secondPanel = New System.Windows.Forms.Panel()
         Me._secondSplitter = New Global.App.Splitters.DottedSplitter()
         Me._thirdPanel = New System.Windows.Forms.Panel()
-        Me._commandLink = New dp.CommandLinkButton()
+        Me._commandLink = New CommandLinks.CommandLinkButton()
         Me._fourthPanel = New System.Windows.Forms.Panel()
         Me._thirdLabel = New System.Windows.Forms.Label()
         Me._fourthLabel = New System.Windows.Forms.Label()

@@ -37,7 +37,7 @@ Partial Class MainForm
         Me.Label1 = New System.Windows.Forms.Label()
         Me.PngButton1 = New ImageButtons.PngImageButton()
         Me.MyPanel2 = New HoverPanels.HoverPanel()
-        Me.CommandLink1 = New dp.CommandLinkButton()
+        Me.CommandLink1 = New CommandLinks.CommandLinkButton()
         Me.BackgroundWorker3 = New System.ComponentModel.BackgroundWorker()
         Me.MyPanel3.SuspendLayout()
         Me.MyPanel2.SuspendLayout()
@@ -182,7 +182,7 @@ Partial Class MainForm
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents PngButton1 As ImageButtons.PngImageButton
-    Friend WithEvents CommandLink1 As dp.CommandLinkButton
+    Friend WithEvents CommandLink1 As CommandLinks.CommandLinkButton
     Friend WithEvents BackgroundWorker3 As System.ComponentModel.BackgroundWorker
 End Class
 End Namespace

@@ -22,8 +22,8 @@ Partial Class ConfirmDialog
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Panel2 = New System.Windows.Forms.Panel()
-        Me.CommandLink2 = New dp.CommandLinkButton()
-        Me.CommandLink1 = New dp.CommandLinkButton()
+        Me.CommandLink2 = New CommandLinks.CommandLinkButton()
+        Me.CommandLink1 = New CommandLinks.CommandLinkButton()
         Me.Panel2.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -104,7 +104,7 @@ Partial Class ConfirmDialog
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents CommandLink1 As dp.CommandLinkButton
-    Friend WithEvents CommandLink2 As dp.CommandLinkButton
+    Friend WithEvents CommandLink1 As CommandLinks.CommandLinkButton
+    Friend WithEvents CommandLink2 As CommandLinks.CommandLinkButton
 End Class
 End Namespace

@@ -26,8 +26,8 @@ Partial Class SetupDialog
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.CommandLink2 = New dp.CommandLinkButton()
-        Me.CommandLink1 = New dp.CommandLinkButton()
+        Me.CommandLink2 = New CommandLinks.CommandLinkButton()
+        Me.CommandLink1 = New CommandLinks.CommandLinkButton()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -228,8 +228,8 @@ Partial Class SetupDialog
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents CommandLink2 As dp.CommandLinkButton
-    Friend WithEvents CommandLink1 As dp.CommandLinkButton
+    Friend WithEvents CommandLink2 As CommandLinks.CommandLinkButton
+    Friend WithEvents CommandLink1 As CommandLinks.CommandLinkButton
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label

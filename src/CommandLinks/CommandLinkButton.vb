@@ -1,4 +1,4 @@
-Namespace dp
+Namespace CommandLinks
 ''' <summary>
 ''' Command-link button: Heading is the caption, Explanation the note under it, IconImage is drawn
 ''' at IconSize on the left. A Flat button shows its border only under the mouse or with focus.
