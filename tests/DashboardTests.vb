@@ -91,7 +91,7 @@ Public Class DashboardTests
             Dim buttons() As Button = {grid.FirstPageButton, grid.PreviousPageButton, grid.PreviousPageIcon, grid.NextPageIcon, grid.NextPageButton, grid.LastPageButton}
             ' Page, page count and row count as the load worker leaves them.
             Dim loaded = Function(page As Integer, pages As Integer, rows As Integer) As String
-                             For Each pair In {({"_columnCount", page}), ({"_recordCount", pages}), ({"_currentPage", rows})}
+                             For Each pair In {({"_pageIndex", page}), ({"_pageCount", pages}), ({"_recordCount", rows})}
                                  GetType(App.Grids.PagedGridControl).GetField(CStr(pair(0)), BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(grid, pair(1))
                              Next
                              GetType(App.Grids.PagedGridControl).GetMethod("OnLoadCompleted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {Nothing, Nothing})

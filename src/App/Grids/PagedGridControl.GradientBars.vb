@@ -47,9 +47,9 @@ Partial Friend Class PagedGridControl
     Private _pageSize As Long = 60000
     Private _pagingEnabled As Boolean = True
     Private _tableName As Object = ""
-    Private _currentPage As Integer = 0
-    Private _columnCount As Integer = 1
     Private _recordCount As Integer = 0
+    Private _pageIndex As Integer = 1
+    Private _pageCount As Integer = 0
     ''' <summary>
     ''' Field initializers run in declaration order, so PageSize already returns _pageSize here:
     ''' 60000, which fits in an Integer.

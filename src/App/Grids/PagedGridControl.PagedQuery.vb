@@ -115,30 +115,30 @@ Namespace App.Grids
 
         Private Sub DoLoadWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BackgroundWorker2.DoWork
             _maxValue = CInt(PageSize)
-            Me.Invoke(New EventHandler(AddressOf OnDataTableChanged), New Object() {FetchPage(_selectText, _columnsText, _captionText, _barStyle, _columnCount, _maxValue, _recordCount, _currentPage, _conditionText), EventArgs.Empty})
+            Me.Invoke(New EventHandler(AddressOf OnDataTableChanged), New Object() {FetchPage(_selectText, _columnsText, _captionText, _barStyle, _pageIndex, _maxValue, _pageCount, _recordCount, _conditionText), EventArgs.Empty})
         End Sub
 
         Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
-            Dim pageText As String = _columnCount.ToString()
-            Dim totalText As String = _recordCount.ToString()
+            Dim pageText As String = _pageIndex.ToString()
+            Dim totalText As String = _pageCount.ToString()
             PageInfoLabel.Text = AppResources.GetString(38958) & pageText & AppResources.GetString(38976) & totalText
-            RecordCountLabel.Text = AppResources.GetString(38988) & _currentPage.ToString()
+            RecordCountLabel.Text = AppResources.GetString(38988) & _recordCount.ToString()
 
-            If _currentPage = 0 OrElse _recordCount = 1 Then
+            If _recordCount = 0 OrElse _pageCount = 1 Then
                 LastPageButton.Enabled = False
                 NextPageButton.Enabled = False
                 NextPageIcon.Enabled = False
                 PreviousPageIcon.Enabled = False
                 PreviousPageButton.Enabled = False
                 FirstPageButton.Enabled = False
-            ElseIf _columnCount = 1 Then
+            ElseIf _pageIndex = 1 Then
                 LastPageButton.Enabled = True
                 NextPageButton.Enabled = True
                 NextPageIcon.Enabled = True
                 PreviousPageIcon.Enabled = False
                 PreviousPageButton.Enabled = False
                 FirstPageButton.Enabled = False
-            ElseIf _columnCount = _recordCount Then
+            ElseIf _pageIndex = _pageCount Then
                 LastPageButton.Enabled = False
                 NextPageButton.Enabled = False
                 NextPageIcon.Enabled = False
@@ -283,22 +283,22 @@ Namespace App.Grids
         End Sub
 
         Private Sub OnFirstPageClick(ByVal sender As Object, ByVal e As EventArgs) Handles FirstPageButton.Click
-            _columnCount = 1
+            _pageIndex = 1
             RefreshData()
         End Sub
 
         Private Sub OnPreviousPageClick(ByVal sender As Object, ByVal e As EventArgs) Handles PreviousPageButton.Click, PreviousPageIcon.Click
-            _columnCount -= 1
+            _pageIndex -= 1
             RefreshData()
         End Sub
 
         Private Sub OnNextPageClick(ByVal sender As Object, ByVal e As EventArgs) Handles NextPageButton.Click, NextPageIcon.Click
-            _columnCount += 1
+            _pageIndex += 1
             RefreshData()
         End Sub
 
         Private Sub OnLastPageClick(ByVal sender As Object, ByVal e As EventArgs) Handles LastPageButton.Click
-            _columnCount = _recordCount
+            _pageIndex = _pageCount
             RefreshData()
         End Sub
 
