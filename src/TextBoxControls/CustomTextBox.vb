@@ -351,7 +351,7 @@ Partial Friend Class CustomTextBox : Inherits TextBox
                 strText = strText & e.KeyChar.ToString()
                 ' Printable keys are rejected when the resulting text would fail the address
                 ' check.
-                If Not CheckURLMail(strText) Then
+                If Not CheckIPAddress(strText) Then
                     If Char.IsDigit(e.KeyChar) Or Char.IsLower(e.KeyChar) Or Char.IsNumber(e.KeyChar) Or _
                        Char.IsPunctuation(e.KeyChar) Or Char.IsSeparator(e.KeyChar) Or Char.IsSymbol(e.KeyChar) Or _
                        Char.IsUpper(e.KeyChar) Or Char.IsWhiteSpace(e.KeyChar) Then
@@ -384,7 +384,7 @@ Partial Friend Class CustomTextBox : Inherits TextBox
     ''' <param name="strURL"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function CheckURLMail(ByVal strURL As String) As Boolean
+    Private Function CheckIPAddress(ByVal strURL As String) As Boolean
         Dim nIndex, nLen As Integer
         Dim strTemp() As String
 
@@ -392,17 +392,17 @@ Partial Friend Class CustomTextBox : Inherits TextBox
         ' part worth more than 255 fails. An empty first part fails, and so do two empty parts in
         ' a row. This lets partial input pass, so "10." passes, while "10..", ".5", "256" and
         ' "1.2.3.4.5" fail.
-        CheckURLMail = True
+        CheckIPAddress = True
         If strURL = "" Then
-            CheckURLMail = True
-            Return CheckURLMail
+            CheckIPAddress = True
+            Return CheckIPAddress
         End If
 
         ' CChar keeps only the first character, so the split is on the single dot.
         strTemp = strURL.Split(CChar("."))
         If strTemp.Length > 4 Then
-            CheckURLMail = False
-            Return CheckURLMail
+            CheckIPAddress = False
+            Return CheckIPAddress
         End If
 
         nLen = strTemp.Length - 1
@@ -411,22 +411,22 @@ Partial Friend Class CustomTextBox : Inherits TextBox
             ' digits counts as 0.
             If strTemp(nIndex) = "" Or Val(strTemp(nIndex)) > 255 Then
                 If Val(strTemp(nIndex)) > 255 Then
-                    CheckURLMail = False
-                    Return CheckURLMail
+                    CheckIPAddress = False
+                    Return CheckIPAddress
                 End If
                 If nIndex > 0 Then
                     If strTemp(nIndex - 1) = "" Then
-                        CheckURLMail = False
-                        Return CheckURLMail
+                        CheckIPAddress = False
+                        Return CheckIPAddress
                     End If
                 Else
-                    CheckURLMail = False
-                    Return CheckURLMail
+                    CheckIPAddress = False
+                    Return CheckIPAddress
                 End If
             End If
         Next
 
-        Return CheckURLMail
+        Return CheckIPAddress
     End Function
 #End Region
 End Class
