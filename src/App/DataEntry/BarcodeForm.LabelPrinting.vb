@@ -288,7 +288,7 @@ Partial Class BarcodeForm
         form.ShowInboundScan()
     End Sub
 
-    Private Sub ClearInput()
+    Private Sub RefocusScanText()
         SelectScanText()
     End Sub
 

@@ -69,11 +69,11 @@ Partial Friend Class BarcodeForm
     End Sub
 
     Private Sub HandleWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        ClearInput()
+        RefocusScanText()
     End Sub
 
     Private Sub HandleMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
-        ClearInput()
+        RefocusScanText()
     End Sub
 
     Private Sub ApplyPanelLayout()
@@ -258,9 +258,9 @@ Partial Friend Class BarcodeForm
     End Sub
 
     Private Sub OnFocusTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-        ' The timer is switched off before the input is cleared.
+        ' The timer is switched off before the scan box is focused and selected again.
         SetTimerEnabled(GetFocusTimer(Me), False)
-        ClearInput()
+        RefocusScanText()
     End Sub
 
     ''' <summary>

@@ -247,7 +247,7 @@ Namespace App.DataEntry
             form.ShowOutboundScan()
         End Sub
 
-        Private Sub ClearInput()
+        Private Sub RefocusScanText()
             SelectScanText()
         End Sub
 
@@ -304,15 +304,15 @@ Namespace App.DataEntry
             Return connection.IsOpen()
         End Function
 
-        Private Shared Function DocumentExists(ByVal documentNumber As String, ByVal connection As Object) As Boolean
+        Private Shared Function InboundExists(ByVal documentNumber As String, ByVal connection As Object) As Boolean
             Return InboundData.DataRecordGateway.HasMatchingRow(documentNumber, connection)
         End Function
 
-        Private Shared Function UpdateEntry(ByVal record As InboundData.DataRecord, ByVal documentNumber As String, ByVal connection As Object) As Boolean
+        Private Shared Function UpdateInbound(ByVal record As InboundData.DataRecord, ByVal documentNumber As String, ByVal connection As Object) As Boolean
             Return InboundData.DataRecordGateway.UpdateRecord(record, documentNumber, connection)
         End Function
 
-        Private Shared Function InsertEntry(ByVal record As InboundData.DataRecord, ByVal connection As Object) As Boolean
+        Private Shared Function InsertInbound(ByVal record As InboundData.DataRecord, ByVal connection As Object) As Boolean
             Return InboundData.DataRecordGateway.InsertRecord(record, connection)
         End Function
 

@@ -61,11 +61,11 @@ Namespace App.DataEntry
         End Sub
 
         Private Sub HandleWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles backgroundWorker.RunWorkerCompleted
-            ClearInput()
+            RefocusScanText()
         End Sub
 
         Private Sub HandleMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dataGridView1.MouseClick
-            ClearInput()
+            RefocusScanText()
         End Sub
 
         Private Sub ConfigurePrinter()
@@ -118,15 +118,15 @@ Namespace App.DataEntry
                             SetOperatorName(record, Trim(GetFirstComboBox(Me).Text))
                             SetOperatorId(record, Trim(GetFirstTextBox(Me).Text))
                             SetIssueDescription(record, GetSelectorComboBox(Me).Text)
-                            If DocumentExists(GetDocumentNumber(record), GetMySqlConnection(connection)) Then
-                                ' The confirmation is shown only when DocumentExists is true and
+                            If InboundExists(GetDocumentNumber(record), GetMySqlConnection(connection)) Then
+                                ' The confirmation is shown only when InboundExists is true and
                                 ' EntryMode matches. Otherwise the record goes straight to the
-                                ' InsertEntry path.
+                                ' InsertInbound path.
                                 If Messages.AppConstants.EntryMode = Localization.AppResources.GetString(3548) Then
                                     HasAccessRight()
                                     Dim confirm As New App.Prompts.ConfirmDialog(Localization.AppResources.GetString(23564), Localization.AppResources.GetString(9018))
                                     If confirm.ShowDialog() = DialogResult.OK Then
-                                        If UpdateEntry(record, GetDocumentNumber(record), GetMySqlConnection(connection)) Then
+                                        If UpdateInbound(record, GetDocumentNumber(record), GetMySqlConnection(connection)) Then
                                             HasEditRight()
                                             SaveEntry(record)
                                             LogInboundOperation(record, GetMySqlConnection(connection))
@@ -148,14 +148,14 @@ Namespace App.DataEntry
                                         Return
                                     End If
                                     ' If the dialog is declined, the box is cleared and nothing is
-                                    ' saved: the InsertEntry save below would write the
+                                    ' saved: the InsertInbound save below would write the
                                     ' waybill a second time.
                                     GetThirdTextBox(Me).Text = ""
                                     CloseConnection(connection)
                                     Return
                                 End If
                             End If
-                            If InsertEntry(record, GetMySqlConnection(connection)) Then
+                            If InsertInbound(record, GetMySqlConnection(connection)) Then
                                 HasEditRight()
                                 SaveEntry(record)
                                 LogInboundOperation(record, GetMySqlConnection(connection))
@@ -227,7 +227,7 @@ Namespace App.DataEntry
 
         Private Sub OnFocusTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles focusTimer.Tick
             GetFocusTimer(Me).Enabled = False
-            ClearInput()
+            RefocusScanText()
         End Sub
     End Class
 End Namespace

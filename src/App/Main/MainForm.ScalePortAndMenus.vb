@@ -4,7 +4,7 @@ Partial Class MainForm
 
     Public TemplatePage As Object
 
-    Private Sub OnWatchdogTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
+    Private Sub OnLicenceCheckTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
         Try
             GetDesignerTag(Me).WorkerReportsProgress = True
             GetDesignerTag(Me).WorkerSupportsCancellation = True
@@ -68,7 +68,7 @@ Partial Class MainForm
         End If
     End Sub
 
-    Private Sub LoadConnectionSettings()
+    Private Sub LoadScalePortSettings()
         ' All six values come from the same file and section, with "" when a key is missing.
         _scaleEnabled = ReadIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3822), "")
         _portName = ReadIniValue(Application.StartupPath & Localization.AppResources.GetString(3770), Localization.AppResources.GetString(3796), Localization.AppResources.GetString(3836), "")
@@ -102,9 +102,9 @@ Partial Class MainForm
     End Sub
 
     Public Sub OpenScalePort()
-        LoadConnectionSettings()
-        ' The port is opened only when this setting matches. Otherwise the port and panel are left
-        ' as they are.
+        LoadScalePortSettings()
+        ' The port is opened only when this setting matches. Otherwise the port and the reading
+        ' timer are left as they are.
         If _scaleEnabled = Localization.AppResources.GetString(3548) Then
             Try
                 ApplyPortSettings()
@@ -237,7 +237,7 @@ Partial Class MainForm
         setup.ShowDialog()
     End Sub
 
-    Private Sub OnLoginButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
+    Private Sub OnLockClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
         WriteDebugMessage(Localization.AppResources.GetString(3548))
         Dim login As New LoginApp.LoginForm()
         login.ShowDialog()

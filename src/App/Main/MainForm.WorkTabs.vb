@@ -6,8 +6,8 @@ Partial Friend Class MainForm
         If Not IsOutboundScanOpen Then
             OutboundScanForm = New App.DataEntry.BarcodeForm()
             OutboundScanPage = AddFormTab(TabControl1.Pages, OutboundScanForm)
-            ' The flag is set only after AddFormTab returns, so if binding throws, the next click
-            ' builds the window again.
+            ' The flag is set only after AddFormTab returns, so if adding the tab throws, the next
+            ' click builds the window again.
             IsOutboundScanOpen = True
         Else
             ' The cached value must convert to TabHosts.FormTabPage, or CType throws InvalidCastException.

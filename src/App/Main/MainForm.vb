@@ -3,7 +3,7 @@ Namespace App.Main
     Partial Friend Class MainForm
         Inherits System.Windows.Forms.Form
 
-        Public ReportSource As Object, ReportPage As Object, IsReportCreated As Boolean
+        Public DashboardForm As Object, DashboardPage As Object, IsDashboardOpen As Boolean
         Public TemplateForm As Object, ItemSource As Object, IsTemplateOpen As Boolean
         Public InboundScanForm As Object, InboundScanPage As Object, IsInboundScanOpen As Boolean
         Public OutboundScanForm As Object, OutboundScanPage As Object, IsOutboundScanOpen As Boolean
@@ -32,14 +32,13 @@ Namespace App.Main
         End Sub
 
         Private Sub HandleLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-            ' The report form is created once. A later Load only rebinds the existing document to
-            ' the tab control.
-            If Not IsReportCreated Then
-                ReportSource = New Reports.ReportForm()
-                ReportPage = AddFormTab(TabControl1.Pages, ReportSource)
-                IsReportCreated = True
+            ' The dashboard form is created once. A later Load only selects its tab again.
+            If Not IsDashboardOpen Then
+                DashboardForm = New Reports.ReportForm()
+                DashboardPage = AddFormTab(TabControl1.Pages, DashboardForm)
+                IsDashboardOpen = True
             Else
-                SelectFormTab(TabControl1.Pages, CType(ReportPage, TabHosts.FormTabPage))
+                SelectFormTab(TabControl1.Pages, CType(DashboardPage, TabHosts.FormTabPage))
             End If
             SetTimerEnabled(GetClockTimer(Me), True)
             ' This shows whatever ServerTime holds before the background query replaces it.
@@ -52,9 +51,9 @@ Namespace App.Main
             If Not IsWorkerBusy(GetDesignerLabel(Me)) Then
                 RunWorker(GetDesignerLabel(Me))
             End If
-            LoadConnectionSettings()
-            ' The serial port is opened only when the loaded connection setting matches this
-            ' resource string.
+            LoadScalePortSettings()
+            ' The serial port is opened only when the loaded scale setting matches this resource
+            ' string.
             If CompareStringsWithCase(_scaleEnabled, Localization.AppResources.GetString(3548), False) = 0 Then
                 Try
                     ApplyPortSettings()
