@@ -720,10 +720,10 @@ Partial Friend Class RichTextEditor2
     Private Shared Sub InvokeEventHandler(ByVal handler As EventHandler, ByVal sender As Object, ByVal e As EventArgs)
         handler.Invoke(sender, e)
     End Sub
-    Private Shared Sub InvokeResultCallback(ByVal handler As EditorState, ByVal sender As Object, ByVal job As EditorKeyEventArgs)
+    Private Shared Sub InvokeKeyHandler(ByVal handler As EditorState, ByVal sender As Object, ByVal job As EditorKeyEventArgs)
         handler.Invoke(sender, job)
     End Sub
-    Private Shared Function RunBackgroundJob(ByVal job As EditorKeyEventArgs) As String
+    Private Shared Function GetInsertText(ByVal job As EditorKeyEventArgs) As String
         Return job.Text
     End Function
     Private Shared Function GetSearchValue(ByVal dialog As FindDialogs.FindDialog) As String

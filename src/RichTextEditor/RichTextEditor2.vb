@@ -44,9 +44,9 @@ Namespace RichTextEditor
             ' run only when it supplies none.
             Dim handler As EditorState = CurrentBindingEvent
             If handler IsNot Nothing Then
-                InvokeResultCallback(handler, Me, job)
+                InvokeKeyHandler(handler, Me, job)
             End If
-            Dim insertText As String = CStr(RunBackgroundJob(job))
+            Dim insertText As String = CStr(GetInsertText(job))
 
             ' The tilde and quote cases are reached only while Ctrl or Alt is held, because this
             ' condition wraps the whole Select.

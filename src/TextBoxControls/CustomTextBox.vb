@@ -381,10 +381,10 @@ Partial Friend Class CustomTextBox : Inherits TextBox
     ''' <summary>
     ''' 检查IP地址
     ''' </summary>
-    ''' <param name="strURL"></param>
+    ''' <param name="strIP"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function CheckIPAddress(ByVal strURL As String) As Boolean
+    Private Function CheckIPAddress(ByVal strIP As String) As Boolean
         Dim nIndex, nLen As Integer
         Dim strTemp() As String
 
@@ -393,13 +393,13 @@ Partial Friend Class CustomTextBox : Inherits TextBox
         ' a row. This lets partial input pass, so "10." passes, while "10..", ".5", "256" and
         ' "1.2.3.4.5" fail.
         CheckIPAddress = True
-        If strURL = "" Then
+        If strIP = "" Then
             CheckIPAddress = True
             Return CheckIPAddress
         End If
 
         ' CChar keeps only the first character, so the split is on the single dot.
-        strTemp = strURL.Split(CChar("."))
+        strTemp = strIP.Split(CChar("."))
         If strTemp.Length > 4 Then
             CheckIPAddress = False
             Return CheckIPAddress
