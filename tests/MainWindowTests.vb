@@ -83,9 +83,9 @@ Public Class MainWindowTests
                     Assert.IsType(item.Key, tabs.SelectedPage.Form)
                 Next
             Next
-            ' The stock records item: StockRecords.StockRecordsForm's constructor sets its date pickers through
-            ' CallByName with a hidden member name, so under the stand-in the click raises from
-            ' that constructor and opens no tab.
+            ' The stock records item: StockRecords.StockRecordsForm's constructor sets its date
+            ' pickers through CallByName with a hidden member name, so under the stand-in the click
+            ' raises from that constructor and opens no tab.
             Dim stock As Exception = Assert.Throws(Of MissingMemberException)(Sub() main.库存记录ToolStripMenuItem.PerformClick())
             Assert.Contains("StockRecords.StockRecordsForm..ctor", stock.StackTrace)
             Assert.Equal(items.Count, tabs.Pages.Count)

@@ -61,8 +61,9 @@ Public Class RecordBrowserTests
     End Sub
 
     ''' <summary>
-    ''' StockRecords.StockRecordsForm's constructor sets its pickers' format through hidden member names and cannot
-    ''' finish here, so its side-list worker and completion run on an instance built without it.
+    ''' StockRecords.StockRecordsForm's constructor sets its pickers' format through hidden member
+    ''' names and cannot finish here, so its side-list worker and completion run on an instance
+    ''' built without it.
     ''' </summary>
     <Fact>
     Public Sub BpSideListReadsAndCountsTheRangesBillNumbers()

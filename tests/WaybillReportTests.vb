@@ -73,7 +73,7 @@ Public Class WaybillReportTests
     End Sub
 
     <Fact>
-    Public Sub BusyPanelShowsOverTheFormAndHidesAndClosingClearsHasScan()
+    Public Sub BusyPanelShowsOverTheFormAndHidesAndClosingClearsIsParcelFlowOpen()
         Using form As New Dialogs.BrowserDialog()
             form.Show()
             form.BeginAsyncIndication()

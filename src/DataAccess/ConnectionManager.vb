@@ -61,8 +61,8 @@ Partial Class ConnectionManager
     ''' </summary>
     Sub LoadSettings()
         ' Only MySqlProvider receives these settings; the SQL Server and Access providers are not
-        ' configured here. Each value is read first and then passed through DecryptValue with the same
-        ' second argument, so conect gets the processed values.
+        ' configured here. Each value is read first and then passed through DecryptValue with the
+        ' same second argument, so conect gets the processed values.
         contractNo = Localization.AppResources.rbj(41576)
         serverIp = Localization.AppResources.rbj(41996)
         databaseName = Localization.AppResources.rbj(42128)

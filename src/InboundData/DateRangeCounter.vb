@@ -19,7 +19,7 @@ Namespace InboundData
             Try
                 Return CLng(da.ExecuteScalar())
             Catch ex As Exception
-                ' As with CountRecordsBetween, a failed query counts 0.
+                ' As with Warehouse.DatabaseGateway.CountRecordsBetween, a failed query counts 0.
                 Return 0
             End Try
         End Function

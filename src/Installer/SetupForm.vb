@@ -32,8 +32,8 @@ Partial Class SetupForm
                 If Not _firstSelected Then
                     _firstModel = New OperatorEditor.OperatorEditorForm()
                     _firstView = Me.TabControl1.Pages.AddForm(_firstModel)
-                    ' The flag is set only after AddForm returns, so if AddForm throws, the next click
-                    ' tries to create the page again.
+                    ' The flag is set only after AddForm returns, so if AddForm throws, the next
+                    ' click tries to create the page again.
                     _firstSelected = True
                 Else
                     Me.TabControl1.Pages.SelectPage(_firstView)

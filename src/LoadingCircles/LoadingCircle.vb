@@ -2,9 +2,10 @@ Imports System.Drawing.Drawing2D
 
 Namespace LoadingCircles
 ''' <summary>
-''' Spinning busy indicator: SpokeCount spokes, SpokeThickness pixels thick, running from radius InnerCircleRadius out to OuterCircleRadius
-''' around the centre in colour SpokeColor. While Active is on, the bright spoke moves on one place every
-''' RotationSpeed milliseconds and the spokes behind it fade. StylePreset applies a style preset.
+''' Spinning busy indicator: SpokeCount spokes, SpokeThickness pixels thick, running from radius
+''' InnerCircleRadius out to OuterCircleRadius around the centre in colour SpokeColor. While Active
+''' is on, the bright spoke moves on one place every RotationSpeed milliseconds and the spokes
+''' behind it fade. StylePreset applies a style preset.
 ''' </summary>
 Friend Class LoadingCircle
     Inherits Control

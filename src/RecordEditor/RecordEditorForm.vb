@@ -1,8 +1,8 @@
 Namespace RecordEditor
 Class RecordEditorForm
     ''' <summary>
-    ''' Typed as Object but always holds a ShelfPositions.ItemRecord, which the update path casts back. Cancel
-    ''' restores it, and its BianHao keys the row that an edit replaces.
+    ''' Typed as Object but always holds a ShelfPositions.ItemRecord, which the update path casts
+    ''' back. Cancel restores it, and its BianHao keys the row that an edit replaces.
     ''' </summary>
     Dim currentItem As Object = New ShelfPositions.ItemRecord
     Private Sub RecordEditorForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -98,7 +98,6 @@ Partial Class ChangePasswordDialog
     '提交修改
     Private Sub CommandLink1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CommandLink1.Click
         '验证填写
-
         If Me.validator1.Validate() Then
 
             ' The typed code is trimmed and compared case-insensitively.

@@ -253,13 +253,13 @@ Class DbQueryHelper
         TableName = ""
         Sql = ""
         Fields = ""
-        ' ColumnNames, PropertyNames and ColumnTypes are parallel arrays. The entry at one index gives the column name, the
-        ' property name and the type name of a single field.
+        ' ColumnNames, PropertyNames and ColumnTypes are parallel arrays. The entry at one index
+        ' gives the column name, the property name and the type name of a single field.
         LastIndex = ItemRecord.ColumnNames.Length - 1
 
         For jj = 1 To LastIndex
-            ' A comma follows every name except the last. With ColumnNames holding four names, this joins
-            ' indices 1 to 3 as "b,c,d".
+            ' A comma follows every name except the last. With ColumnNames holding four names, this
+            ' joins indices 1 to 3 as "b,c,d".
             If jj <> LastIndex Then
                 Fields = Fields & ItemRecord.ColumnNames(jj) & ","
             Else
@@ -329,8 +329,8 @@ Class DbQueryHelper
 
         If SqlReader.Read() Then
             For kk = 0 To LastIndex
-                ' Each property named in PropertyNames must exist on ItemRecord and accept the raw database
-                ' value as is, because no conversion is applied.
+                ' Each property named in PropertyNames must exist on ItemRecord and accept the raw
+                ' database value as is, because no conversion is applied.
                 RecType.GetProperty(ItemRecord.PropertyNames(kk)).SetValue(infSr, SqlReader.GetValue(kk), Nothing)
             Next
             SqlReader.Close()
@@ -387,7 +387,8 @@ Class DbQueryHelper
     End Function
 
     ''' <summary>
-    ''' Inserts every field from index 1 on. The column at ColumnNames(0) is left for the database to fill.
+    ''' Inserts every field from index 1 on. The column at ColumnNames(0) is left for the database
+    ''' to fill.
     ''' </summary>
     Public Shared Function PopulateParameters(ByVal infSr As Object, ByVal SqlConn As Object) As Boolean
         Dim Fields As String
@@ -416,8 +417,8 @@ Class DbQueryHelper
         Next
 
         Sql = "insert into sys_data_zhaopin (" & Fields & ") values(" & Values & ");"
-        ' Holds one parameter per field from index 1. With ColumnNames of length 4, LastIndex is 3, the
-        ' array has slots 0 to 2, and field kk goes into slot kk - 1.
+        ' Holds one parameter per field from index 1. With ColumnNames of length 4, LastIndex is 3,
+        ' the array has slots 0 to 2, and field kk goes into slot kk - 1.
         ReDim RecparamInfo(LastIndex - 1)
 
         For kk = 1 To LastIndex

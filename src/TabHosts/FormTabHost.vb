@@ -4,7 +4,7 @@ Imports System.Drawing.Drawing2D
 Namespace TabHosts
     ''' <summary>
     ''' The tab host of the main window and of the base-data window. Each form added through
-    ''' Pages.AddForm becomes a FormTabPage page under a tab in the strip at the top. A click on a tab
+    ''' Pages.AddForm becomes a FormTabPage under a tab in the strip at the top. A click on a tab
     ''' selects its page; a click on a tab's close button closes its form, and the page of a closed
     ''' form goes away.
     ''' </summary>
@@ -21,9 +21,9 @@ Namespace TabHosts
         End Enum
 
         ''' <summary>
-        ''' Raised through PaintTab for each tab before it is drawn: TabHeight is the tab's height, Points its
-        ''' outline in the tab's own coordinates (bottom-left, two top-left corner points, two
-        ''' top-right corner points, bottom-right). A handler may move the points.
+        ''' Raised through PaintTab for each tab before it is drawn: TabHeight is the tab's height,
+        ''' Points its outline in the tab's own coordinates (bottom-left, two top-left corner
+        ''' points, two top-right corner points, bottom-right). A handler may move the points.
         ''' </summary>
         Public Class TabPaintEventArgs
             Inherits EventArgs

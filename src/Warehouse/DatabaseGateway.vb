@@ -265,8 +265,8 @@ Namespace Warehouse
             sql = ""
             Fields = ""
             Count = OutboundRecord.ColumnNames.Length - 1
-            ' Header 0 is skipped. The separator goes between fields and never after the last.
-            ' With 4 headers, fields 1, 2 and 3 are joined by two separators.
+            ' Column 0 is skipped. The separator goes between fields and never after the last.
+            ' With 4 column names, fields 1, 2 and 3 are joined by two separators.
             For i As Integer = 1 To Count
                 If i <> Count Then
                     Fields = Fields & OutboundRecord.ColumnNames(i) & AppResources.GetString(11396)
@@ -314,7 +314,7 @@ Namespace Warehouse
             Fields = ""
             Count = OutboundRecord.ColumnNames.Length - 1
             ' Unlike SearchTable and the insert and update builders, this loop starts at 0, so
-            ' header 0 is both selected and mapped.
+            ' column 0 is both selected and mapped.
             For i As Integer = 0 To Count
                 If i <> Count Then
                     Fields = Fields & OutboundRecord.ColumnNames(i) & AppResources.GetString(11396)
@@ -340,8 +340,8 @@ Namespace Warehouse
         End Function
 
         ''' <summary>
-        ''' Despite the name, this runs an insert built from the report metadata. It covers columns
-        ''' 1 to Count only, so header 0 is never written.
+        ''' Despite the name, this runs an insert built from the column metadata. It covers columns
+        ''' 1 to Count only, so column 0 is never written.
         ''' </summary>
         Public Shared Function BuildFilterParameters(ByVal KuaiJian As Object, ByVal CS As Object) As Boolean
             Dim Fields As String
@@ -356,7 +356,7 @@ Namespace Warehouse
             For i As Integer = 1 To Count
                 If i <> Count Then
                     Fields = Fields & OutboundRecord.ColumnNames(i) & AppResources.GetString(11396)
-                    ' Placeholder names are built from the resource 11596 prefix plus the header,
+                    ' Placeholder names are built from the resource 11596 prefix plus the column name,
                     ' so they match the parameter names created below.
                     Values = Values & AppResources.GetString(11596) & OutboundRecord.ColumnNames(i) & AppResources.GetString(11396)
                 Else
@@ -365,11 +365,11 @@ Namespace Warehouse
                 End If
             Next
             sql = AppResources.GetString(19898) & Fields & AppResources.GetString(11640) & Values & AppResources.GetString(11662)
-            ' The array holds Count slots, one per header from 1 to Count, at index i - 1. With 5
-            ' headers, Count is 4 and CAN(3) has 4 elements.
+            ' The array holds Count slots, one per column from 1 to Count, at index i - 1. With 5
+            ' column names, Count is 4 and CAN(3) has 4 elements.
             Dim CAN(Count - 1) As MySqlParameter
             For i As Integer = 1 To Count
-                ' Each footer from 1 to Count has to equal one of these five type strings. If it
+                ' Each column type from 1 to Count has to equal one of these five type strings. If it
                 ' matches none, its slot stays Nothing and setting its value below fails.
                 If CStr(OutboundRecord.ColumnTypes(i)) = AppResources.GetString(11668) Then
                     CAN(i - 1) = New MySqlParameter(AppResources.GetString(11596) & OutboundRecord.ColumnNames(i), MySqlDbType.DateTime)

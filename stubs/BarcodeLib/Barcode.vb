@@ -1,8 +1,8 @@
 ' Stand-in for the barcode library BarcodeLib (Barcode, TYPE), not served here. Encode hands the
 ' text on to ZXing.Net's Code 128 writer and returns the bars drawn in the given colours at the
 ' given size, with the text printed under them when IncludeLabel is set. Only Code 128 is known:
-' TYPE.CODE128 carries the value 27 that App/DataEntry/BarcodeForm.LabelPrinting.vb passes for the same
-' Code 128 labels as its twin App/DataEntry/DataEntryForm.LabelPrinting.vb.
+' TYPE.CODE128 carries the value 27 that App/DataEntry/BarcodeForm.LabelPrinting.vb passes for the
+' same Code 128 labels as its twin App/DataEntry/DataEntryForm.LabelPrinting.vb.
 Imports ZXing
 Imports ZXing.Common
 Imports ZXing.Rendering

@@ -194,8 +194,9 @@ Namespace App.Data
             Dim tableName As String = ""
             Dim selSQL As String = ""
             Dim columns As String = ""
-            ' ColumnNames(0) is left out, so only ColumnNames(1) to ColumnNames(count) are selected. For example, if ColumnNames
-            ' has six names, count is 5 and five columns are joined with commas.
+            ' ColumnNames(0) is left out, so only ColumnNames(1) to ColumnNames(count) are selected.
+            ' For example, if ColumnNames has six names, count is 5 and five columns are joined with
+            ' commas.
             Dim count As Integer = Orders.OrderRecord.ColumnNames.Length - 1
             For i As Integer = 1 To count
                 If i <> count Then
@@ -240,7 +241,8 @@ Namespace App.Data
             Dim recordType As Type = GetType(Orders.OrderRecord)
             Dim columns As String = ""
             Dim count As Integer = Orders.OrderRecord.ColumnNames.Length - 1
-            ' Unlike the other builders, this loop starts at 0, so every ColumnNames column is selected.
+            ' Unlike the other builders, this loop starts at 0, so every column in ColumnNames is
+            ' selected.
             For i As Integer = 0 To count
                 If i <> count Then
                     columns = columns & Orders.OrderRecord.ColumnNames(i) & ","
@@ -253,9 +255,10 @@ Namespace App.Data
             com.Parameters.AddWithValue("@xuhao", xuhao)
             Dim RS As MySqlDataReader = com.ExecuteReader
             If RS.Read Then
-                ' Column j of the select list is ColumnNames(j), and its value goes to the property named
-                ' PropertyNames(j). ColumnNames and PropertyNames must stay the same length and paired index for index. A name
-                ' in PropertyNames with no matching property makes GetProperty return Nothing.
+                ' Column j of the select list is ColumnNames(j), and its value goes to the property
+                ' named PropertyNames(j). ColumnNames and PropertyNames must stay the same length
+                ' and paired index for index. A name in PropertyNames with no matching property
+                ' makes GetProperty return Nothing.
                 For j As Integer = 0 To count
                     recordType.GetProperty(Orders.OrderRecord.PropertyNames(j)).SetValue(dingdan, RS.GetValue(j), Nothing)
                 Next
@@ -276,8 +279,8 @@ Namespace App.Data
             Dim columns As String = ""
             Dim values As String = ""
             Dim count As Integer = Orders.OrderRecord.ColumnNames.Length - 1
-            ' ColumnNames(0) is excluded from both the column list and the value list, so the database
-            ' supplies that column.
+            ' ColumnNames(0) is excluded from both the column list and the value list, so the
+            ' database supplies that column.
             For i As Integer = 1 To count
                 If i <> count Then
                     columns = columns & Orders.OrderRecord.ColumnNames(i) & ","
@@ -288,12 +291,12 @@ Namespace App.Data
                 End If
             Next
             Dim SQL As String = "insert into `dingdan_main` (" & columns & ") values(" & values & ")"
-            ' count - 1 is the upper bound, giving count slots. Slot j - 1 holds ColumnNames(j). With six
-            ' ColumnNames names, count is 5 and there are slots 0 to 4.
+            ' count - 1 is the upper bound, giving count slots. Slot j - 1 holds ColumnNames(j).
+            ' With six column names, count is 5 and there are slots 0 to 4.
             Dim parameters(count - 1) As MySqlParameter
             For j As Integer = 1 To count
-                ' Each ColumnTypes(j) must be one of these five type names. Any other name leaves slot j -
-                ' 1 as Nothing.
+                ' Each ColumnTypes(j) must be one of these five type names. Any other name leaves
+                ' slot j - 1 as Nothing.
                 If Orders.OrderRecord.ColumnTypes(j) = "datetime" Then
                     parameters(j - 1) = New MySqlParameter("@" & Orders.OrderRecord.ColumnNames(j), MySqlDbType.DateTime)
                 ElseIf Orders.OrderRecord.ColumnTypes(j) = "varchar" Then
@@ -312,8 +315,8 @@ Namespace App.Data
             End If
             Dim recordType As Type = GetType(Orders.OrderRecord)
             For k As Integer = 1 To count
-                ' The property named PropertyNames(k) fills the parameter for column ColumnNames(k), so the two
-                ' arrays must be aligned.
+                ' The property named PropertyNames(k) fills the parameter for column ColumnNames(k),
+                ' so the two arrays must be aligned.
                 parameters(k - 1).Value = recordType.GetProperty(Orders.OrderRecord.PropertyNames(k)).GetValue(dingdan, Nothing)
             Next
             If com.ExecuteNonQuery > 0 Then

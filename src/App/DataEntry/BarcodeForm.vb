@@ -156,10 +156,10 @@ Partial Friend Class BarcodeForm
                                 Exit Sub
                             End If
                         End If
-                        ' A parcel that already has an entry needs the operator's confirmation.
-                        ' Once confirmed, the record is written through UpdateOutbound; declined, nothing
-                        ' is written. Either way the handler closes its connection and exits
-                        ' without reaching the regular InsertOutbound save below.
+                        ' A parcel that already has an entry needs the operator's confirmation. Once
+                        ' confirmed, the record is written through UpdateOutbound; declined, nothing
+                        ' is written. Either way the handler closes its connection and exits without
+                        ' reaching the regular InsertOutbound save below.
                         If OutboundExists(GetOrderNo(outbound), GetMySqlConnection(connection)) Then
                             IsEepEnabled()
                             confirm = New App.Prompts.ConfirmDialog(Localization.AppResources.GetString(24050), Localization.AppResources.GetString(9018))

@@ -25,7 +25,8 @@ Partial Friend Class PagedGridControl
     Private _bottomLeftColor As Color = Color.FromArgb(191, 197, 202)
     Private _bottomRightColor As Color = Color.FromArgb(245, 251, 251)
     ''' <summary>
-    ''' Backs ShowTopGradient, and _showBottomGradient backs ShowBottomGradient; both bars start visible.
+    ''' Backs ShowTopGradient, and _showBottomGradient backs ShowBottomGradient; both bars start
+    ''' visible.
     ''' </summary>
     Private _showTopGradient As Boolean = True
     Private _showBottomGradient As Boolean = True

@@ -10,14 +10,15 @@ Partial Friend Class MainForm
             ' click builds the window again.
             IsOutboundScanOpen = True
         Else
-            ' The cached value must convert to TabHosts.FormTabPage, or CType throws InvalidCastException.
+            ' The cached value must convert to TabHosts.FormTabPage, or CType throws
+            ' InvalidCastException.
             SelectFormTab(TabControl1.Pages, CType(OutboundScanPage, TabHosts.FormTabPage))
         End If
     End Sub
 
     Private Sub OnOutboundScanButtonActivated(ByVal sender As Object, ByVal e As EventArgs) Handles BsImgButton2.Activated
-        ' This uses the same fields and flag as OnOutboundScanClick, so either click opens one shared
-        ' barcode window.
+        ' This uses the same fields and flag as OnOutboundScanClick, so either click opens one
+        ' shared barcode window.
         If Not IsOutboundScanOpen Then
             OutboundScanForm = New App.DataEntry.BarcodeForm()
             OutboundScanPage = AddFormTab(TabControl1.Pages, OutboundScanForm)

@@ -11,8 +11,8 @@ Friend Class SetupDialog
         Me.TextBox2.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "sjr", "")
         Me.TextBox3.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "phone", "")
         Me.TextBox5.Text = Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "yundanhao", "")
-        ' The weight value is read through DecryptValue and written through ConcatenateValues, both with resource 32184;
-        ' change the two calls together or saved values will not load back.
+        ' The weight value is read through DecryptValue and written through ConcatenateValues, both
+        ' with resource 32184; change the two calls together or saved values will not load back.
         Me.TextBox4.Text = Messages.AppConstants.DecryptValue(Native.Ini.IniFileAccess.ReadValue(Application.StartupPath & Localization.AppResources.rbj(31540), "cygl", "weight", ""), Localization.AppResources.rbj(32184))
     End Sub
 
