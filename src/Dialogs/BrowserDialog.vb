@@ -33,7 +33,7 @@ Partial Friend Class BrowserDialog
     ''' This runs after the work ends. The report is rebuilt before the busy indication is turned
     ''' off.
     ''' </summary>
-    Private Sub BackgroundWorker1_RunWorkerCompleted1(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
+    Private Sub BackgroundWorker2_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
         GetCommendResault()
         EndAsyncIndication()
     End Sub

@@ -34,7 +34,7 @@ Partial Class ReportForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub XSCC_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ReportForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LinkLabel1_DoubleClick()
     End Sub
 
@@ -48,7 +48,7 @@ Partial Class ReportForm
         e.Cancel = True
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+    Private Sub LinkLabel2_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
         ' Stays disabled until RunWorkerCompleted enables it again, so a reload cannot start while
         ' one is running.
         LinkLabel2.Enabled = False

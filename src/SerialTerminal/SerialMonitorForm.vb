@@ -35,7 +35,7 @@ Partial Class SerialMonitorForm
         End Try
     End Sub
 
-    Private Sub Form10_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub SerialMonitorForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim ports As String() = SerialPort.GetPortNames()
         portnamebox.Items.Clear()
         For Each sp As String In ports

@@ -13,7 +13,7 @@ Friend Class AboutDialog
         Process.Start("http://www.courier-portal.example/login.aspx")
     End Sub
 
-    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label8.Click
+    Private Sub Label8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label8.Click
         Label8.Text = "请登陆网站下单"
     End Sub
 
@@ -21,7 +21,7 @@ Friend Class AboutDialog
     ''' Like the top-right image button, this only closes the dialog; neither handler sets a
     ''' DialogResult.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles CommandLink1.Click
+    Private Sub CommandLink1_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles CommandLink1.Click
         Me.Close()
     End Sub
 End Class
