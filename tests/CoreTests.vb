@@ -30,7 +30,7 @@ Public Class CoreTests
         Dim code As String = Unique("B-")
         Try
             Using conn As MySqlConnection = OpenConnection()
-                Assert.True(ShelfPositions.DbQueryHelper.PopulateParameters(New ShelfPositions.ItemRecord With {.WeiZhi = "B-shelf-1", .BianHao = code}, conn))
+                Assert.True(ShelfPositions.DbQueryHelper.InsertObject(New ShelfPositions.ItemRecord With {.WeiZhi = "B-shelf-1", .BianHao = code}, conn))
                 Assert.True(ShelfPositions.DbQueryHelper.ExistsInDatabase(code, conn))
                 Dim item As ShelfPositions.ItemRecord = ShelfPositions.DbQueryHelper.MapRowToItem(code, conn)
                 Assert.True(item.XuHao > 0)
@@ -38,11 +38,11 @@ Public Class CoreTests
                 Assert.Equal("B-shelf-1", ShelfPositions.DbQueryHelper.MapReaderToItem(item.XuHao, conn).WeiZhi)
 
                 item.WeiZhi = "B-shelf-2"
-                Assert.True(ShelfPositions.DbQueryHelper.PopulateParametersFromTable(item, code, conn))
+                Assert.True(ShelfPositions.DbQueryHelper.UpdateObject(item, code, conn))
                 Assert.Equal("B-shelf-2", ShelfPositions.DbQueryHelper.MapRowToItem(code, conn).WeiZhi)
                 Assert.Contains(ShelfPositions.DbQueryHelper.BuildFilteredTable(conn).Rows.Cast(Of DataRow)(), Function(r) CStr(r("bianhao")) = code)
 
-                Assert.True(ShelfPositions.DbQueryHelper.CommandHasRows(code, conn))
+                Assert.True(ShelfPositions.DbQueryHelper.DeleteObject(code, conn))
                 Assert.False(ShelfPositions.DbQueryHelper.ExistsInDatabase(code, conn))
             End Using
         Finally
@@ -97,7 +97,7 @@ Public Class CoreTests
                 Assert.Equal("paid", App.Data.DataAccessHelper.LoadObjectFromReader(key, conn).DingDanZhuangTai)
                 Assert.Equal(1, App.Data.DataAccessHelper.SearchTable(Picker(#3/5/2092#), Picker(#3/5/2092 11:59:59 PM#), conn).Select("dingdanhao='" & number & "'").Length)
 
-                Assert.True(App.Data.DataAccessHelper.ExecuteStatement(key, conn))
+                Assert.True(App.Data.DataAccessHelper.DeleteObject(key, conn))
                 Assert.False(App.Data.DataAccessHelper.HasRecordOnConnection(key, conn))
             End Using
         Finally

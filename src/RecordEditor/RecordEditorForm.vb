@@ -104,7 +104,7 @@ Class RecordEditorForm
                 ds.MySqlProvider.conect(Messages.AppConstants.ConnectionSettings)
                 Dim scon As Boolean = ds.TryOpen()
                 If scon Then
-                    Dim result As Boolean = ShelfPositions.DbQueryHelper.CommandHasRows(lisenr.BianHao, ds.GetMySqlConnection())
+                    Dim result As Boolean = ShelfPositions.DbQueryHelper.DeleteObject(lisenr.BianHao, ds.GetMySqlConnection())
                     If result Then
                         BackgroundWorker1.WorkerReportsProgress = True
                         BackgroundWorker1.WorkerSupportsCancellation = True
@@ -157,7 +157,7 @@ Class RecordEditorForm
                         Dim tipn = New Dialogs.AboutDialog("", "")
                         tipn.ShowDialog()
                     Else
-                        Dim result As Boolean = ShelfPositions.DbQueryHelper.PopulateParameters(lisenr, ds.GetMySqlConnection())
+                        Dim result As Boolean = ShelfPositions.DbQueryHelper.InsertObject(lisenr, ds.GetMySqlConnection())
                         If result Then
                             BackgroundWorker1.WorkerReportsProgress = True
                             BackgroundWorker1.WorkerSupportsCancellation = True
@@ -184,7 +184,7 @@ Class RecordEditorForm
                 lisenr = ReadRecord()
                 ' The update is keyed by the BianHao loaded before editing, not the one now in the
                 ' text box, so the code itself can be changed.
-                Dim result As Boolean = ShelfPositions.DbQueryHelper.PopulateParametersFromTable(lisenr, CType(currentItem, ShelfPositions.ItemRecord).BianHao, ds.GetMySqlConnection())
+                Dim result As Boolean = ShelfPositions.DbQueryHelper.UpdateObject(lisenr, CType(currentItem, ShelfPositions.ItemRecord).BianHao, ds.GetMySqlConnection())
                 If result Then
                     BackgroundWorker1.WorkerReportsProgress = True
                     BackgroundWorker1.WorkerSupportsCancellation = True

@@ -187,7 +187,7 @@ Partial Class RecordListForm
                     conn.TryOpen()
                     ' Finally closes the connection also when the delete throws.
                     Try
-                        If DatabaseGateway.ExecuteQueryStatement(Trim(BillNo), conn.GetMySqlConnection()) Then
+                        If DatabaseGateway.DeleteObject(Trim(BillNo), conn.GetMySqlConnection()) Then
                             ' The row is removed only when the database reports success. The grid is
                             ' not reloaded.
                             BsDataGridView1.DataGridView1.Rows.RemoveAt(RowIndex)

@@ -188,7 +188,7 @@ Class DbQueryHelper
     ''' Deletes by key and returns True only if at least one row was removed. An unknown key gives
     ''' False, not an error.
     ''' </summary>
-    Public Shared Function HasAffectedRows(ByVal BianHao As Object) As Boolean
+    Public Shared Function DeleteRecord(ByVal BianHao As Object) As Boolean
         Dim Sql As String
         Dim SqlConn As MySql.Data.MySqlClient.MySqlConnection
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
@@ -390,7 +390,7 @@ Class DbQueryHelper
     ''' Inserts every field from index 1 on. The column at ColumnNames(0) is left for the database
     ''' to fill.
     ''' </summary>
-    Public Shared Function PopulateParameters(ByVal infSr As Object, ByVal SqlConn As Object) As Boolean
+    Public Shared Function InsertObject(ByVal infSr As Object, ByVal SqlConn As Object) As Boolean
         Dim Fields As String
         Dim Values As String
         Dim LastIndex As Integer
@@ -461,7 +461,7 @@ Class DbQueryHelper
     ''' Rewrites every field from index 1 on, matching by the separate BianHao argument. If the
     ''' record also holds a key field, it may change that stored key.
     ''' </summary>
-    Public Shared Function PopulateParametersFromTable(ByVal infSr As Object, ByVal BianHao As Object, ByVal SqlConn As Object) As Boolean
+    Public Shared Function UpdateObject(ByVal infSr As Object, ByVal BianHao As Object, ByVal SqlConn As Object) As Boolean
         Dim SetList As String
         Dim LastIndex As Integer
         Dim Sql As String
@@ -522,10 +522,10 @@ Class DbQueryHelper
     End Function
 
     ''' <summary>
-    ''' Same delete as HasAffectedRows, but it runs on the caller's connection instead of the shared
+    ''' Same delete as DeleteRecord, but it runs on the caller's connection instead of the shared
     ''' one.
     ''' </summary>
-    Public Shared Function CommandHasRows(ByVal BianHao As Object, ByVal SqlConn As Object) As Boolean
+    Public Shared Function DeleteObject(ByVal BianHao As Object, ByVal SqlConn As Object) As Boolean
         Dim Sql As String
         Dim SqlCmd As MySql.Data.MySqlClient.MySqlCommand
 

@@ -340,10 +340,10 @@ Namespace Warehouse
         End Function
 
         ''' <summary>
-        ''' Despite the name, this runs an insert built from the column metadata. It covers columns
-        ''' 1 to Count only, so column 0 is never written.
+        ''' Runs an insert built from the column metadata. It covers columns 1 to Count only, so
+        ''' column 0 is never written.
         ''' </summary>
-        Public Shared Function BuildFilterParameters(ByVal KuaiJian As Object, ByVal CS As Object) As Boolean
+        Public Shared Function InsertObject(ByVal KuaiJian As Object, ByVal CS As Object) As Boolean
             Dim Fields As String
             Dim Values As String
             Dim Count As Integer
@@ -397,7 +397,7 @@ Namespace Warehouse
             Return da.ExecuteNonQuery() > 0
         End Function
 
-        Public Shared Function BuildUpdateParameters(ByVal KuaiJian As Object, ByVal Value As Object, ByVal CS As Object) As Boolean
+        Public Shared Function UpdateObject(ByVal KuaiJian As Object, ByVal Value As Object, ByVal CS As Object) As Boolean
             Dim Fields As String
             Dim Count As Integer
             Dim sql As String
@@ -440,7 +440,7 @@ Namespace Warehouse
             Return da.ExecuteNonQuery() > 0
         End Function
 
-        Public Shared Function ExecuteQueryStatement(ByVal Value As Object, ByVal CS As Object) As Boolean
+        Public Shared Function DeleteObject(ByVal Value As Object, ByVal CS As Object) As Boolean
             Dim sql As String
             Dim da As MySqlCommand
             sql = AppResources.GetString(20004) & EscapeValue(Value) & "'"

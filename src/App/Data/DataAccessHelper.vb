@@ -383,7 +383,7 @@ Namespace App.Data
         ''' </summary>
         ''' <param name="xuhao">行号</param>
         ''' <param name="myConnection">数据库连接</param>
-        Public Shared Function ExecuteStatement(ByVal xuhao, ByVal myConnection) As Boolean
+        Public Shared Function DeleteObject(ByVal xuhao, ByVal myConnection) As Boolean
             Dim SQL As String = "delete from `dingdan_main` where xuhao=@xuhao"
             Dim com As New MySqlCommand(SQL, CType(myConnection, MySqlConnection))
             com.Parameters.AddWithValue("@xuhao", xuhao)

@@ -354,11 +354,11 @@ Partial Class BarcodeForm
     End Function
 
     Private Shared Function UpdateOutbound(ByVal record As OutboundData.OutboundRecord, ByVal orderNo As String, ByVal connection As Object) As Boolean
-        Return Warehouse.DatabaseGateway.BuildUpdateParameters(record, orderNo, connection)
+        Return Warehouse.DatabaseGateway.UpdateObject(record, orderNo, connection)
     End Function
 
     Private Shared Function InsertOutbound(ByVal record As OutboundData.OutboundRecord, ByVal connection As Object) As Boolean
-        Return Warehouse.DatabaseGateway.BuildFilterParameters(record, connection)
+        Return Warehouse.DatabaseGateway.InsertObject(record, connection)
     End Function
 
     Private Shared Function LookupOperator(ByVal code As String, ByVal connection As Object) As SalesData.OperatorRecord
