@@ -41,7 +41,7 @@ Partial Class ConnectionManager
     ''' </summary>
     Sub New(Optional ByVal dbtype As dt.DataFactory.ItemKind = dt.DataFactory.ItemKind.sqlserver)
         AppServices.AppBootstrap.rdt()
-        ogs(Me)
+        InitializeInstance(Me)
         contractNo = ""
         serverIp = ""
         databaseName = ""
@@ -53,7 +53,7 @@ Partial Class ConnectionManager
         connectionType = dbtype
     End Sub
 
-    Friend Shared Sub ogs(ByVal instance As ConnectionManager)
+    Friend Shared Sub InitializeInstance(ByVal instance As ConnectionManager)
     End Sub
 
     ''' <summary>

@@ -13,10 +13,10 @@ Partial Class OleDbConnector
 
     Sub New()
         AppServices.AppBootstrap.rdt()
-        ohr(Me)
+        InitializeInstance(Me)
     End Sub
 
-    Friend Shared Sub ohr(ByVal instance As OleDbConnector)
+    Friend Shared Sub InitializeInstance(ByVal instance As OleDbConnector)
     End Sub
 
     ''' <summary>

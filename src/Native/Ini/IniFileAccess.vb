@@ -9,14 +9,14 @@ Namespace Native.Ini
         Public Sub New()
             MyBase.New()
             InitializeEnvironment()
-            dkh(Me)
+            InitializeInstance(Me)
         End Sub
 
         Friend Shared Sub InitializeEnvironment()
             AppServices.AppBootstrap.rdt()
         End Sub
 
-        Private Shared Sub dkh(ByVal instance As IniFileAccess)
+        Private Shared Sub InitializeInstance(ByVal instance As IniFileAccess)
         End Sub
 
 #Region "读写INI"

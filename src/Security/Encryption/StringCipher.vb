@@ -14,7 +14,7 @@ Namespace Security.Encryption
 
         Public Sub New(ByVal key As String)
             ResetEnvironment()
-            dlb(Me)
+            InitializeInstance(Me)
             tripleDes = New TripleDESCryptoServiceProvider()
             tripleDes.Key = func_GetKeyHash(key, tripleDes.KeySize \ 8)
             tripleDes.IV = func_GetKeyHash("", tripleDes.BlockSize \ 8)
@@ -24,7 +24,7 @@ Namespace Security.Encryption
             AppServices.AppBootstrap.rdt()
         End Sub
 
-        Friend Shared Sub dlb(ByVal instance As StringCipher)
+        Friend Shared Sub InitializeInstance(ByVal instance As StringCipher)
         End Sub
 
 #Region "定制解密和加密函数"
